@@ -1,0 +1,421 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class SaleOrderListfrm
+    Inherits Telerik.WinControls.UI.RadForm
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim RadListDataItem1 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem2 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem3 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem4 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem5 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem9 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem12 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem13 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem14 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem15 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SaleOrderListfrm))
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox()
+        Me.Button5 = New Telerik.WinControls.UI.RadButton()
+        Me.ActionMerchantCB = New Telerik.WinControls.UI.RadDropDownList()
+        Me.LinkUnselectAll = New System.Windows.Forms.LinkLabel()
+        Me.Button2 = New Telerik.WinControls.UI.RadButton()
+        Me.LinkSelectAll = New System.Windows.Forms.LinkLabel()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+        Me.ChannelStatusCB = New Telerik.WinControls.UI.RadDropDownList()
+        Me.Label6 = New Telerik.WinControls.UI.RadLabel()
+        Me.OrderTypeCB = New Telerik.WinControls.UI.RadDropDownList()
+        Me.Label5 = New Telerik.WinControls.UI.RadLabel()
+        Me.StatusIdCB = New Telerik.WinControls.UI.RadDropDownList()
+        Me.Label4 = New Telerik.WinControls.UI.RadLabel()
+        Me.CustomerIdCB = New Telerik.WinControls.UI.RadDropDownList()
+        Me.LoadFlagLbl = New Telerik.WinControls.UI.RadLabel()
+        Me.Label1 = New Telerik.WinControls.UI.RadLabel()
+        Me.SearchTxt = New Telerik.WinControls.UI.RadTextBox()
+        Me.Button3 = New Telerik.WinControls.UI.RadButton()
+        Me.CBSupplier_id = New Telerik.WinControls.UI.RadDropDownList()
+        Me.Label2 = New Telerik.WinControls.UI.RadLabel()
+        Me.Label3 = New Telerik.WinControls.UI.RadLabel()
+        Me.GroupBox2.SuspendLayout()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox5.SuspendLayout()
+        CType(Me.Button5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ActionMerchantCB, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Button2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox3.SuspendLayout()
+        CType(Me.ChannelStatusCB, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label6, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.OrderTypeCB, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusIdCB, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CustomerIdCB, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.LoadFlagLbl, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SearchTxt, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Button3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.CBSupplier_id, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.DataGridView1)
+        Me.GroupBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GroupBox2.Location = New System.Drawing.Point(0, 122)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(876, 300)
+        Me.GroupBox2.TabIndex = 13
+        Me.GroupBox2.TabStop = False
+        '
+        'DataGridView1
+        '
+        Me.DataGridView1.AllowUserToAddRows = False
+        Me.DataGridView1.AllowUserToDeleteRows = False
+        Me.DataGridView1.AllowUserToOrderColumns = True
+        Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.DisplayedCells
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DataGridView1.Location = New System.Drawing.Point(3, 20)
+        Me.DataGridView1.Name = "DataGridView1"
+        Me.DataGridView1.Size = New System.Drawing.Size(870, 277)
+        Me.DataGridView1.TabIndex = 0
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.GroupBox5)
+        Me.GroupBox1.Controls.Add(Me.GroupBox3)
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(876, 122)
+        Me.GroupBox1.TabIndex = 12
+        Me.GroupBox1.TabStop = False
+        '
+        'GroupBox5
+        '
+        Me.GroupBox5.Controls.Add(Me.Button5)
+        Me.GroupBox5.Controls.Add(Me.ActionMerchantCB)
+        Me.GroupBox5.Controls.Add(Me.LinkUnselectAll)
+        Me.GroupBox5.Controls.Add(Me.Button2)
+        Me.GroupBox5.Controls.Add(Me.LinkSelectAll)
+        Me.GroupBox5.Location = New System.Drawing.Point(516, 12)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(250, 104)
+        Me.GroupBox5.TabIndex = 13
+        Me.GroupBox5.TabStop = False
+        Me.GroupBox5.Text = "Acciones Merchant"
+        '
+        'Button5
+        '
+        Me.Button5.Location = New System.Drawing.Point(9, 72)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(75, 23)
+        Me.Button5.TabIndex = 17
+        Me.Button5.Text = "Exportar"
+        Me.Button5.ThemeName = "Fluent"
+        '
+        'ActionMerchantCB
+        '
+        Me.ActionMerchantCB.DropDownAnimationEnabled = True
+        Me.ActionMerchantCB.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem1.Text = "Cancelar"
+        Me.ActionMerchantCB.Items.Add(RadListDataItem1)
+        Me.ActionMerchantCB.Location = New System.Drawing.Point(6, 17)
+        Me.ActionMerchantCB.Name = "ActionMerchantCB"
+        Me.ActionMerchantCB.Size = New System.Drawing.Size(180, 24)
+        Me.ActionMerchantCB.TabIndex = 4
+        Me.ActionMerchantCB.ThemeName = "Fluent"
+        '
+        'LinkUnselectAll
+        '
+        Me.LinkUnselectAll.AutoSize = True
+        Me.LinkUnselectAll.Location = New System.Drawing.Point(49, 47)
+        Me.LinkUnselectAll.Name = "LinkUnselectAll"
+        Me.LinkUnselectAll.Size = New System.Drawing.Size(58, 17)
+        Me.LinkUnselectAll.TabIndex = 14
+        Me.LinkUnselectAll.TabStop = True
+        Me.LinkUnselectAll.Text = "Ninguno"
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(192, 16)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(51, 23)
+        Me.Button2.TabIndex = 3
+        Me.Button2.Text = "Aplicar"
+        Me.Button2.ThemeName = "Fluent"
+        '
+        'LinkSelectAll
+        '
+        Me.LinkSelectAll.AutoSize = True
+        Me.LinkSelectAll.Location = New System.Drawing.Point(6, 47)
+        Me.LinkSelectAll.Name = "LinkSelectAll"
+        Me.LinkSelectAll.Size = New System.Drawing.Size(44, 17)
+        Me.LinkSelectAll.TabIndex = 13
+        Me.LinkSelectAll.TabStop = True
+        Me.LinkSelectAll.Text = "Todos"
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.ChannelStatusCB)
+        Me.GroupBox3.Controls.Add(Me.Label6)
+        Me.GroupBox3.Controls.Add(Me.OrderTypeCB)
+        Me.GroupBox3.Controls.Add(Me.Label5)
+        Me.GroupBox3.Controls.Add(Me.StatusIdCB)
+        Me.GroupBox3.Controls.Add(Me.Label4)
+        Me.GroupBox3.Controls.Add(Me.CustomerIdCB)
+        Me.GroupBox3.Controls.Add(Me.LoadFlagLbl)
+        Me.GroupBox3.Controls.Add(Me.Label1)
+        Me.GroupBox3.Controls.Add(Me.SearchTxt)
+        Me.GroupBox3.Controls.Add(Me.Button3)
+        Me.GroupBox3.Controls.Add(Me.CBSupplier_id)
+        Me.GroupBox3.Controls.Add(Me.Label2)
+        Me.GroupBox3.Controls.Add(Me.Label3)
+        Me.GroupBox3.Location = New System.Drawing.Point(6, 12)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(504, 104)
+        Me.GroupBox3.TabIndex = 11
+        Me.GroupBox3.TabStop = False
+        Me.GroupBox3.Text = "Busqueda"
+        '
+        'ChannelStatusCB
+        '
+        Me.ChannelStatusCB.DropDownAnimationEnabled = True
+        Me.ChannelStatusCB.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem2.Text = "Todos"
+        RadListDataItem3.Text = "ready_to_ship"
+        RadListDataItem4.Text = "pending"
+        RadListDataItem5.Text = "shipped"
+        RadListDataItem9.Text = "to_be_agreed"
+        RadListDataItem12.Text = "delivered"
+        Me.ChannelStatusCB.Items.Add(RadListDataItem2)
+        Me.ChannelStatusCB.Items.Add(RadListDataItem3)
+        Me.ChannelStatusCB.Items.Add(RadListDataItem4)
+        Me.ChannelStatusCB.Items.Add(RadListDataItem5)
+        Me.ChannelStatusCB.Items.Add(RadListDataItem9)
+        Me.ChannelStatusCB.Items.Add(RadListDataItem12)
+        Me.ChannelStatusCB.Location = New System.Drawing.Point(252, 47)
+        Me.ChannelStatusCB.Name = "ChannelStatusCB"
+        Me.ChannelStatusCB.Size = New System.Drawing.Size(121, 24)
+        Me.ChannelStatusCB.TabIndex = 16
+        Me.ChannelStatusCB.ThemeName = "Fluent"
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(195, 50)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(50, 18)
+        Me.Label6.TabIndex = 15
+        Me.Label6.Text = "Estatus2:"
+        Me.Label6.ThemeName = "Fluent"
+        '
+        'OrderTypeCB
+        '
+        Me.OrderTypeCB.DropDownAnimationEnabled = True
+        Me.OrderTypeCB.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.OrderTypeCB.Location = New System.Drawing.Point(252, 74)
+        Me.OrderTypeCB.Name = "OrderTypeCB"
+        Me.OrderTypeCB.Size = New System.Drawing.Size(121, 24)
+        Me.OrderTypeCB.TabIndex = 14
+        Me.OrderTypeCB.ThemeName = "Fluent"
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(215, 77)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(31, 18)
+        Me.Label5.TabIndex = 13
+        Me.Label5.Text = "Tipo:"
+        Me.Label5.ThemeName = "Fluent"
+        '
+        'StatusIdCB
+        '
+        Me.StatusIdCB.DropDownAnimationEnabled = True
+        Me.StatusIdCB.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.StatusIdCB.Location = New System.Drawing.Point(252, 20)
+        Me.StatusIdCB.Name = "StatusIdCB"
+        Me.StatusIdCB.Size = New System.Drawing.Size(121, 24)
+        Me.StatusIdCB.TabIndex = 12
+        Me.StatusIdCB.ThemeName = "Fluent"
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(201, 24)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(44, 18)
+        Me.Label4.TabIndex = 11
+        Me.Label4.Text = "Estatus:"
+        Me.Label4.ThemeName = "Fluent"
+        '
+        'CustomerIdCB
+        '
+        Me.CustomerIdCB.DropDownAnimationEnabled = True
+        Me.CustomerIdCB.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        Me.CustomerIdCB.Location = New System.Drawing.Point(74, 74)
+        Me.CustomerIdCB.Name = "CustomerIdCB"
+        Me.CustomerIdCB.Size = New System.Drawing.Size(121, 24)
+        Me.CustomerIdCB.TabIndex = 9
+        Me.CustomerIdCB.ThemeName = "Fluent"
+        '
+        'LoadFlagLbl
+        '
+        Me.LoadFlagLbl.Location = New System.Drawing.Point(9, 24)
+        Me.LoadFlagLbl.Name = "LoadFlagLbl"
+        Me.LoadFlagLbl.Size = New System.Drawing.Size(12, 18)
+        Me.LoadFlagLbl.TabIndex = 10
+        Me.LoadFlagLbl.Text = "0"
+        Me.LoadFlagLbl.ThemeName = "Fluent"
+        Me.LoadFlagLbl.Visible = False
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(25, 24)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(41, 18)
+        Me.Label1.TabIndex = 3
+        Me.Label1.Text = "Buscar:"
+        Me.Label1.ThemeName = "Fluent"
+        '
+        'SearchTxt
+        '
+        Me.SearchTxt.Location = New System.Drawing.Point(74, 21)
+        Me.SearchTxt.Name = "SearchTxt"
+        Me.SearchTxt.Size = New System.Drawing.Size(121, 24)
+        Me.SearchTxt.TabIndex = 4
+        Me.SearchTxt.ThemeName = "Fluent"
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(414, 21)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(75, 21)
+        Me.Button3.TabIndex = 6
+        Me.Button3.Text = "Buscar"
+        Me.Button3.ThemeName = "Fluent"
+        '
+        'CBSupplier_id
+        '
+        Me.CBSupplier_id.DropDownAnimationEnabled = True
+        Me.CBSupplier_id.DropDownStyle = Telerik.WinControls.RadDropDownStyle.DropDownList
+        RadListDataItem13.Text = "Actualizar"
+        RadListDataItem14.Text = "Activar"
+        RadListDataItem15.Text = "Desactivar"
+        Me.CBSupplier_id.Items.Add(RadListDataItem13)
+        Me.CBSupplier_id.Items.Add(RadListDataItem14)
+        Me.CBSupplier_id.Items.Add(RadListDataItem15)
+        Me.CBSupplier_id.Location = New System.Drawing.Point(74, 47)
+        Me.CBSupplier_id.Name = "CBSupplier_id"
+        Me.CBSupplier_id.Size = New System.Drawing.Size(121, 24)
+        Me.CBSupplier_id.TabIndex = 1
+        Me.CBSupplier_id.ThemeName = "Fluent"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(9, 50)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(60, 18)
+        Me.Label2.TabIndex = 7
+        Me.Label2.Text = "Proveedor:"
+        Me.Label2.ThemeName = "Fluent"
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(26, 77)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(43, 18)
+        Me.Label3.TabIndex = 8
+        Me.Label3.Text = "Cliente:"
+        Me.Label3.ThemeName = "Fluent"
+        '
+        'SaleOrderListfrm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(209, Byte), Integer), CType(CType(22, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(876, 422)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "SaleOrderListfrm"
+        Me.RootElement.ApplyShapeToControl = True
+        Me.Text = "Ordenes de Venta (SO)"
+        Me.ThemeName = "Fluent"
+        Me.GroupBox2.ResumeLayout(False)
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox5.PerformLayout()
+        CType(Me.Button5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ActionMerchantCB, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Button2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox3.PerformLayout()
+        CType(Me.ChannelStatusCB, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label6, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.OrderTypeCB, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusIdCB, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CustomerIdCB, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LoadFlagLbl, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SearchTxt, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Button3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.CBSupplier_id, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents Button5 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents ActionMerchantCB As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LinkUnselectAll As LinkLabel
+    Friend WithEvents Button2 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LinkSelectAll As LinkLabel
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents ChannelStatusCB As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Label6 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents OrderTypeCB As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Label5 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents StatusIdCB As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Label4 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents CustomerIdCB As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LoadFlagLbl As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label1 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents SearchTxt As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents Button3 As Telerik.WinControls.UI.RadButton
+    Friend WithEvents CBSupplier_id As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Label2 As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents Label3 As Telerik.WinControls.UI.RadLabel
+End Class
