@@ -1,0 +1,158 @@
+// Stands in for Telerik UI for WinForms: RadForm and the simple controls, each built on its System.Windows.Forms counterpart.
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+using Telerik.WinControls.Enumerations;
+
+namespace Telerik.WinControls.UI
+{
+    // Every control carries: ThemeName and RootElement/GetChildAt (styling, kept only), BeginInit/EndInit (designer calls).
+
+    public class RadForm : Form, ISupportInitialize
+    {
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class RadLabel : Label, ISupportInitialize
+    {
+        public RadLabel() { AutoSize = true; }
+        public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
+        public bool TextWrap { get; set; } = true;
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class RadTextBoxBase : TextBox, ISupportInitialize
+    {
+        Label hint;
+        /// <summary>A grey hint shown inside the box while it is empty and not focused.</summary>
+        public string EmbeddedLabelText
+        {
+            get => hint?.Text ?? "";
+            set
+            {
+                if (hint == null)
+                {
+                    hint = new Label { Name = "EmbeddedLabel", ForeColor = Color.Gray, AutoSize = true, Location = new Point(1, 1), Cursor = Cursors.IBeam };
+                    hint.Click += (s, e) => Focus();
+                    Controls.Add(hint);
+                }
+                hint.Text = value;
+                UpdateHint();
+            }
+        }
+        void UpdateHint() { if (hint != null) hint.Visible = TextLength == 0 && !Focused; }
+        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); UpdateHint(); }
+        protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); UpdateHint(); }
+        protected override void OnLostFocus(EventArgs e) { base.OnLostFocus(e); UpdateHint(); }
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class RadTextBox : RadTextBoxBase { }
+
+    public class RadButton : Button, ISupportInitialize
+    {
+        public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
+        public ContentAlignment ImageAlignment { get => ImageAlign; set => ImageAlign = value; }
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class StateChangedEventArgs : EventArgs
+    {
+        public StateChangedEventArgs(ToggleState toggleState) { ToggleState = toggleState; }
+        public ToggleState ToggleState { get; }
+    }
+    public delegate void StateChangedEventHandler(object sender, StateChangedEventArgs args);
+
+    public class RadCheckBox : CheckBox, ISupportInitialize
+    {
+        public event StateChangedEventHandler ToggleStateChanged;
+        public ToggleState ToggleState
+        {
+            get => CheckState == CheckState.Checked ? ToggleState.On : CheckState == CheckState.Indeterminate ? ToggleState.Indeterminate : ToggleState.Off;
+            set => CheckState = value == ToggleState.On ? CheckState.Checked : value == ToggleState.Indeterminate ? CheckState.Indeterminate : CheckState.Unchecked;
+        }
+        public bool IsChecked { get => Checked; set => Checked = value; }
+        public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
+        protected override void OnCheckStateChanged(EventArgs e)
+        {
+            base.OnCheckStateChanged(e);
+            ToggleStateChanged?.Invoke(this, new StateChangedEventArgs(ToggleState));
+        }
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class RadRadioButton : RadioButton, ISupportInitialize
+    {
+        public event StateChangedEventHandler ToggleStateChanged;
+        public event EventHandler CheckStateChanged;
+        public ToggleState ToggleState { get => Checked ? ToggleState.On : ToggleState.Off; set => Checked = value == ToggleState.On; }
+        public CheckState CheckState { get => Checked ? CheckState.Checked : CheckState.Unchecked; set => Checked = value != CheckState.Unchecked; }
+        public bool IsChecked { get => Checked; set => Checked = value; }
+        public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
+        protected override void OnCheckedChanged(EventArgs e)
+        {
+            base.OnCheckedChanged(e);
+            ToggleStateChanged?.Invoke(this, new StateChangedEventArgs(ToggleState));
+            CheckStateChanged?.Invoke(this, EventArgs.Empty);
+        }
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class RadProgressBar : ProgressBar, ISupportInitialize
+    {
+        public int Value1 { get => Value; set => Value = value; }
+        public int StepWidth { get; set; }
+        public int SeparatorWidth { get; set; }
+        public Color SeparatorColor1 { get; set; }
+        public bool ShowProgressIndicators { get; set; }
+        public bool IntegralDash { get; set; }
+        public ContentAlignment TextAlignment { get; set; }
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
+    public class WaitingBarIndicatorElement : RadElement { }
+
+    /// <summary>A busy bar: moves while waiting (between StartWaiting and StopWaiting).</summary>
+    public class RadWaitingBar : ProgressBar, ISupportInitialize
+    {
+        public List<WaitingBarIndicatorElement> WaitingIndicators { get; } = new List<WaitingBarIndicatorElement>();
+        public bool IsWaiting { get; private set; }
+        public void StartWaiting() { IsWaiting = true; Style = ProgressBarStyle.Marquee; MarqueeAnimationSpeed = 30; }
+        public void StopWaiting() { IsWaiting = false; Style = ProgressBarStyle.Blocks; Value = Minimum; }
+        public string ThemeName { get; set; }
+        public RadElement RootElement { get; } = new RadElement();
+        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+}
