@@ -15,7 +15,7 @@ namespace MerchantBLLWinForm.Tests
         public void TraeDataTable_reads_with_parameters_and_from_a_procedure()
         {
             var cn = new clsConexion();
-            var tracking = "T" + Guid.NewGuid().ToString("N").Substring(0, 12);
+            var tracking = new Random().Next(100000000, 999999999).ToString();
             cn.EjecutaConsulta("INSERT INTO pcg_request (request_str, response_str, purchase_order_id, sale_order_id, date_created, source) VALUES (@r, 'ok', '', @t, NOW(), 'test')",
                 new[] { new MySqlParameter("@r", "req"), new MySqlParameter("@t", tracking) }, CommandType.Text);
             var dt = cn.TraeDataTable("SELECT request_str FROM pcg_request WHERE sale_order_id = @t", new[] { new MySqlParameter("@t", tracking) }, CommandType.Text);

@@ -314,7 +314,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
         cmd.CommandText = cmd.CommandText & " ORDER BY sod.sale_order_id"
 
         'Asignamos el reader al dt
-        Dim dt As Data.DataTable = ModelMain._GetDataTable(cmd)
+        Dim dt As System.Data.DataTable = ModelMain._GetDataTable(cmd)
         Dim rows As Integer
         Dim TotalAmount As Decimal
         ' A Nothing table is reported the same way as an empty result.

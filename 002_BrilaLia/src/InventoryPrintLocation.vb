@@ -123,27 +123,27 @@ Public Class InventoryPrintLocation
 
             Tcel = New PdfPCell(New Phrase("Id_Ubic", FontFactory.GetFont("Arial",
                                                         12, True, 10, 1, BaseColor.BLACK)))
-            Tcel.BackgroundColor = BaseColor.LIGHT_GRAY
+            Tcel.BackgroundColor = BaseColor.LightGray
             Tcel.HorizontalAlignment = 1
             Tabla.AddCell(Tcel)
 
             Tcel = New PdfPCell(New Phrase("UBICACION", FontFactory.GetFont("Arial",
                                                         12, True, 10, 1, BaseColor.BLACK)))
-            Tcel.BackgroundColor = BaseColor.LIGHT_GRAY
+            Tcel.BackgroundColor = BaseColor.LightGray
             Tcel.HorizontalAlignment = 1
             Tabla.AddCell(Tcel)
 
             Tcel = New PdfPCell(New Phrase("CODIGO/SKU/DESCRIPCION", FontFactory.GetFont("Arial",
                                                         12, True, 10, 1, BaseColor.BLACK)))
             Tcel.HorizontalAlignment = 1
-            Tcel.BackgroundColor = BaseColor.LIGHT_GRAY
+            Tcel.BackgroundColor = BaseColor.LightGray
             Tabla.AddCell(Tcel)
 
 
             Tcel = New PdfPCell(New Phrase("CANT.", FontFactory.GetFont("Arial",
                                                         12, True, 10, 1, BaseColor.BLACK)))
             Tcel.HorizontalAlignment = 1
-            Tcel.BackgroundColor = BaseColor.LIGHT_GRAY
+            Tcel.BackgroundColor = BaseColor.LightGray
             Tabla.AddCell(Tcel)
 
             ' 100% makes the table span the page between the margins while keeping the proportions

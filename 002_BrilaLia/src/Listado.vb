@@ -699,7 +699,7 @@ WHERE 1 = 1 "
             Dim oCell As PdfPCell
             Dim pImage As Image
 
-            pImage = Image.GetInstance(imagen, BaseColor.BLACK)
+            pImage = Image.GetInstance(CType(New ImageConverter().ConvertTo(imagen, GetType(Byte())), Byte()))
 
             '-------------------------------------------------------------
 
@@ -732,7 +732,7 @@ WHERE 1 = 1 "
             oTable = New PdfPTable(1)
             oTable.SetWidthPercentage(New Single() {300}, PageSize.A4.Rotate)
             oCell = New PdfPCell(New Phrase(" +++   Datos del Pedido", FontFactory.GetFont("Arial", 15, True, 10, Font.BOLD, BaseColor.BLACK)))
-            oCell.BackgroundColor = BaseColor.LIGHT_GRAY
+            oCell.BackgroundColor = BaseColor.LightGray
             ' In iTextSharp, 0 is left alignment and 1 is center: labels go left, values go
             ' center.
             oCell.HorizontalAlignment = 0
@@ -814,7 +814,7 @@ WHERE 1 = 1 "
             oTable1.SetWidthPercentage(New Single() {300}, PageSize.A4.Rotate)
 
             oCell = New PdfPCell(New Phrase("+++   Datos del Reembolso", FontFactory.GetFont("Arial", 15, True, 10, Font.BOLD, BaseColor.BLACK)))
-            oCell.BackgroundColor = BaseColor.LIGHT_GRAY
+            oCell.BackgroundColor = BaseColor.LightGray
             oCell.HorizontalAlignment = 0
             oTable1.AddCell(oCell)
 

@@ -154,7 +154,7 @@ Partial Public Class MDIParent1
     End Sub
 
     Private Sub mnuNuevoReembolso_Click(sender As Object, e As EventArgs) Handles mnuNuevoReembolso.Click
-        Dim r As New Reembolsos
+        Dim r As New Reembolsos1
         Reembolsos1.Show()
         Reembolsos1.MdiParent = Me
     End Sub

@@ -2,7 +2,7 @@ Public Class ModelMainTests
 
     <Fact>
     Public Sub A_request_track_is_written_masked_and_read_back_by_every_reader()
-        Dim sale = "T" & Guid.NewGuid().ToString("N").Substring(0, 12)
+        Dim sale = New Random().Next(100000000, 999999999).ToString()
         ModelMain._addRequestTrack("<user>a</user><password>secret</password>", "respuesta", "7", sale, "prueba")
 
         Dim cmd As New MySqlCommand("SELECT request_str, response_str FROM pcg_request WHERE sale_order_id = @s")

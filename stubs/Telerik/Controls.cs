@@ -8,13 +8,12 @@ using Telerik.WinControls.Enumerations;
 
 namespace Telerik.WinControls.UI
 {
-    // Every control carries: ThemeName and RootElement/GetChildAt (styling, kept only), BeginInit/EndInit (designer calls).
+    // ThemeName, RootElement and GetChildAt only style (kept, not shown); BeginInit/EndInit are the designers' calls.
 
     public class RadForm : Form, ISupportInitialize
     {
         public string ThemeName { get; set; }
         public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -25,8 +24,6 @@ namespace Telerik.WinControls.UI
         public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
         public bool TextWrap { get; set; } = true;
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -56,7 +53,6 @@ namespace Telerik.WinControls.UI
         protected override void OnLostFocus(EventArgs e) { base.OnLostFocus(e); UpdateHint(); }
         public string ThemeName { get; set; }
         public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -68,8 +64,9 @@ namespace Telerik.WinControls.UI
         public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
         public ContentAlignment ImageAlignment { get => ImageAlign; set => ImageAlign = value; }
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        readonly Primitives.FillPrimitive fill = new Primitives.FillPrimitive();
+        /// <summary>Child 0 is the button's background fill.</summary>
+        public RadElement GetChildAt(int index) => fill;
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -97,8 +94,6 @@ namespace Telerik.WinControls.UI
             ToggleStateChanged?.Invoke(this, new StateChangedEventArgs(ToggleState));
         }
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -118,8 +113,6 @@ namespace Telerik.WinControls.UI
             CheckStateChanged?.Invoke(this, EventArgs.Empty);
         }
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -134,24 +127,17 @@ namespace Telerik.WinControls.UI
         public bool IntegralDash { get; set; }
         public ContentAlignment TextAlignment { get; set; }
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
 
     public class WaitingBarIndicatorElement : RadElement { }
 
-    /// <summary>A busy bar: moves while waiting (between StartWaiting and StopWaiting).</summary>
+    /// <summary>A busy bar: moves once StartWaiting is called.</summary>
     public class RadWaitingBar : ProgressBar, ISupportInitialize
     {
         public List<WaitingBarIndicatorElement> WaitingIndicators { get; } = new List<WaitingBarIndicatorElement>();
-        public bool IsWaiting { get; private set; }
-        public void StartWaiting() { IsWaiting = true; Style = ProgressBarStyle.Marquee; MarqueeAnimationSpeed = 30; }
-        public void StopWaiting() { IsWaiting = false; Style = ProgressBarStyle.Blocks; Value = Minimum; }
-        public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
+        public void StartWaiting() { Style = ProgressBarStyle.Marquee; MarqueeAnimationSpeed = 30; }
         public void BeginInit() { }
         public void EndInit() { }
     }

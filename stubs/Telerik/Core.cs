@@ -13,17 +13,10 @@ namespace Telerik.WinControls
     /// <summary>An element of a control's element tree; here it only keeps the values callers set.</summary>
     public class RadElement
     {
-        readonly List<RadElement> children = new List<RadElement>();
         public string Name { get; set; }
         public bool StretchVertically { get; set; }
         public bool StretchHorizontally { get; set; }
         public bool ApplyShapeToControl { get; set; }
-        /// <summary>The designers cast child 0 to a FillPrimitive (the background fill).</summary>
-        public RadElement GetChildAt(int index)
-        {
-            while (children.Count <= index) children.Add(new Primitives.FillPrimitive());
-            return children[index];
-        }
     }
 
     public static class ThemeResolutionService
@@ -46,10 +39,7 @@ namespace Telerik.WinControls.Primitives
 
 namespace Telerik.WinControls.Themes
 {
-    public class Office2010BlueTheme : Component
-    {
-        public string ThemeName => "Office2010Blue";
-    }
+    public class Office2010BlueTheme : Component { }
 }
 
 namespace Telerik.WinControls.Enumerations

@@ -57,8 +57,5 @@ namespace Telerik.WinControls.UI
         public GridViewTemplate MasterTemplate { get; }
         public bool ShowGroupPanel { get; set; }
         public bool AutoScroll { get; set; }
-        public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
     }
 }

@@ -26,9 +26,6 @@ namespace Telerik.WinControls.UI
     public class RadListDataItem
     {
         object value;
-        public RadListDataItem() { }
-        public RadListDataItem(string text) { Text = text; }
-        public RadListDataItem(string text, object value) { Text = text; this.value = value; }
         public string Text { get; set; } = "";
         /// <summary>Bound: the ValueMember field of the row. Unbound: the value given, else the Text.</summary>
         public object Value { get => value ?? (DataBoundItem == null ? Text : null); set => this.value = value; }
@@ -46,9 +43,11 @@ namespace Telerik.WinControls.UI
         readonly IList native;
         internal RadListDataItemCollection(IList native) { this.native = native; }
 
-        public void Add(string text) => Add(new RadListDataItem(text));
-        public void AddRange(IEnumerable<RadListDataItem> items) { foreach (var i in items) Add(i); }
-        public void AddRange(params RadListDataItem[] items) => AddRange((IEnumerable<RadListDataItem>)items);
+        /// <summary>Adds items, or texts as new items.</summary>
+        public void AddRange(params object[] items)
+        {
+            foreach (var o in items) Add(o as RadListDataItem ?? new RadListDataItem { Text = Convert.ToString(o) });
+        }
 
         protected override void InsertItem(int index, RadListDataItem item)
         {
@@ -179,8 +178,6 @@ namespace Telerik.WinControls.UI
         }
 
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -272,8 +269,6 @@ namespace Telerik.WinControls.UI
         }
 
         public string ThemeName { get; set; }
-        public RadElement RootElement { get; } = new RadElement();
-        public RadElement GetChildAt(int index) => RootElement.GetChildAt(index);
         public void BeginInit() { }
         public void EndInit() { }
     }

@@ -8,20 +8,12 @@ namespace Telerik.WinControls
     public static class RadMessageBox
     {
         public static bool ShowInTaskbar { get; set; }
-
-        //X public static DialogResult Show(string text) => Show(null, text, "", MessageBoxButtons.OK, RadMessageIcon.None);
-        //X public static DialogResult Show(string text, string caption) => Show(null, text, caption, MessageBoxButtons.OK, RadMessageIcon.None);
         public static DialogResult Show(string text, string caption, MessageBoxButtons buttons) => ShowBox(null, text, caption, buttons, RadMessageIcon.None);
         public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, RadMessageIcon icon) => ShowBox(null, text, caption, buttons, icon);
-        //X public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, RadMessageIcon icon, MessageBoxDefaultButton defaultButton) => Show(null, text, caption, buttons, icon, defaultButton);
-        //X public static DialogResult Show(IWin32Window parent, string text) => Show(parent, text, "", MessageBoxButtons.OK, RadMessageIcon.None);
-        //X public static DialogResult Show(IWin32Window parent, string text, string caption) => Show(parent, text, caption, MessageBoxButtons.OK, RadMessageIcon.None);
-        //X public static DialogResult Show(IWin32Window parent, string text, string caption, MessageBoxButtons buttons) => Show(parent, text, caption, buttons, RadMessageIcon.None);
 
-        static DialogResult ShowBox(IWin32Window parent, string text, string caption, MessageBoxButtons buttons, RadMessageIcon icon,
-            MessageBoxDefaultButton defaultButton = MessageBoxDefaultButton.Button1)
+        static DialogResult ShowBox(IWin32Window parent, string text, string caption, MessageBoxButtons buttons, RadMessageIcon icon)
         {
-            using (var box = new RadMessageBoxForm(text, caption, buttons, icon, defaultButton))
+            using (var box = new RadMessageBoxForm(text, caption, buttons, icon))
             {
                 box.ShowInTaskbar = ShowInTaskbar;
                 return parent != null ? box.ShowDialog(parent) : box.ShowDialog();
@@ -32,7 +24,7 @@ namespace Telerik.WinControls
     /// <summary>The window of RadMessageBox: the text, an icon and one button per answer (named btnOK, btnYes, ...).</summary>
     public class RadMessageBoxForm : Form
     {
-        public RadMessageBoxForm(string text, string caption, MessageBoxButtons buttons, RadMessageIcon icon, MessageBoxDefaultButton defaultButton)
+        public RadMessageBoxForm(string text, string caption, MessageBoxButtons buttons, RadMessageIcon icon)
         {
             Name = "RadMessageBoxForm";
             Text = caption ?? "";
@@ -74,9 +66,8 @@ namespace Telerik.WinControls
                 made[i] = b;
                 if (results[i] == DialogResult.Cancel || (results.Length == 1)) CancelButton = b;
             }
-            int def = defaultButton == MessageBoxDefaultButton.Button2 ? 1 : defaultButton == MessageBoxDefaultButton.Button3 ? 2 : 0;
-            AcceptButton = made[Math.Min(def, made.Length - 1)];
-            ActiveControl = made[Math.Min(def, made.Length - 1)];
+            AcceptButton = made[0];
+            ActiveControl = made[0];
             ClientSize = new Size(width, top + 40);
         }
 
