@@ -75,7 +75,7 @@ create table warehouse (warehouse_id int auto_increment primary key, warehouse_n
 create table location (location_id int auto_increment primary key, location_name varchar(150), barcode varchar(100), warehouse_id int, location_type_id int default 1,
   pasillo varchar(50), x varchar(20), y int, z varchar(20), is_return tinyint default 0, is_scrap tinyint default 0, active tinyint default 1,
   date_created datetime default current_timestamp, key (warehouse_id));
-create table product (product_id int auto_increment primary key, product_name varchar(255), reference varchar(100), seller_sku varchar(100), partnumber varchar(100),
+create table product (product_id int auto_increment primary key, product_name varchar(255), free_column varchar(255), reference varchar(100), seller_sku varchar(100), partnumber varchar(100),
   codebar varchar(100), upc varchar(100), class varchar(50), code_siigo varchar(50), supplier_id int, brand_id int, category_id varchar(8), product_type_id int default 1,
   combination_id int, cost_tax_exc decimal(18,4) default 0, cost_tax_inc decimal(18,4) default 0, full_cost_tax_exc decimal(18,4) default 0, full_cost_tax_inc decimal(18,4) default 0,
   product_real_cost decimal(18,4) default 0, default_price decimal(18,4) default 0, discount decimal(18,4) default 0, min_stock int default 0,
@@ -101,7 +101,7 @@ create table inventories_warehouse_zone (warehouse_id int, ZoneId int, Zone_name
 create table inventories_locations_sydarex (inventoriers_locations_Id int auto_increment primary key, warehouse_id int, ZoneId int, location varchar(100), pasillo varchar(50), estatus tinyint default 1);
 create table inventories_locations_almex (inventoriers_locations_Id int auto_increment primary key, warehouse_id int, LOCATION varchar(100), PASILLO varchar(50), Y int, OrderID int);
 create table inventories_capture_header (Capture_ID int auto_increment primary key, warehouse_id int, inventoryId int, ZoneId int, teamId int, counted_id int, folio varchar(50),
-  conteo int, comentario varchar(255), user_id int, date_created datetime default current_timestamp);
+  conteo int, comentario varchar(255), pasillo varchar(50), user_id int, date_created datetime default current_timestamp);
 create table inventories_capture_detail (Capture_detail_ID int auto_increment primary key, Capture_ID int, inventories_location_id int, product_id int, total int default 0,
   user_id int, date_created datetime default current_timestamp, key (Capture_ID));
 
@@ -126,14 +126,14 @@ create table paynote_invoice (id int auto_increment primary key, paynote_id int,
 create table paynote_payment (id int auto_increment primary key, paynote_id int, supplier_id int, advance_supplier_id int, payment_method_id int, bank_id int, amount decimal(18,4),
   reference varchar(150), comments text, user_id int, date_created datetime default current_timestamp);
 create table paynote_header (paynote_id int auto_increment primary key, supplier_id int, status_id int default 1, extended_cost_tax_exc decimal(18,4) default 0, comments text,
-  invoice_nbr varchar(100), user_id int, date_created datetime default current_timestamp);
+  invoice_nbr varchar(100), invoice_date date, invoice_pdf longtext, invoice_xml longtext, user_id int, date_created datetime default current_timestamp);
 create table paynote_detail (line_id int auto_increment primary key, paynote_id int, purchase_order_detail_id int, quantity int default 0, cost_tax_exc decimal(18,4) default 0,
   discount decimal(18,4) default 0, extended_cost_tax_exc decimal(18,4) default 0, user_id int, date_created datetime default current_timestamp, key (paynote_id));
 create table accounts_payable (ap_id int auto_increment primary key, invoice_nbr varchar(100), invoice_date datetime, pdf_file longtext, xml_file longtext,
-  extended_cost_tax_exc decimal(18,4) default 0, paynote_id int, supplier_id int, current_status_id int default 1, user_id int, date_created datetime default current_timestamp);
+  extended_cost_tax_exc decimal(18,4) default 0, paynote_id int, supplier_id int, current_status_id int default 1, source varchar(10), source_id int, user_id int, date_created datetime default current_timestamp);
 create table accounts_payable_payment (id int auto_increment primary key, ap_id int, amount decimal(18,4), payment_form_id int, reference varchar(150), status_id int default 1,
-  user_id int, date_created datetime default current_timestamp);
-create table pcg_request (id int auto_increment primary key, purchase_order_id int, sale_order_id int, request_str longtext, response_str longtext, source varchar(50), date_created datetime default current_timestamp);
+  invoice_nbr varchar(100), bank_name varchar(150), comments text, user_id int, date_created datetime default current_timestamp);
+create table pcg_request (id int auto_increment primary key, purchase_order_id varchar(50), sale_order_id varchar(50), request_str longtext, response_str longtext, source varchar(50), date_created datetime default current_timestamp);
 
 -- sales
 create table sale_order_header (sale_order_id int auto_increment primary key, reference_order_number varchar(100), ml_order_number varchar(100), linio_order_number varchar(100),
@@ -150,7 +150,7 @@ create table sale_order_detail (sale_order_detail_id int auto_increment primary 
   quantity int default 1, quantity_shipped int default 0, unit_price_tax_exc decimal(18,4) default 0, unit_price_tax_inc decimal(18,4) default 0,
   unit_cost_tax_exc decimal(18,4) default 0, unit_cost_tax_inc decimal(18,4) default 0, product_avg_cost decimal(18,4) default 0, shipping_amount decimal(18,4) default 0,
   sale_order_status_id int default 1, flag int, user_id int, date_add datetime default current_timestamp, key (sale_order_id), key (product_id));
-create table sale_order_tracking (id int auto_increment primary key, sale_order_id int, sale_order_status_id int, user_id int, comments varchar(255), date_created datetime default current_timestamp, key (sale_order_id));
+create table sale_order_tracking (id int auto_increment primary key, sale_order_id int, sale_order_detail_id int, sale_order_status_id int, user_id int, comments varchar(255), date_created datetime default current_timestamp, key (sale_order_id));
 create table sale_order_tracking_history (id int auto_increment primary key, sale_order_id int, tracking_number varchar(100), carrier_name varchar(100), status_name varchar(150),
   date_tracking datetime, date_created datetime default current_timestamp, key (tracking_number));
 create table sale_order_tracking_Log (id int auto_increment primary key, sale_order_id int, Customer_id int, id_type_comment int, tracking_number varchar(100), carrier_name varchar(100),
@@ -472,3 +472,4 @@ select p.product_id, p.seller_sku, p.product_name,
 from product p
 where exists (select 1 from product_location pl join location l on l.location_id = pl.location_id where pl.product_id = p.product_id and l.warehouse_id = 11)
    or exists (select 1 from inventories_capture_detail d join inventories_capture_header h on h.Capture_ID = d.Capture_ID where d.product_id = p.product_id and h.warehouse_id = 11);
+create table purchase_order_cancel_type (cancel_type_id int auto_increment primary key, cancel_type_name varchar(100), active tinyint default 1);

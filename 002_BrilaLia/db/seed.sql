@@ -48,7 +48,7 @@ insert into warehouse (warehouse_id, warehouse_name, reference, warehouse_type_i
  (28,'Almacen 28','SEVILLA',1,1,'Merchant U','MX'),(34,'Almacen 34','CTI',1,1,'Merchant U','MX');
 insert into location_type (location_type_id, location_type_name) values (1,'Venta'),(3,'Proveedor'),(6,'Venta reserva'),(8,'FBL');
 insert into location (location_id, location_name, barcode, warehouse_id, location_type_id) values
- (4,'almex','almex',1,1),(5,'almex_fiscal','almex_fiscal',1,1),(6,'fbm','fbm',3,1),(7,'fbm_reserva','fbm_reserva',3,6),(8,'fba','fba',3,1),(9,'fba_reserva','fba_reserva',3,6),
+ (1,'tienda','tienda',1,1),(3,'proveedor','proveedor',1,1),(18,'cliente','cliente',1,1), (4,'almex','almex',1,1),(5,'almex_fiscal','almex_fiscal',1,1),(6,'fbm','fbm',3,1),(7,'fbm_reserva','fbm_reserva',3,6),(8,'fba','fba',3,1),(9,'fba_reserva','fba_reserva',3,6),
  (29,'fbl','fbl',3,8),(110,'warranty','warranty',1,3),(111,'returns_supplier','returns_supplier',1,3),(113,'refurbish','refurbish',1,1),(398,'vallejo','vallejo',11,1),
  (405,'amazoncti','amazoncti',34,1),(408,'fbc','fbc',3,1),(409,'fbc_reserva','fbc_reserva',3,6),(410,'fbs','fbs',3,1),(412,'almex_returns','almex_returns',1,1),
  (413,'almex_warranty','almex_warranty',1,3),(414,'fbw','fbw',3,1),(415,'fbw_reserva','fbw_reserva',3,6),(416,'cti_returns','cti_returns',34,1),(421,'cti_fiscal','cti_fiscal',34,1),
@@ -81,6 +81,9 @@ insert into merchant_action (action_form, action_name, action_order) values
  ('WarehouseDeliveryOrderList','-------',0),('WarehouseDeliveryOrderList','ImprimirGuia',1),('WarehouseDeliveryOrderList','DescargarGuia',2);
 
 insert into m_configuration (name, value) values
+ ('ENDPOINT_LINIO_API','http://127.0.0.1:8765/linio/'),('LINIO_API_KEY','test-linio-key'),('ENDPOINT_CLARO_API','http://127.0.0.1:8765/claro/'),('CLARO_API_KEY','test-claro-key'),
+ ('ENDPOINT_WALMART_API','http://127.0.0.1:8765/walmart/'),('WALMART_API_KEY','test-walmart-key'),('ENDPOINT_ELEKTRA_API','http://127.0.0.1:8765/elektra/'),('ELEKTRA_API_KEY','test-elektra-key'),
+ ('ENDPOINT_PEGASO','http://127.0.0.1:8765/pegaso/ws'),
  ('CLIENT-SECRET-REDPACK','test-redpack-client-secret'),('CLIENT_ID_REDPACK','test-redpack-client-id'),('USER-REDPACK','test-redpack-user'),('PASSWORD-REDPACK','test-redpack-password'),
  ('RedPack_Cliente','MXN'),('RedPack_ID','1'),('RedPack_PIN','test-redpack-pin'),
  ('DIAS_VALIDACIONES_EMPAQUE','30'),('VALIDA_ESTATUS_EMBARQUE','1'),('VALIDA_ESTATUS_EMBARQUE_MULTIGUIA','1'),
@@ -109,7 +112,7 @@ insert into m_configuration (name, value) values
  ('ML_MSG_ASSIGNED_PAID_1','Hola, tu pedido #numPaquete ya fue enviado con #paquetera, guia #guia.'),
  ('ML_MSG_ASSIGNED_PAID_2','Gracias por tu compra. Puedes rastrear la guia #guia en el sitio de #paquetera.'),
  ('LABEL_PRINT_ML_FEDEX','0'),('LABEL_PRINT_ML_MelDistribucion','0'),('PRINT_RANGE_MELI','1'),
- ('SIIGO_TOKE_FACTURA','test-siigo-token'),('SIIGO_PARTNER_ID','test-partner'),
+ ('SIIGO_TOKE_FACTURA','test-siigo-token'),('SIIGO_USERNAME','api@tienda.example'),('SIIGO_ACCESS_KEY','siigo-access-key'),('SIIGO_PARTNER_ID','test-partner'),
  ('ENDPOINT_SIIGO_FACTURA','http://127.0.0.1:8765/siigo/v1/invoices'),('ENDPOINT_SIIGO_NOTACREDITO','http://127.0.0.1:8765/siigo/v1/credit-notes'),
  ('ENDPOINT_SIIGO_PDF','http://127.0.0.1:8765/siigo/v1/invoices/id/pdf'),('ENDPOINT_SIIGO_AUTH','http://127.0.0.1:8765/siigo/auth'),
  ('version1.0.0.0','Version 1.0.0.0: primera version para MariaDB.'),
@@ -127,3 +130,4 @@ insert into m_configuration_apis (id, nombreEndpoint, url, header_key, header_va
 insert into customer_credentials (customer, title, value) values
  ('MERCADOLIBRE','UrlMessage','http://127.0.0.1:8765/meli/messages/packs/#packId/sellers/#userId?tag=post_sale'),
  ('MERCADOLIBRE','UserId','123456789'),('MERCADOLIBRE','ApiToken','test-meli-token');
+insert into purchase_order_cancel_type (cancel_type_id, cancel_type_name) values (1,'Proveedor sin existencia'),(2,'Error de captura'),(3,'Precio incorrecto'),(4,'Cancelado por el cliente'),(5,'Otro');

@@ -12,8 +12,10 @@ fi
 if [ -d /etc/mysql/mariadb.conf.d ] && [ ! -f /etc/mysql/mariadb.conf.d/60-merchantu.cnf ]; then
   printf '[mysqld]\nsql_mode = ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION\n' > /etc/mysql/mariadb.conf.d/60-merchantu.cnf
 fi
+mariadb -e "SET GLOBAL sql_mode = 'ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION'"
+# --start-only: leave an existing database as it is.
+if [ "${1:-}" = "--start-only" ] && mariadb -e 'use merchantu' 2>/dev/null; then exit 0; fi
 mariadb <<'SQL'
-SET GLOBAL sql_mode = 'ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION';
 DROP DATABASE IF EXISTS merchantu;
 CREATE DATABASE merchantu CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;
 CREATE USER IF NOT EXISTS 'merchant'@'localhost' IDENTIFIED BY 'merchant';

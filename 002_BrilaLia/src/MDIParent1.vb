@@ -6,7 +6,7 @@ Imports Telerik.WinControls.Enumerations
 Partial Public Class MDIParent1
     Inherits Telerik.WinControls.UI.RadForm
 
-    Private Sub MDIParent1_Load(sender As Object, e As EventArgs)
+    Private Sub MDIParent1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         ' Creating the theme object loads the Office2010Blue theme so the name set on the next

@@ -88,8 +88,13 @@ namespace Telerik.WinControls.UI
         }
         public bool IsChecked { get => Checked; set => Checked = value; }
         public ContentAlignment TextAlignment { get => TextAlign; set => TextAlign = value; }
+        ToggleState raised;
+        // Mono raises only CheckedChanged when Checked is set; both paths end here, once per change.
+        protected override void OnCheckedChanged(EventArgs e) { base.OnCheckedChanged(e); OnCheckStateChanged(e); }
         protected override void OnCheckStateChanged(EventArgs e)
         {
+            if (ToggleState == raised) return;
+            raised = ToggleState;
             base.OnCheckStateChanged(e);
             ToggleStateChanged?.Invoke(this, new StateChangedEventArgs(ToggleState));
         }

@@ -56,7 +56,7 @@ namespace Telerik.WinControls
                 default: results = new[] { DialogResult.OK }; break;
             }
             int top = Math.Max(label.Bottom, sys != null ? 48 : 0) + 16;
-            int width = Math.Max(left + label.Width + 16, results.Length * 90 + 24);
+            int width = Math.Max(Math.Max(left + label.Width + 16, results.Length * 90 + 24), 280);
             int x = width - results.Length * 90 - 4;
             var made = new Button[results.Length];
             for (int i = 0; i < results.Length; i++)
