@@ -81,6 +81,11 @@ insert into merchant_action (action_form, action_name, action_order) values
  ('WarehouseDeliveryOrderList','-------',0),('WarehouseDeliveryOrderList','ImprimirGuia',1),('WarehouseDeliveryOrderList','DescargarGuia',2);
 
 insert into m_configuration (name, value) values
+ ('ENDPOINT_FEDEX_CARTAPORTE','http://127.0.0.1:8765/fedex/cartaporte/v1/shipments'),
+ ('ENDPOINT_ENVIAME_QUOTE-COLOMBIA','http://127.0.0.1:8765/enviame/api/s2/v2/companies/1/prices'),('ENDPOINT_FEDEX_RATE','http://127.0.0.1:8765/fedex/rate/v1/rates/quotes'),
+ ('ENDPOINT_FEDEX_TRACKING','http://127.0.0.1:8765/fedex/track/v1/trackingnumbers/'),('ENDPOINT_FEDEX_POSTALCODE','http://127.0.0.1:8765/fedex/country/v1/postal/'),
+ ('ENDPOINT_ESTAFETA_LABEL','http://127.0.0.1:8765/estafeta/label'),('ENDPOINT_ESTAFETA_TRACKING','http://127.0.0.1:8765/estafeta/tracking'),
+ ('ENDPOINT_SRENVIOS_QUOTE','http://127.0.0.1:8765/srenvios/v1/quotations'),('ENDPOINT_SRENVIOS_TRACKING','http://127.0.0.1:8765/srenvios/v1/tracking'),
  ('ENDPOINT_LINIO_API','http://127.0.0.1:8765/linio/'),('LINIO_API_KEY','test-linio-key'),('ENDPOINT_CLARO_API','http://127.0.0.1:8765/claro/'),('CLARO_API_KEY','test-claro-key'),
  ('ENDPOINT_WALMART_API','http://127.0.0.1:8765/walmart/'),('WALMART_API_KEY','test-walmart-key'),('ENDPOINT_ELEKTRA_API','http://127.0.0.1:8765/elektra/'),('ELEKTRA_API_KEY','test-elektra-key'),
  ('ENDPOINT_PEGASO','http://127.0.0.1:8765/pegaso/ws'),

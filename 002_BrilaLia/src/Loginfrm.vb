@@ -1,5 +1,5 @@
 Imports MySqlConnector
-Imports Telerik.WinControls.UI
+Imports Telerik.WinControls
 
 ''' <summary>
 ''' The login MDIParent1_Load shows: an active user whose user name or e-mail and password match

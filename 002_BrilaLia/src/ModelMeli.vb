@@ -23,7 +23,7 @@ Module ModelMeli
         ' The token is read from m_configuration on every call, so a token stored by
         ' _Meli_getAccessData with account_string "COML" (row MCO_ACCESS_TOKEN_COML) is used from
         ' the next call on.
-        httpURL = "https://api.mercadolibre.com/items/" & itemID & "?access_token=" & _access_token
+        httpURL = _MeliApi() & "items/" & itemID & "?access_token=" & _access_token
         httpReq = CType(WebRequest.Create(httpURL), HttpWebRequest)
         ' A status of "active" sends stock along with it; any other status, such as "paused",
         ' sends only the status and ignores NewStock. With a variation, the body carries the
@@ -77,7 +77,7 @@ Module ModelMeli
         Dim httpResp As HttpWebResponse
         Dim httpURL As String
         Dim data As String
-        httpURL = "https://api.mercadolibre.com/items/" & itemID & "?access_token=" & _access_token
+        httpURL = _MeliApi() & "items/" & itemID & "?access_token=" & _access_token
         httpReq = CType(WebRequest.Create(httpURL), HttpWebRequest)
         data = "{""price"":""" & NewPrice & """}"
         Try
@@ -115,11 +115,11 @@ Module ModelMeli
         ' The variations endpoint is used only when variation_id is longer than 3 characters. For
         ' example, "0" or "" goes to the item endpoint and updates the item's own quantity.
         If Len(variation_id) > 3 Then
-            httpURL = "https://api.mercadolibre.com/items/" & itemID & "/variations/" & variation_id & "?access_token=" & _access_token
+            httpURL = _MeliApi() & "items/" & itemID & "/variations/" & variation_id & "?access_token=" & _access_token
             httpReq = CType(WebRequest.Create(httpURL), HttpWebRequest)
             data = "{""id"":""" & variation_id & """, ""available_quantity"":""" & NewStock & """}"
         Else
-            httpURL = "https://api.mercadolibre.com/items/" & itemID & "?access_token=" & _access_token
+            httpURL = _MeliApi() & "items/" & itemID & "?access_token=" & _access_token
             httpReq = CType(WebRequest.Create(httpURL), HttpWebRequest)
             data = "{""available_quantity"":""" & NewStock & """}"
         End If
@@ -210,7 +210,7 @@ Module ModelMeli
         _SQL.CommandText = "SELECT value FROM m_configuration WHERE name = 'MCO_ACCESS_TOKEN_COML';"
         _access_token = _execScalar(_SQL)
 
-        httpReq = WebRequest.Create("https://api.mercadolibre.com/orders/" & reference_order_number & "/feedback?access_token=" & _access_token)
+        httpReq = WebRequest.Create(_MeliApi() & "orders/" & reference_order_number & "/feedback?access_token=" & _access_token)
 
         ' Two reasons map to OTHER_MY_RESPONSIBILITY. Any reason not listed leaves cause empty,
         ' and the feedback is still posted with "reason": "".
@@ -274,7 +274,7 @@ Module ModelMeli
         Dim httpURL As String
         Dim data As String
 
-        httpURL = "https://api.mercadolibre.com/oauth/token"
+        httpURL = _MeliApi() & "oauth/token"
         httpReq = CType(WebRequest.Create(httpURL), HttpWebRequest)
         ' This uses the client_credentials grant, so no user authorization code is involved.
         data = "{""grant_type"":""client_credentials"", ""client_id"":""" & client_id & """, ""client_secret"":""" & client_secret & """}"
@@ -419,5 +419,12 @@ Module ModelMeli
 
 
 #End Region
+
+    ''' <summary>Base URL of the Mercado Libre API (setting ENDPOINT_MELI_API), read once.</summary>
+    Private _meliApiUrl As String
+    Private Function _MeliApi() As String
+        If _meliApiUrl Is Nothing Then _meliApiUrl = CStr(_execScalar(New MySqlCommand("SELECT value FROM m_configuration WHERE name = 'ENDPOINT_MELI_API'")))
+        Return _meliApiUrl
+    End Function
 
 End Module
