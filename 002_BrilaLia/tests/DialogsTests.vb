@@ -3,7 +3,7 @@
 Imports System.Reflection
 
 Public Class DialogsTests
-    Private Shared Function Db(sql As String, ParamArray p() As Object) As Object
+    Friend Shared Function Db(sql As String, ParamArray p() As Object) As Object
         Using cn As New MySqlConnection(Configuration.ConfigurationManager.ConnectionStrings("merchantu").ConnectionString)
             cn.Open()
             Using cmd As New MySqlCommand(sql, cn)
@@ -16,7 +16,7 @@ Public Class DialogsTests
     End Function
 
     ''' <summary>Acts on the named open forms in turn; each act is posted, so a modal box it opens does not stop the ticks.</summary>
-    Private Shared Sub Answer(ParamArray steps() As (Name As String, Act As Action(Of Form)))
+    Friend Shared Sub Answer(ParamArray steps() As (Name As String, Act As Action(Of Form)))
         Dim i As Integer = 0
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
@@ -30,11 +30,11 @@ Public Class DialogsTests
         t.Start()
     End Sub
 
-    Private Shared Function Find(f As Form, name As String) As Control
+    Friend Shared Function Find(f As Form, name As String) As Control
         Return f.Controls.Find(name, True)(0)
     End Function
 
-    Private Shared Sub Click(f As Form, name As String)
+    Friend Shared Sub Click(f As Form, name As String)
         DirectCast(Find(f, name), Button).PerformClick()
     End Sub
 

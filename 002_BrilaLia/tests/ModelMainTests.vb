@@ -31,3 +31,20 @@ Public Class ModelMainTests
         Assert.Equal("", ModelMain._ScrapBetween("sin marca", "*", " -"))
     End Sub
 End Class
+
+Public Class ProcedureTests
+
+    <Fact>
+    Public Sub Folios_of_one_series_are_numbered_in_turn_and_each_series_on_its_own()
+        ' As BitacoraFacturacionListo asks for the next folio of its series.
+        Dim serie = "T" & New Random().Next(100000, 999999).ToString()
+        Dim nextFolio = Function(s As String)
+                            Dim cmd As New MySqlCommand("call SP_Insert_Nex_Folio(@serie, 27,7);")
+                            cmd.Parameters.AddWithValue("@serie", s)
+                            Return Convert.ToInt32(ModelMain._execScalar(cmd))
+                        End Function
+        Assert.Equal(1, nextFolio(serie))
+        Assert.Equal(2, nextFolio(serie))
+        Assert.Equal(1, nextFolio(serie & "B"))
+    End Sub
+End Class
