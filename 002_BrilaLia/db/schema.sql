@@ -143,7 +143,7 @@ create table sale_order_header (sale_order_id int auto_increment primary key, re
   shipping_status varchar(100), shipping_substatus varchar(100), shipping_type varchar(100), shipping_id_number varchar(100), shipping_cost decimal(18,4) default 0,
   shipping_recipient varchar(255), shipping_phone varchar(50), shipping_address1 varchar(255), shipping_address2 varchar(255), shipping_neighborhood varchar(150),
   shipping_municipality varchar(150), shipping_city varchar(150), shipping_state varchar(100), shippinig_statecode varchar(10), shipping_zipcode varchar(10),
-  mediation_status varchar(100), count_items int default 1, total_price_tax_inc decimal(18,4) default 0, total_cost_tax_inc decimal(18,4) default 0,
+  mediation_status varchar(100) default '', count_items int default 1, total_price_tax_inc decimal(18,4) default 0, total_cost_tax_inc decimal(18,4) default 0,
   comments text, canceled_comments text, product_id int, quantity int, transfer_id int, date_add datetime default current_timestamp,
   key (reference_order_number), key (tracking_number), key (customer_id), key (date_add));
 create table sale_order_detail (sale_order_detail_id int auto_increment primary key, sale_order_id int, product_id int, item_id varchar(100), combination varchar(150),

@@ -1,6 +1,6 @@
 ' Tests of an order line's detail (issue 7): opened from Bitacora Ventas, its payment/carrier dialogs, and the shipping
 ' screen that quotes through Envíame and creates the label. They need MariaDB and the stand-in services on 127.0.0.1:8765.
-' Modal screens are driven from a Timer: each step acts once its condition holds.
+' Modal screens are answered with DialogsTests.Answer (a Timer that acts on the named open form).
 Imports BrilaLia.MerchantUltimate.Carriers
 Imports BrilaLia.MerchantUltimate.Entities.Carriers
 
@@ -44,23 +44,14 @@ Public Class SaleOrderDetailShippingTests
         list.GetType().GetProperty("SelectedValue", Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly).SetValue(list, value)
     End Sub
 
-    ''' <summary>Runs each step once its condition holds, one per tick.</summary>
-    Private Shared Sub Steps(ParamArray s() As (Ready As Func(Of Boolean), Act As Action))
-        Dim i As Integer = 0
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               If i >= s.Length Then t.Stop() : Return
-                               If Not s(i).Ready() Then Return
-                               i += 1
-                               ' Posted, so a step that opens a modal dialog doesn't hold up the timer.
-                               Threading.SynchronizationContext.Current.Post(Sub(x) s(CInt(x)).Act(), i - 1)
-                           End Sub
-        t.Start()
+    ''' <summary>Lets the screen's own messages run until the condition holds (the quote and the label are awaited calls).</summary>
+    Private Shared Sub WaitUntil(ready As Func(Of Boolean))
+        Dim deadline = DateTime.Now.AddSeconds(30)
+        Do Until ready() OrElse DateTime.Now > deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
     End Sub
-
-    Private Shared Function MessageBoxOpen() As Form
-        Return Application.OpenForms.Cast(Of Form)().ToList().LastOrDefault(Function(x) x.Visible AndAlso x.GetType.Name.Contains("MessageBox"))
-    End Function
 
     ''' <summary>The program's default instance of the detail (My.Forms), which the lists and dialogs use.</summary>
     Private Shared Function Detail() As Form
@@ -69,8 +60,8 @@ Public Class SaleOrderDetailShippingTests
         Return forms.GetType().GetProperty("SaleOrderDetailForm").GetValue(forms)
     End Function
 
-    ''' <summary>Fills the detail's default instance as the lists do and shows it while the steps run.</summary>
-    Private Shared Sub ShowDetail(so As Integer, ParamArray s() As (Ready As Func(Of Boolean), Act As Action))
+    ''' <summary>Fills the detail's default instance as the lists do and shows it while the dialogs are answered.</summary>
+    Private Shared Sub ShowDetail(so As Integer, ParamArray steps() As (Name As String, Act As Action(Of Form)))
         Dim f As Form = Detail()
         Ctl(f, "SaleOrderIdTxt").Text = so
         Ctl(f, "ReferenceOrderTxt").Text = CStr(Db("SELECT reference_order_number FROM sale_order_header WHERE sale_order_id = @p0", so))
@@ -78,30 +69,28 @@ Public Class SaleOrderDetailShippingTests
         Ctl(f, "QuantityTxt").Text = "1"
         Ctl(f, "MainTab").TabPages.RemoveByKey("TabPage2")
         Ctl(f, "MainTab").TabPages.RemoveByKey("TabPage3")
-        Steps(s)
+        DialogsTests.Answer(steps)
         f.ShowDialog()
     End Sub
 
-    <Fact(Skip:="sodf: the timer-driven dialog steps stall under Mono (dialogs open, the next step never acts); to finish")>
+    <Fact>
     Public Sub DoubleClickInBitacoraVentasShowsTheLine()
         Dim so = NewOrder()
         Dim shown As New Dictionary(Of String, String)
         Using b As New BitacoraVentas
             b.Show()
             Ctl(b, "SearchTxt").Text = CStr(so)
-            b._SearchWarehouseDeliveryOrderList()
+            DialogsTests.Click(b, "Button3")
             Dim grid = DirectCast(Ctl(b, "DataGridView1"), DataGridView)
             Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("sale_order_id").Value) = so)
             grid.CurrentCell = row.Cells(2)
-            Steps((Function() Open("SaleOrderDetailForm") IsNot Nothing,
-                   Sub()
-                       Dim f = Open("SaleOrderDetailForm")
-                       For Each n In {"SaleOrderIdTxt", "SellerSkuTxt", "CarrierTxt", "isKitLBL"}
-                           shown(n) = Ctl(f, n).Text
-                       Next
-                       shown("tabs") = String.Join(",", DirectCast(Ctl(f, "MainTab"), TabControl).TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
-                       f.Close()
-                   End Sub))
+            DialogsTests.Answer(("SaleOrderDetailForm", Sub(f)
+                                                            For Each n In {"SaleOrderIdTxt", "SellerSkuTxt", "CarrierTxt", "isKitLBL"}
+                                                                shown(n) = Ctl(f, n).Text
+                                                            Next
+                                                            shown("tabs") = String.Join(",", DirectCast(Ctl(f, "MainTab"), TabControl).TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
+                                                            f.Close()
+                                                        End Sub))
             GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(2, row.Index)})
         End Using
         Assert.Equal(CStr(so), shown("SaleOrderIdTxt"))
@@ -110,60 +99,52 @@ Public Class SaleOrderDetailShippingTests
         Assert.Equal("TabPage1,TabPage4", shown("tabs"))
     End Sub
 
-    <Fact(Skip:="sodf: the timer-driven dialog steps stall under Mono (dialogs open, the next step never acts); to finish")>
+    <Fact>
     Public Sub PaymentAndCarrierDialogsChangeTheOrder()
         Dim so = NewOrder()
         Dim payment As String = "", carrier As String = ""
         ShowDetail(so,
-            (Function() Open("SaleOrderDetailForm") IsNot Nothing, Sub() DirectCast(Ctl(Open("SaleOrderDetailForm"), "ChangePaymentBtn"), Button).PerformClick()),
-            (Function() Open("SaleOrderDetailChangePayForm") IsNot Nothing,
-             Sub()
-                 Dim f = Open("SaleOrderDetailChangePayForm")
-                 Pick(Ctl(f, "NewPaymentForm"), 3)
-                 DirectCast(Ctl(f, "Button1"), Button).PerformClick()
-             End Sub),
-            (Function() Open("SaleOrderDetailChangePayForm") Is Nothing, Sub() DirectCast(Ctl(Open("SaleOrderDetailForm"), "ChangeCarrierBtn"), Button).PerformClick()),
-            (Function() Open("SaleOrderDetailChangeShipmentProvider") IsNot Nothing,
-             Sub()
-                 Dim f = Open("SaleOrderDetailChangeShipmentProvider")
-                 Pick(Ctl(f, "NewShipmentProvider"), 40)
-                 DirectCast(Ctl(f, "Button1"), Button).PerformClick()
-             End Sub),
-            (Function() Open("SaleOrderDetailChangeShipmentProvider") Is Nothing,
-             Sub()
-                 Dim f = Open("SaleOrderDetailForm")
-                 payment = Ctl(f, "PaymentNameTxt").Text
-                 carrier = Ctl(f, "CarrierTxt").Text
-                 f.Close()
-             End Sub))
+            ("SaleOrderDetailForm", Sub(f) DialogsTests.Click(f, "ChangePaymentBtn")),
+            ("SaleOrderDetailChangePayForm", Sub(f)
+                                                 Pick(Ctl(f, "NewPaymentForm"), 3)
+                                                 DialogsTests.Click(f, "Button1")
+                                             End Sub),
+            ("SaleOrderDetailForm", Sub(f) DialogsTests.Click(f, "ChangeCarrierBtn")),
+            ("SaleOrderDetailChangeShipmentProvider", Sub(f)
+                                                          Pick(Ctl(f, "NewShipmentProvider"), 40)
+                                                          DialogsTests.Click(f, "Button1")
+                                                      End Sub),
+            ("SaleOrderDetailForm", Sub(f)
+                                        payment = Ctl(f, "PaymentNameTxt").Text
+                                        carrier = Ctl(f, "CarrierTxt").Text
+                                        f.Close()
+                                    End Sub))
         Assert.Equal(3, CInt(Db("SELECT payment_id FROM sale_order_header WHERE sale_order_id = @p0", so)))
         Assert.Equal(40, CInt(Db("SELECT carrier_id FROM sale_order_header WHERE sale_order_id = @p0", so)))
         Assert.Equal("3", payment)
         Assert.Equal("Deprisa", carrier)
     End Sub
 
-    <Fact(Skip:="sodf: the timer-driven dialog steps stall under Mono (dialogs open, the next step never acts); to finish")>
+    <Fact>
     Public Sub ShippingScreenQuotesAndCreatesTheLabel()
         Dim so = NewOrder()
         Dim labels As String = "", carrier As String = ""
         ShowDetail(so,
-            (Function() Open("SaleOrderDetailForm") IsNot Nothing, Sub() DirectCast(Ctl(Open("SaleOrderDetailForm"), "ShippingBtn"), Button).PerformClick()),
-            (Function() Open("ShippmentList") IsNot Nothing, Sub() DirectCast(Ctl(Open("ShippmentList"), "Button1"), Button).PerformClick()),
-            (Function() Open("ShippmentList") IsNot Nothing AndAlso Ctl(Open("ShippmentList"), "Button1").Enabled AndAlso DirectCast(Ctl(Open("ShippmentList"), "DataGridViewSrEnvios"), DataGridView).Rows.Count > 0,
-             Sub()
-                 Dim f = Open("ShippmentList")
-                 Dim grid = DirectCast(Ctl(f, "DataGridViewSrEnvios"), DataGridView)
-                 carrier = CStr(grid.Rows(0).Cells("provider").Value)
-                 grid.Rows(0).Cells(0).Value = True
-                 DirectCast(Ctl(f, "btnCreateLabel"), Button).PerformClick()
-             End Sub),
-            (Function() MessageBoxOpen() IsNot Nothing, Sub() MessageBoxOpen().Close()),
-            (Function() Open("ShippmentList") Is Nothing AndAlso MessageBoxOpen() Is Nothing,
-             Sub()
-                 Dim f = Open("SaleOrderDetailForm")
-                 labels = String.Join(",", DirectCast(Ctl(f, "LabelsDataGridView"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("tracking_number").Value)))
-                 f.Close()
-             End Sub))
+            ("SaleOrderDetailForm", Sub(f) DialogsTests.Click(f, "ShippingBtn")),
+            ("ShippmentList", Sub(f)
+                                  Dim grid = DirectCast(Ctl(f, "DataGridViewSrEnvios"), DataGridView)
+                                  DialogsTests.Click(f, "Button1")
+                                  WaitUntil(Function() Ctl(f, "Button1").Enabled)
+                                  carrier = CStr(grid.Rows(0).Cells("provider").Value)
+                                  grid.Rows(0).Cells(0).Value = True
+                                  DialogsTests.Click(f, "btnCreateLabel")
+                              End Sub),
+            ("", Sub(m) m.DialogResult = DialogResult.OK), ' Mono's MsgBox form has no name
+            ("SaleOrderDetailForm", Sub(f)
+                                        WaitUntil(Function() Open("ShippmentList") Is Nothing)
+                                        labels = String.Join(",", DirectCast(Ctl(f, "LabelsDataGridView"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("tracking_number").Value)))
+                                        f.Close()
+                                    End Sub))
         Dim tracking = CStr(Db("SELECT tracking_number FROM sale_order_header WHERE sale_order_id = @p0", so))
         Assert.False(String.IsNullOrEmpty(tracking))
         Assert.Equal(tracking, labels)

@@ -16,6 +16,12 @@ namespace Telerik.WinControls.UI
         public RadElement RootElement { get; } = new RadElement();
         public void BeginInit() { }
         public void EndInit() { }
+        /// <summary>Under Mono a modal form disposed with no result leaves the forms behind it disabled: end its dialog first, as .NET does.</summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && Modal && DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+            base.Dispose(disposing);
+        }
     }
 
     public class RadLabel : Label, ISupportInitialize
