@@ -138,9 +138,9 @@ create table pcg_request (id int auto_increment primary key, purchase_order_id v
 -- sales
 create table sale_order_header (sale_order_id int auto_increment primary key, reference_order_number varchar(100), ml_order_number varchar(100), linio_order_number varchar(100),
   pack_id varchar(50), customer_id int, channel_id int, sale_order_type_id int default 1, sale_order_status_id int default 1, payment_id int, user_id int,
-  warehouse_id int, location_id int, location_id_kit int, carrier_id int, shipment_provider varchar(100), tracking_number varchar(100), tracking_number_exception varchar(100),
+  warehouse_id int, location_id int, location_id_kit int, carrier_id int, shipment_provider varchar(100), tracking_number varchar(100), tracking_number_exception varchar(100) default '',
   multiguia_flag int default 0, status_create_shipping_label tinyint default 0, carrier_shipping_status varchar(100), carrier_date_tracking datetime,
-  shipping_status varchar(100), shipping_substatus varchar(100), shipping_type varchar(100), shipping_id_number varchar(100), shipping_cost decimal(18,4) default 0,
+  shipping_status varchar(100), shipping_substatus varchar(100), shipping_type varchar(100) default '', shipping_id_number varchar(100), shipping_cost decimal(18,4) default 0,
   shipping_recipient varchar(255), shipping_phone varchar(50), shipping_address1 varchar(255), shipping_address2 varchar(255), shipping_neighborhood varchar(150),
   shipping_municipality varchar(150), shipping_city varchar(150), shipping_state varchar(100), shippinig_statecode varchar(10), shipping_zipcode varchar(10),
   mediation_status varchar(100) default '', count_items int default 1, total_price_tax_inc decimal(18,4) default 0, total_cost_tax_inc decimal(18,4) default 0,

@@ -10,11 +10,7 @@ Public Class BalanceMK
         DateTimePicker2.Value = Today
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT IFNULL(c.customer_name, 'Sin cliente') AS marketplace, COUNT(h.sale_order_id) AS ordenes, SUM(h.total_price_tax_inc) AS venta, " &
             "SUM(h.total_cost_tax_inc) AS costo, SUM(h.shipping_cost) AS costo_envio, SUM(IFNULL(st.comission, 0)) AS comision, " &
@@ -30,17 +26,5 @@ Public Class BalanceMK
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "balance_marketplace")
     End Sub
 End Class

@@ -4,16 +4,7 @@ Imports MySqlConnector
 ''' Sales log of the orders assigned to the CTI warehouse (warehouse 11) made between the two dates.
 ''' </summary>
 Public Class BitacoraCTI
-    Private Sub BitacoraCTI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT h.sale_order_id, h.reference_order_number, h.date_add, c.customer_name, w.location_name, h.tracking_number, h.shipping_status, h.total_price_tax_inc " &
             "FROM sale_order_header h JOIN mu_v_locationinfo w ON w.location_id = h.warehouse_id LEFT JOIN customer c ON c.customer_id = h.customer_id " &
@@ -27,17 +18,5 @@ Public Class BitacoraCTI
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "bitacora_cti")
     End Sub
 End Class

@@ -1,20 +1,11 @@
 Imports MySqlConnector
 
 Public Class BitacoraCompras
-    Private Sub BitacoraCompras_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
     ''' <summary>
     ''' Purchase order lines of the orders made between the two dates (both days included). A text
     ''' narrows them to an order id, or a reference, SKU or supplier containing it.
     ''' </summary>
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT h.purchase_order_id, h.date_add, st.status_name, pt.purchase_type_name, s.supplier_name, h.reference, p.seller_sku, p.product_name, " &
             "d.quantity, d.quantity_rec, d.unit_cost_tax_inc, d.quantity * d.unit_cost_tax_inc AS total_cost_tax_inc, d.invoice_nbr, d.reception_date, u.user_name " &
@@ -32,18 +23,6 @@ Public Class BitacoraCompras
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "bitacora_compras")
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick

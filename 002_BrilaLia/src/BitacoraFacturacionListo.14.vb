@@ -33,7 +33,7 @@ Partial Public Class BitacoraFacturacionListo
                         Dim price_iva As Double = Convert.ToDouble(row.Cells("unit_price_tax_inc").Value)
                         Dim quantity As Integer = Convert.ToInt32(row.Cells("quantity").Value)
                         Dim codigo As String = row.Cells("product_id").Value.ToString()
-                        Dim Fecha As MySqlDateTime = row.Cells("date_add").Value
+                        Dim Fecha As Date = row.Cells("date_add").Value
                         ' The unit price includes 19% VAT and is split back into a net price and
                         ' its tax, each rounded to 6 decimals. For example, 119 gives a price of
                         ' 100 and a VAT of 19.

@@ -272,9 +272,7 @@ Partial Public Class BitacoraFacturacionListo
                                 ' Obtener referencia
                                 Dim references As String = ObtenerReferencePorSaleOrderId(CInt(grupoKey))
 
-                                ' An empty list is passed here, whereas the full-note routine
-                                ' passes the single order id.
-                                Dim facturas As New List(Of Integer)
+                                Dim facturas As New List(Of Integer) From {CInt(grupoKey)}
 
                                 ' Guarda la respuesta completa
                                 GuardarNC_(cls, facturas, references)

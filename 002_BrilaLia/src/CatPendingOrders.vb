@@ -4,16 +4,7 @@ Imports MySqlConnector
 ''' Order lines still pending (line status 1) of the orders made between the two dates.
 ''' </summary>
 Public Class CatPendingOrders
-    Private Sub CatPendingOrders_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT h.sale_order_id, h.reference_order_number, h.date_add, c.customer_name, st.status_name, p.seller_sku, p.product_name, d.quantity, d.unit_price_tax_inc " &
             "FROM sale_order_detail d JOIN sale_order_header h ON h.sale_order_id = d.sale_order_id LEFT JOIN customer c ON c.customer_id = h.customer_id " &
@@ -28,17 +19,5 @@ Public Class CatPendingOrders
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "pedidos_pendientes")
     End Sub
 End Class

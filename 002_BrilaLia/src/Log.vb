@@ -4,16 +4,7 @@ Imports MySqlConnector
 ''' Tracking log summary: guides per carrier and status logged between the two dates (TrackingLog shows the detail).
 ''' </summary>
 Public Class Log
-    Private Sub Log_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT carrier_name, status_name, COUNT(*) AS guias, MIN(date_created) AS primero, MAX(date_created) AS ultimo FROM sale_order_tracking_Log WHERE date_created >= @d1 AND date_created < @d2"
         If SearchTxt.Text.Trim <> "" Then
@@ -25,17 +16,5 @@ Public Class Log
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "log_resumen")
     End Sub
 End Class

@@ -224,14 +224,21 @@ Partial Public Module ModelWarehouse
                    y += font.GetHeight(g) * 2
                    If dt Is Nothing OrElse dt.Columns.Count = 0 Then Return False
                    Dim w As Single = area.Width / dt.Columns.Count
+                   ' cut to the column by measuring: under Mono a printer's clip rectangles hide the text
+                   Dim cell = Sub(t As String, c As Integer)
+                                  While t.Length > 1 AndAlso g.MeasureString(t, font).Width > w - 4
+                                      t = t.Substring(0, t.Length - 1)
+                                  End While
+                                  g.DrawString(t, font, Brushes.Black, area.Left + c * w, y)
+                              End Sub
                    For c = 0 To dt.Columns.Count - 1
-                       g.DrawString(dt.Columns(c).ColumnName, font, Brushes.Black, New RectangleF(area.Left + c * w, y, w - 4, font.GetHeight(g)))
+                       cell(dt.Columns(c).ColumnName, c)
                    Next
                    y += font.GetHeight(g) + 2
                    g.DrawLine(Pens.Black, area.Left, y, area.Right, y)
                    While row < dt.Rows.Count AndAlso y + font.GetHeight(g) < area.Bottom
                        For c = 0 To dt.Columns.Count - 1
-                           g.DrawString(Convert.ToString(dt.Rows(row)(c)), font, Brushes.Black, New RectangleF(area.Left + c * w, y, w - 4, font.GetHeight(g)))
+                           cell(Convert.ToString(dt.Rows(row)(c)), c)
                        Next
                        y += font.GetHeight(g) + 1
                        row += 1

@@ -94,11 +94,11 @@ Public Class PurchaseOrderForm
             ' With no appointment on file the pickers default to tomorrow and the current time.
             ' Otherwise the one stored date-time feeds both the date and the hour picker.
             If IsDBNull(_DataSetPOH.Tables(0).Rows(0)("appointment_date")) Then
-                DateAppointment.Text = DateTime.Now.AddDays(1)
-                HourAppointment.Text = DateTime.Now
+                DateAppointment.Value = DateTime.Now.AddDays(1)
+                HourAppointment.Value = DateTime.Now
             Else
-                DateAppointment.Text = _DataSetPOH.Tables(0).Rows(0)("appointment_date").ToString
-                HourAppointment.Text = _DataSetPOH.Tables(0).Rows(0)("appointment_date").ToString
+                DateAppointment.Value = _DataSetPOH.Tables(0).Rows(0)("appointment_date")
+                HourAppointment.Value = _DataSetPOH.Tables(0).Rows(0)("appointment_date")
             End If
             AppointmentContactTXT.Text = _DataSetPOH.Tables(0).Rows(0)("appointment_contact").ToString
 

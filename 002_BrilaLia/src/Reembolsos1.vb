@@ -192,12 +192,11 @@ Public Class Reembolsos1
                 Exit Sub
             End If
             Dim SQL As New MySqlCommand
-            ' A non-Nothing result here counts as an existing refund for the order and stops the
-            ' save.
+            ' A refund row already on file for the order stops the save.
             SQL.CommandText = "SELECT * FROM sale_order_refunds WHERE sale_order_id =  @pedido"
             SQL.Parameters.AddWithValue("@pedido", TxtPedido.Text)
             Dim DT As DataTable = _GetDataTable(SQL)
-            If DT IsNot Nothing Then
+            If DT IsNot Nothing AndAlso DT.Rows.Count > 0 Then
                 MsgBox("Ya existe un reembolso de este pedido, realizado anteriormente.", MsgBoxStyle.Critical)
                 Exit Sub
             End If

@@ -1,38 +1,16 @@
-Imports MySqlConnector
+''' <summary>
+''' The return locations (location.is_return = 1). The pick goes to selected_location_id of the open
+''' ReturnList / ReturnsForm, which read it after this dialog closes.
+''' </summary>
 Public Class ReturnsLocationList
-    ''' <summary>
-    ''' Lists the return locations (location.is_return = 1). The pick goes to selected_location_id of
-    ''' the open ReturnList / ReturnsForm, which read it after this dialog closes; 0 when none is picked.
-    ''' </summary>
-    Private Sub ReturnsLocationList_VisibleChanged(sender As Object, e As EventArgs) Handles MyBase.VisibleChanged
-        ' Runs on every ShowDialog of the default instance, so a closed dialog never leaves an old pick.
-        If Not Visible Then Return
-        _SetPick(0)
-        Dim cmd As New MySqlCommand
-        cmd.CommandText = "SELECT location_id, location_name AS Ubicacion, warehouse_name AS Almacen, barcode AS Codigo FROM mu_v_locationinfo WHERE is_return = 1 AND active = 1 ORDER BY warehouse_name, location_name"
-        DataGridView1.DataSource = _GetDataTable(cmd)
-        DataGridView1.Columns("location_id").Visible = False
-    End Sub
+    Inherits PickerDialog
 
-    Private Sub _SetPick(id As Integer)
-        For Each f In Application.OpenForms.OfType(Of ReturnList)().ToList()
-            f.selected_location_id = id
-        Next
-        For Each f In Application.OpenForms.OfType(Of ReturnsForm)().ToList()
-            f.selected_location_id = id
-        Next
-    End Sub
-
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click, DataGridView1.CellDoubleClick
-        If DataGridView1.CurrentRow Is Nothing Then
-            MsgBox("Seleccione una ubicacion", MsgBoxStyle.Exclamation, "Aviso")
-            Return
-        End If
-        _SetPick(CInt(DataGridView1.CurrentRow.Cells("location_id").Value))
-        Me.Close()
-    End Sub
-
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Me.Close()
+    Public Sub New()
+        Setup("ReturnsLocationList", "Ubicacion para devoluciones", "Ubicaciones de devolucion", "Seleccione una ubicacion",
+              "SELECT location_id, location_name AS Ubicacion, warehouse_name AS Almacen, barcode AS Codigo FROM mu_v_locationinfo WHERE is_return = 1 AND active = 1 ORDER BY warehouse_name, location_name",
+              Sub(id)
+                  Application.OpenForms.OfType(Of ReturnList)().ToList().ForEach(Sub(f) f.selected_location_id = id)
+                  Application.OpenForms.OfType(Of ReturnsForm)().ToList().ForEach(Sub(f) f.selected_location_id = id)
+              End Sub)
     End Sub
 End Class

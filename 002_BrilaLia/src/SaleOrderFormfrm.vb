@@ -571,11 +571,11 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
 
             For i = 0 To DataGridView1.Rows.Count - 1
 
-                ' With "1" a new header is inserted and its returned id is used for payments and
-                ' lines. Otherwise the existing header is updated and TxtSaleOrderId supplies the
-                ' id.
+                ' With "1" one header is inserted, on the first line, and its returned id is used for
+                ' payments and lines. Otherwise the existing header is updated and TxtSaleOrderId
+                ' supplies the id.
                 If CStr(SourceLBL.Text) = 1 Then
-                    sale_order_id = _addSaleOrderHeader(customer_id, so_type, zone, 1, carrier, ExtendedPrice, NetoPrice, TotalCost, ExtendedCost, ship_recipient, adress1, adress2, city, DANcode, phone, email, shipping_cost, comments, RefOrderNumber, price_id, Branch, RefOrderNumber, "CO", state, customer_taxid, neighborhood, idTipo, lastnameShipRecipient, "", "")
+                    If sale_order_id = 0 Then sale_order_id = _addSaleOrderHeader(customer_id, so_type, zone, 1, carrier, ExtendedPrice, NetoPrice, TotalCost, ExtendedCost, ship_recipient, adress1, adress2, city, DANcode, phone, email, shipping_cost, comments, RefOrderNumber, price_id, Branch, RefOrderNumber, "CO", state, customer_taxid, neighborhood, idTipo, lastnameShipRecipient, "", "")
                 Else
                     _updSaleOrderHeader(customer_id, so_type, zone, 1, carrier, ExtendedPrice, NetoPrice, TotalCost, ExtendedCost, ship_recipient, adress1, adress2, city, DANcode, phone, email, shipping_cost, comments, RefOrderNumber, price_id, Branch, RefOrderNumber, "CO", TxtSaleOrderId.Text, state, customer_taxid, neighborhood, idTipo, lastnameShipRecipient)
                     sale_order_id = TxtSaleOrderId.Text

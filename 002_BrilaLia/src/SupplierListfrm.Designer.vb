@@ -1,212 +1,28 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class SupplierListfrm
-    Inherits Telerik.WinControls.UI.RadForm
-
-    'Form reemplaza a Dispose para limpiar la lista de componentes.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
-
-    'Requerido por el Diseñador de Windows Forms
-    Private components As System.ComponentModel.IContainer
+    Inherits ListScreenForm
 
     'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
-    'Se puede modificar usando el Diseñador de Windows Forms.  
-    'No lo modifique con el editor de código.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
-        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.Label1 = New Telerik.WinControls.UI.RadLabel()
-        Me.SearchTxt = New Telerik.WinControls.UI.RadTextBox()
-        Me.Button3 = New Telerik.WinControls.UI.RadButton()
-        Me.GroupBox5 = New System.Windows.Forms.GroupBox()
-        Me.LinkSelectAll = New System.Windows.Forms.LinkLabel()
-        Me.LinkUnselectAll = New System.Windows.Forms.LinkLabel()
-        Me.Button5 = New Telerik.WinControls.UI.RadButton()
         Me.Button1 = New Telerik.WinControls.UI.RadButton()
-        Me.GroupBox2.SuspendLayout()
-        Me.GroupBox1.SuspendLayout()
-        Me.GroupBox3.SuspendLayout()
-        Me.GroupBox5.SuspendLayout()
-        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.Label1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SearchTxt, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.Button3, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.Button5, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.Button1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
-        '
-        'GroupBox2
-        '
-        Me.GroupBox2.Controls.Add(Me.DataGridView1)
-        Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.GroupBox2.Location = New System.Drawing.Point(0, 105)
-        Me.GroupBox2.Size = New System.Drawing.Size(900, 395)
-        Me.GroupBox2.TabIndex = 17
-        Me.GroupBox2.TabStop = False
-        '
-        'DataGridView1
-        '
-        Me.DataGridView1.Name = "DataGridView1"
-        Me.DataGridView1.AllowUserToAddRows = False
-        Me.DataGridView1.AllowUserToDeleteRows = False
-        Me.DataGridView1.AllowUserToOrderColumns = True
-        Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.DisplayedCells
-        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.DataGridView1.Location = New System.Drawing.Point(3, 16)
-        Me.DataGridView1.Size = New System.Drawing.Size(894, 376)
-        Me.DataGridView1.TabIndex = 0
-        '
-        'GroupBox1
-        '
-        Me.GroupBox1.Controls.Add(Me.GroupBox3)
-        Me.GroupBox1.Controls.Add(Me.GroupBox5)
-        Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.GroupBox1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
-        Me.GroupBox1.Size = New System.Drawing.Size(900, 105)
-        Me.GroupBox1.TabIndex = 16
-        Me.GroupBox1.TabStop = False
-        '
-        'GroupBox3
-        '
-        Me.GroupBox3.Controls.Add(Me.Label1)
-        Me.GroupBox3.Controls.Add(Me.SearchTxt)
-        Me.GroupBox3.Controls.Add(Me.Button3)
-        Me.GroupBox3.Name = "GroupBox3"
-        Me.GroupBox3.Location = New System.Drawing.Point(6, 12)
-        Me.GroupBox3.Size = New System.Drawing.Size(486, 83)
-        Me.GroupBox3.TabIndex = 11
-        Me.GroupBox3.TabStop = False
-        Me.GroupBox3.Text = "Busqueda"
-        '
-        'Label1
-        '
-        Me.Label1.Name = "Label1"
-        Me.Label1.Location = New System.Drawing.Point(9, 24)
-        Me.Label1.Size = New System.Drawing.Size(60, 18)
-        Me.Label1.TabIndex = 3
-        Me.Label1.Text = "Buscar:"
-        '
-        'SearchTxt
-        '
-        Me.SearchTxt.Name = "SearchTxt"
-        Me.SearchTxt.Location = New System.Drawing.Point(74, 21)
+        ' A catalogue list: no dates.
+        Me.Label3.Visible = False
+        Me.DateTimePicker1.Visible = False
+        Me.Label5.Visible = False
+        Me.DateTimePicker2.Visible = False
         Me.SearchTxt.Size = New System.Drawing.Size(320, 24)
-        Me.SearchTxt.TabIndex = 4
-        Me.SearchTxt.ThemeName = "Fluent"
-        '
-        'Button3
-        '
-        Me.Button3.Name = "Button3"
-        Me.Button3.Location = New System.Drawing.Point(405, 17)
-        Me.Button3.Size = New System.Drawing.Size(75, 21)
-        Me.Button3.TabIndex = 6
-        Me.Button3.Text = "Buscar"
-        Me.Button3.ThemeName = "Fluent"
-        '
-        'GroupBox5
-        '
-        Me.GroupBox5.Controls.Add(Me.LinkSelectAll)
-        Me.GroupBox5.Controls.Add(Me.LinkUnselectAll)
-        Me.GroupBox5.Controls.Add(Me.Button5)
         Me.GroupBox5.Controls.Add(Me.Button1)
-        Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Location = New System.Drawing.Point(498, 12)
-        Me.GroupBox5.Size = New System.Drawing.Size(189, 83)
-        Me.GroupBox5.TabIndex = 13
-        Me.GroupBox5.TabStop = False
-        Me.GroupBox5.Text = "Acciones Merchant"
-        '
-        'LinkSelectAll
-        '
-        Me.LinkSelectAll.Name = "LinkSelectAll"
-        Me.LinkSelectAll.AutoSize = True
-        Me.LinkSelectAll.Location = New System.Drawing.Point(6, 54)
-        Me.LinkSelectAll.Size = New System.Drawing.Size(44, 17)
-        Me.LinkSelectAll.TabIndex = 13
-        Me.LinkSelectAll.TabStop = True
-        Me.LinkSelectAll.Text = "Todos"
-        '
-        'LinkUnselectAll
-        '
-        Me.LinkUnselectAll.Name = "LinkUnselectAll"
-        Me.LinkUnselectAll.AutoSize = True
-        Me.LinkUnselectAll.Location = New System.Drawing.Point(49, 54)
-        Me.LinkUnselectAll.Size = New System.Drawing.Size(58, 17)
-        Me.LinkUnselectAll.TabIndex = 14
-        Me.LinkUnselectAll.TabStop = True
-        Me.LinkUnselectAll.Text = "Ninguno"
-        '
-        'Button5
-        '
-        Me.Button5.Name = "Button5"
-        Me.Button5.Location = New System.Drawing.Point(108, 49)
-        Me.Button5.Size = New System.Drawing.Size(75, 23)
-        Me.Button5.TabIndex = 17
-        Me.Button5.Text = "Exportar"
-        Me.Button5.ThemeName = "Fluent"
-        '
-        'Button1
-        '
         Me.Button1.Name = "Button1"
         Me.Button1.Location = New System.Drawing.Point(6, 17)
         Me.Button1.Size = New System.Drawing.Size(95, 23)
         Me.Button1.TabIndex = 18
         Me.Button1.Text = "Nuevo"
         Me.Button1.ThemeName = "Fluent"
-        '
-        'SupplierListfrm
-        '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(209, Byte), Integer), CType(CType(22, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(900, 500)
-        Me.Controls.Add(Me.GroupBox2)
-        Me.Controls.Add(Me.GroupBox1)
         Me.Name = "SupplierListfrm"
-        Me.RootElement.ApplyShapeToControl = True
         Me.Text = "Proveedores"
-        Me.ThemeName = "Fluent"
-        Me.GroupBox2.ResumeLayout(False)
-        Me.GroupBox1.ResumeLayout(False)
-        Me.GroupBox3.ResumeLayout(False)
-        Me.GroupBox5.ResumeLayout(False)
-        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.Label1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.SearchTxt, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.Button3, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.Button5, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.Button1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
-
     End Sub
-
-    Friend WithEvents GroupBox2 As GroupBox
-    Friend WithEvents DataGridView1 As DataGridView
-    Friend WithEvents GroupBox1 As GroupBox
-    Friend WithEvents GroupBox3 As GroupBox
-    Friend WithEvents Label1 As Telerik.WinControls.UI.RadLabel
-    Friend WithEvents SearchTxt As Telerik.WinControls.UI.RadTextBox
-    Friend WithEvents Button3 As Telerik.WinControls.UI.RadButton
-    Friend WithEvents GroupBox5 As GroupBox
-    Friend WithEvents LinkSelectAll As LinkLabel
-    Friend WithEvents LinkUnselectAll As LinkLabel
-    Friend WithEvents Button5 As Telerik.WinControls.UI.RadButton
     Friend WithEvents Button1 As Telerik.WinControls.UI.RadButton
 End Class

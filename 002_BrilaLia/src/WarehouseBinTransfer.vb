@@ -4,16 +4,7 @@ Imports MySqlConnector
 ''' Stock moved from one bin (location) to another of the same warehouse between the two dates.
 ''' </summary>
 Public Class WarehouseBinTransfer
-    Private Sub WarehouseBinTransfer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT m.id, m.date_created, p.seller_sku, p.product_name, m.quantity, s.warehouse_name, s.location_name AS origen, t.location_name AS destino, m.comments, u.user_name " &
             "FROM stock_move m JOIN mu_v_locationinfo s ON s.location_id = m.source_location_id JOIN mu_v_locationinfo t ON t.location_id = m.destination_location_id " &
@@ -28,17 +19,5 @@ Public Class WarehouseBinTransfer
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "bin_transfer")
     End Sub
 End Class

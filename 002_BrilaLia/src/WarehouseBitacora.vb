@@ -4,16 +4,7 @@ Imports MySqlConnector
 ''' Warehouse log: the stock moves changed or removed (stock_move_bitacora) between the two dates.
 ''' </summary>
 Public Class WarehouseBitacora
-    Private Sub WarehouseBitacora_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT b.id, b.date_created, mt.move_type_name, p.seller_sku, b.quantity, b.source, b.comments, b.date_deleted, u.user_name AS deleted_by, b.comments_deleted " &
             "FROM stock_move_bitacora b LEFT JOIN product p ON p.product_id = b.product_id LEFT JOIN move_type mt ON mt.move_type_id = b.move_type_id " &
@@ -27,17 +18,5 @@ Public Class WarehouseBitacora
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "bitacora_almacen")
     End Sub
 End Class

@@ -5,17 +5,8 @@ Imports MySqlConnector
 ''' batch in WarehouseEmbarqueDetalle.
 ''' </summary>
 Public Class WarehouseEmbarqueList
-    Private Sub WarehouseEmbarqueList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
     ''' <summary>Batches started between the two dates; a text finds the batch by its name or by one of its tracking numbers.</summary>
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT E.batch, C.carrier_name, A.warehouse_name, U.user_name, MIN(E.date_created) AS date_created, MAX(E.date_printed) AS date_printed, " &
             "COUNT(E.id) AS total, COUNT(E.date_sync) AS sincronizados " &
@@ -43,17 +34,5 @@ Public Class WarehouseEmbarqueList
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.RowIndex >= 0 Then _OpenBatch(e.RowIndex)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "embarques")
     End Sub
 End Class

@@ -4,16 +4,7 @@ Imports MySqlConnector
 ''' Kardex: the stock moves of one product (SKU or id) between the two dates, oldest first.
 ''' </summary>
 Public Class WarehouseKardex
-    Private Sub WarehouseKardex_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DateTimePicker1.Value = Today.AddDays(-7)
-        DateTimePicker2.Value = Today
-    End Sub
-
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        _Search()
-    End Sub
-
-    Public Sub _Search()
+    Public Overrides Sub _Search()
         Dim cmd As New MySqlCommand
         cmd.CommandText = "SELECT m.date_created, mt.move_type_name, m.source, s.location_name AS origen, t.location_name AS destino, m.inv_inicial, m.quantity, m.inv_final, m.inv_global, m.comments, u.user_name " &
             "FROM stock_move m JOIN product p ON p.product_id = m.product_id LEFT JOIN move_type mt ON mt.move_type_id = m.move_type_id " &
@@ -28,17 +19,5 @@ Public Class WarehouseKardex
         cmd.Parameters.AddWithValue("@d1", DateTimePicker1.Value.Date)
         cmd.Parameters.AddWithValue("@d2", DateTimePicker2.Value.Date.AddDays(1))
         _FillList(DataGridView1, GroupBox2, cmd)
-    End Sub
-
-    Private Sub LinkSelectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkSelectAll.LinkClicked
-        _CheckAll(DataGridView1, True)
-    End Sub
-
-    Private Sub LinkUnselectAll_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkUnselectAll.LinkClicked
-        _CheckAll(DataGridView1, False)
-    End Sub
-
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        _ExportChecked(DataGridView1, "kardex")
     End Sub
 End Class

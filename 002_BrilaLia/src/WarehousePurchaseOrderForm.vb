@@ -87,11 +87,11 @@ Public Class WarehousePurchaseOrderForm
             If IsDBNull(dsfp.Tables(0).Rows(0)("appointment_date")) Then
                 ' Both pickers take the same stored datetime. DateAppointment shows its date part
                 ' and HourAppointment its time part through the custom format.
-                DateAppointment.Text = DateTime.Now.AddDays(1)
-                HourAppointment.Text = DateTime.Now
+                DateAppointment.Value = DateTime.Now.AddDays(1)
+                HourAppointment.Value = DateTime.Now
             Else
-                DateAppointment.Text = dsfp.Tables(0).Rows(0)("appointment_date").ToString
-                HourAppointment.Text = dsfp.Tables(0).Rows(0)("appointment_date").ToString
+                DateAppointment.Value = dsfp.Tables(0).Rows(0)("appointment_date")
+                HourAppointment.Value = dsfp.Tables(0).Rows(0)("appointment_date")
             End If
             AppointmentContactTXT.Text = dsfp.Tables(0).Rows(0)("appointment_contact").ToString
 

@@ -3,6 +3,29 @@
 Imports System.Reflection
 
 Public Class DialogsTests
+    ''' <summary>
+    ''' A modal box left open for a minute, which no step answers, is closed, so that its test fails instead of
+    ''' holding up the whole run. Started once, with the first use of these helpers.
+    ''' </summary>
+    Shared Sub New()
+        Dim seen As New Dictionary(Of Form, Date)
+        Dim watchdog As New Threading.Thread(Sub()
+                                                 Do
+                                                     Threading.Thread.Sleep(5000)
+                                                     Try
+                                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                             If Not (f.Visible AndAlso f.Modal) Then Continue For
+                                                             If Not seen.ContainsKey(f) Then seen(f) = Date.Now
+                                                             If Date.Now - seen(f) > TimeSpan.FromSeconds(60) Then seen.Remove(f) : f.BeginInvoke(New Action(AddressOf f.Close))
+                                                         Next
+                                                     Catch ex As InvalidOperationException
+                                                         ' The list of open forms changed meanwhile: look again next time.
+                                                     End Try
+                                                 Loop
+                                             End Sub) With {.IsBackground = True}
+        watchdog.Start()
+    End Sub
+
     Friend Shared Function Db(sql As String, ParamArray p() As Object) As Object
         Using cn As New MySqlConnection(Configuration.ConfigurationManager.ConnectionStrings("merchantu").ConnectionString)
             cn.Open()
@@ -38,18 +61,22 @@ Public Class DialogsTests
         DirectCast(Find(f, name), Button).PerformClick()
     End Sub
 
-    ''' <summary>The program's MDIParent1 default instance, which LoginAlphaLevel writes to.</summary>
-    Private Shared Function AlphaLevelLabel() As ToolStripItem
+    ''' <summary>The program's default instance (My.Forms) of the named screen, which its menu and callers use.</summary>
+    Private Shared Function DefaultForm(name As String) As Form
         Dim myProject As Type = GetType(LoginAlphaLevel).Assembly.GetType("BrilaLia.My.MyProject")
         Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Dim mdi As Form = forms.GetType().GetProperty("MDIParent1").GetValue(forms)
-        Return mdi.Controls.OfType(Of StatusStrip)().SelectMany(Function(s) s.Items.Find("AlphaLevelLBL", True)).First()
+        Return forms.GetType().GetProperty(name).GetValue(forms)
+    End Function
+
+    ''' <summary>A status label of MDIParent1 (AlphaLevelLBL, which LoginAlphaLevel writes to; UserID_lbl).</summary>
+    Private Shared Function MdiLabel(Optional name As String = "AlphaLevelLBL") As ToolStripItem
+        Return DefaultForm("MDIParent1").Controls.OfType(Of StatusStrip)().SelectMany(Function(s) s.Items.Find(name, True)).First()
     End Function
 
     Private Shared Function SupervisorLogin(password As String) As String
         Db("DELETE FROM `user` WHERE user_name = 'dlg_supervisor'")
         Db("INSERT INTO `user` (user_name, user_fullname, email, password, alpha_level, active) VALUES ('dlg_supervisor', 'Supervisor DLG', 'dlg_supervisor@test.local', 'dlg-secreto', 2, 1)")
-        Dim label As ToolStripItem = AlphaLevelLabel()
+        Dim label As ToolStripItem = MdiLabel()
         label.Text = "9"
         Dim login As Action(Of Form) = Sub(f)
                                            Find(f, "UserTxt").Text = "dlg_supervisor"
@@ -125,5 +152,155 @@ Public Class DialogsTests
             Assert.Equal(CStr(transfer_id), Find(f, "TransferIDTxt").Text)
             Assert.Equal("1 3", CStr(Db("SELECT CONCAT(COUNT(*), ' ', SUM(quantity)) FROM transfer_detail WHERE transfer_id = @p0 AND product_id = @p1", transfer_id, product_id)))
         End Using
+    End Sub
+
+    ''' <summary>A data-grid row whose named cell shows the text, made current (as a user's click).</summary>
+    Private Shared Sub PickRow(f As Form, column As String, text As String)
+        Dim grid As DataGridView = Find(f, "DataGridView1")
+        grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(column).Value) = text).Cells(column)
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseOrderLineIsReceivedIntoThePickedLocation()
+        Dim tag As String = "DLG-RC-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim product_id = Db("INSERT INTO product (product_name, seller_sku, active) VALUES ('Producto DLG recepcion', @p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim location_id = Db("INSERT INTO location (location_name, barcode, warehouse_id) VALUES (@p0, @p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim supplier_id = Db("INSERT INTO supplier (supplier_name) VALUES (@p0); SELECT LAST_INSERT_ID()", tag)
+        Dim po_id = Db("INSERT INTO purchase_order_header (company_id, supplier_id, reference, purchase_order_status_id) VALUES (1, @p0, @p1, 6); SELECT LAST_INSERT_ID()", supplier_id, tag)
+        Db("INSERT INTO purchase_order_detail (purchase_order_id, product_id, quantity, unit_cost_tax_exc, unit_cost_tax_inc, purchase_order_status_id) VALUES (@p0, @p1, 3, 100, 116, 6)", po_id, product_id)
+        ' The screen makes itself a child of the main window, shown here past the login (UserID_lbl set).
+        Dim mdi As Form = DefaultForm("MDIParent1")
+        MdiLabel("UserID_lbl").Text = "1"
+        mdi.Show()
+        ' As WarehousePurchaseOrderList's double click opens it.
+        Dim f As Form = DefaultForm("WarehousePurchaseOrderForm")
+        Find(f, "SourceLBL").Text = "0"
+        Find(f, "PurchaseOrderIdTXT").Text = CStr(po_id)
+        f.Show()
+        ' The user ticks the line and types the quantity received.
+        Dim line As DataGridViewRow = DirectCast(Find(f, "DataGridView1"), DataGridView).Rows(0)
+        line.Cells("chk").Value = True
+        line.Cells("quantity_rec").Value = 3
+        Answer(("", Sub(b)
+                        b.Controls.OfType(Of TextBox)().First().Text = tag
+                        b.AcceptButton.PerformClick()
+                    End Sub),
+               ("RadMessageBoxForm", Sub(m) Click(m, "btnYes")),
+               ("WarehousePurchaseOrderRecLocationList", Sub(d)
+                                                             PickRow(d, "Ubicacion", tag)
+                                                             Click(d, "Button1")
+                                                         End Sub),
+               ("", Sub(m) m.Close()))
+        Click(f, "Button1")
+        f.Dispose()
+        mdi.Close()
+        Assert.Equal("2 3 " & tag, CStr(Db("SELECT CONCAT(purchase_order_status_id, ' ', quantity_rec, ' ', invoice_nbr) FROM purchase_order_detail WHERE purchase_order_id = @p0", po_id)))
+        Assert.Equal(3, CInt(Db("SELECT SUM(quantity) FROM stock_move WHERE product_id = @p0 AND destination_location_id = @p1 AND source = @p2", product_id, location_id, po_id)))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseOrderIsCancelledWithTheReasonPicked()
+        Dim tag As String = "DLG-CN-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim po_id = Db("INSERT INTO purchase_order_header (company_id, reference, purchase_order_status_id) VALUES (1, @p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Using f As New PurchaseOrderList
+            f.Show()
+            Find(f, "SearchTxt").Text = tag
+            Click(f, "Button3")
+            DirectCast(Find(f, "DataGridView1"), DataGridView).Rows(0).Cells("chk").Value = True
+            DirectCast(Find(f, "ActionMerchantCB"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 0
+            Answer(("RadMessageBoxForm", Sub(m) Click(m, "btnYes")),
+                   ("PurchaseOrderCancelList", Sub(d)
+                                                   PickRow(d, "Razon", "Precio incorrecto")
+                                                   Find(d, "CommentsTxt").Text = "Precio distinto al pactado " & tag
+                                                   Click(d, "Button1")
+                                               End Sub),
+                   ("", Sub(m) m.Close()))
+            Click(f, "Button2")
+        End Using
+        Assert.Equal("4 3 Precio distinto al pactado " & tag, CStr(Db("SELECT CONCAT(purchase_order_status_id, ' ', cancel_type, ' ', cancel_reason) FROM purchase_order_header WHERE purchase_order_id = @p0", po_id)))
+    End Sub
+
+    <Fact>
+    Public Sub TraceabilityRowIsDeletedOnlyAfterTheSupervisorCheck()
+        Dim tag As String = "DLG-SM-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Db("DELETE FROM `user` WHERE user_name = 'dlg_supervisor'")
+        Dim user_id = Db("INSERT INTO `user` (user_name, user_fullname, email, password, alpha_level, active) VALUES ('dlg_supervisor', 'Supervisor DLG', 'dlg_supervisor@test.local', 'dlg-secreto', 2, 1); SELECT LAST_INSERT_ID()")
+        Dim product_id = Db("INSERT INTO product (product_name, seller_sku, active) VALUES ('Producto DLG trazabilidad', @p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim move_id = Db("INSERT INTO stock_move (product_id, source, source_location_id, destination_location_id, quantity, move_type_id, user_id) VALUES (@p0, 'DLG', 3, 4, 5, 1, @p1); SELECT LAST_INSERT_ID()", product_id, user_id)
+        Dim f As Form = DefaultForm("WarehouseStockMoves")
+        MdiLabel().Text = "0"
+        MdiLabel("UserID_lbl").Text = CStr(user_id)
+        Try
+            f.Show()
+            Find(f, "SearchTxt").Text = tag
+            Click(f, "Button3")
+            Dim grid As DataGridView = Find(f, "DataGridView1")
+            For Each password In {"mala", "dlg-secreto"}
+                Dim login As Action(Of Form) = Sub(d)
+                                                   Find(d, "UserTxt").Text = "dlg_supervisor"
+                                                   Find(d, "PasswordTxt").Text = password
+                                                   Click(d, "Button1")
+                                               End Sub
+                If password = "mala" Then
+                    Answer(("RadMessageBoxForm", Sub(m) Click(m, "btnYes")), ("LoginAlphaLevel", login), ("RadMessageBoxForm", Sub(m) m.Close()),
+                           ("LoginAlphaLevel", Sub(d) Click(d, "Button2")), ("", Sub(m) m.Close()))
+                Else
+                    Answer(("RadMessageBoxForm", Sub(m) Click(m, "btnYes")), ("LoginAlphaLevel", login), ("RadMessageBoxForm", Sub(m) Click(m, "btnYes")), ("", Sub(m) m.Close()))
+                End If
+                ' The user selects the row and presses Delete.
+                grid.Rows(0).Selected = True
+                GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Delete)})
+                Assert.Equal(If(password = "mala", "1 0 1", "0 1 0"), CStr(Db("SELECT CONCAT((SELECT COUNT(*) FROM stock_move WHERE id = @p0), ' ', (SELECT COUNT(*) FROM stock_move_bitacora WHERE id = @p0 AND deleted_by = @p1), ' ', @p2)", move_id, user_id, grid.Rows.Count)))
+            Next
+        Finally
+            MdiLabel().Text = "0"
+            MdiLabel("UserID_lbl").Text = "0"
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewSaleOrderIsSavedWithItsPayments()
+        Dim tag As String = "DLG-SO-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        MdiLabel("UserID_lbl").Text = CStr(Db("SELECT MIN(user_id) FROM `user`"))
+        ' As Ventas > Nueva opens it.
+        Dim f As Form = DefaultForm("SaleOrderFormfrm")
+        Find(f, "TxtSaleOrderId").Text = "0"
+        f.Show()
+        Dim search As Control = Find(f, "TxtSearchSellerSku")
+        Dim grid As DataGridView = Find(f, "DataGridView1")
+        For n As Integer = 0 To 1
+            Dim product_id = Db("INSERT INTO product (product_name, seller_sku, product_real_cost, default_price, active) VALUES ('Producto DLG venta', @p0, 40, @p1, 1); SELECT LAST_INSERT_ID()", tag & n, 100 - 50 * n)
+            search.Text = tag & n & " *" & CStr(product_id) & " -> Producto DLG venta"
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(search, {New KeyEventArgs(Keys.Enter)})
+            grid.CurrentCell = grid.Rows(n).Cells("quantity")
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = CStr(2 - n)
+            grid.EndEdit()
+        Next
+        Find(f, "TxtShippingCedula").Text = "1020304050"
+        Find(f, "TxtReferenceOrderNumber").Text = tag
+        Find(f, "TxtShippingRecipient").Text = "Ana Ruiz DLG"
+        Answer(("SaleOrderPays", Sub(d)
+                                     Dim forma As ComboBox = Find(d, "cmbFormaPago")
+                                     For Each pay In {(2, "150"), (3, "")}
+                                         forma.SelectedValue = pay.Item1
+                                         If pay.Item2 <> "" Then Find(d, "txtMonto").Text = pay.Item2
+                                         Click(d, "btnAgregar")
+                                     Next
+                                     Click(d, "btnAceptar")
+                                 End Sub))
+        Click(f, "cmdAgregarPago")
+        Dim shown As String = Nothing
+        Answer(("RadMessageBoxForm", Sub(m)
+                                         shown = Find(m, "lblMessage").Text
+                                         Click(m, "btnOK")
+                                     End Sub))
+        Click(f, "Button1")
+        MdiLabel("UserID_lbl").Text = "0"
+        Dim so_id As String = CStr(Db("SELECT GROUP_CONCAT(sale_order_id) FROM sale_order_header WHERE reference_order_number = @p0", tag))
+        Assert.Equal("Orden de Venta creada: " & so_id, shown)
+        Assert.Equal("2:150.00 3:100.00", CStr(Db("SELECT GROUP_CONCAT(payment_id, ':', ROUND(mount, 2) ORDER BY id SEPARATOR ' ') FROM sale_order_pays WHERE sale_order_id = @p0", so_id)))
+        Assert.Equal("2 3", CStr(Db("SELECT CONCAT(COUNT(*), ' ', SUM(quantity)) FROM sale_order_detail WHERE sale_order_id = @p0", so_id)))
     End Sub
 End Class

@@ -1,9 +1,14 @@
-' Tests of Siigo e-invoicing from Contabilidad › Bitacora Facturación Listo (issue 9): the screen's "Aplicar" button with an
-' action chosen, as staff use it. They need MariaDB and the stand-in services (stubs/Services) on 127.0.0.1:8765.
-' Modal boxes are answered from a Timer (Yes/OK), and their texts are kept for the assertions.
+' Tests of e-invoicing (issue 9) as staff use it: Contabilidad › Bitacora Facturación Listo (search, an action, "Aplicar")
+' and Servicio a Clientes › Bitacora Ventas SC (search, tick, a button). They need MariaDB and the stand-in services (stubs/Services).
+' Modal boxes and dialogs (customer, credit-note reason, amount, file pickers, InputBox) are answered from a Timer, and the
+' message texts are kept for the assertions.
 Imports System.Reflection
 
 Public Class EInvoicingTests
+    Private Shared ReadOnly Tag As String = Date.Now.ToString("HHmmssfff")
+    ''' <summary>The file the open-file dialogs pick.</summary>
+    Private Shared Workbook As String
+
     Private Shared Function Db(sql As String, ParamArray p() As Object) As Object
         Using cn As New MySqlConnection(Configuration.ConfigurationManager.ConnectionStrings("merchantu").ConnectionString)
             cn.Open()
@@ -32,7 +37,33 @@ Public Class EInvoicingTests
         AddHandler t.Tick, Sub()
                                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                                    If Not f.Visible Then Continue For
-                                   If f.Name = "RadMessageBoxForm" Then
+                                   If f.Name = "AltaClienteListo" Then
+                                       f.Controls.Find("txtIdentificacion", True)(0).Text = "900123456"
+                                       f.Controls.Find("txtNombre", True)(0).Text = "ANA"
+                                       f.Controls.Find("txtDireccion", True)(0).Text = "Calle 10 # 5-20"
+                                       f.Controls.Find("txtEmail", True)(0).Text = "ana@correo.co"
+                                       DirectCast(f.Controls.Find("cmbCiudad", True)(0), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 0
+                                       f.BeginInvoke(New Action(AddressOf DirectCast(f.Controls.Find("btnGuardar", True)(0), Button).PerformClick))
+                                       seen.Add("AltaClienteListo")
+                                   ElseIf f.Name = "NotaCredito" Then
+                                       DirectCast(f.Controls.Find("DataGridView1", True)(0), DataGridView).Rows(1).Cells("chk").Value = True
+                                       f.BeginInvoke(New Action(AddressOf DirectCast(f.Controls.Find("Button1", True)(0), Button).PerformClick))
+                                       seen.Add("NotaCredito")
+                                   ElseIf f.Name = "NC_XMONTO" Then
+                                       f.Controls.Find("TextBoxMonto", True)(0).Text = "50"
+                                       f.BeginInvoke(New Action(AddressOf DirectCast(f.Controls.Find("Button1", True)(0), Button).PerformClick))
+                                       seen.Add("NC_XMONTO")
+                                   ElseIf f.Text = "Guardar PDF" OrElse f.Text = "Seleccione el archivo Excel a importar" Then
+                                       ' Mono's file dialogs: the file name box (the type box shows its filter), then Save/Open.
+                                       Dim all = Descendants(f).ToList()
+                                       Dim name = all.OfType(Of ComboBox)().First(Function(c) Not c.Text.Contains("("))
+                                       name.Text = If(f.Text = "Guardar PDF", IO.Path.Combine(IO.Path.GetTempPath(), name.Text), Workbook)
+                                       seen.Add(name.Text)
+                                       f.BeginInvoke(New Action(AddressOf all.OfType(Of Button)().First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick))
+                                   ElseIf f.Text = "Numero de Indice" Then
+                                       seen.Add(f.Text)
+                                       f.BeginInvoke(New Action(AddressOf Descendants(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick))
+                                   ElseIf f.Name = "RadMessageBoxForm" Then
                                        seen.Add(f.Controls.Find("lblMessage", True)(0).Text)
                                        Dim b = f.Controls.Find("btnYes", True).Concat(f.Controls.Find("btnOK", True)).First()
                                        DirectCast(b, Button).PerformClick()
@@ -46,24 +77,47 @@ Public Class EInvoicingTests
         Return seen
     End Function
 
-    ''' <summary>Runs an action of the screen (its default instance, as the menu opens it) on the given grid lines.</summary>
-    Private Shared Function Aplicar(action As String, lines As DataTable, Optional done As Func(Of Boolean) = Nothing) As List(Of String)
+    ''' <summary>The program's default instance of a form (My.Forms), as its menu handlers open it.</summary>
+    Private Shared Function DefaultForm(name As String, Optional fresh As Boolean = False) As Form
         Dim myProject As Type = GetType(BitacoraFacturacionListo).Assembly.GetType("BrilaLia.My.MyProject")
         Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Dim screen As BitacoraFacturacionListo = forms.GetType().GetProperty("BitacoraFacturacionListo").GetValue(forms)
+        If fresh Then forms.GetType().GetProperty(name).SetValue(forms, Nothing)
+        Return forms.GetType().GetProperty(name).GetValue(forms)
+    End Function
+
+    Private Shared Function Descendants(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Descendants(x)))
+    End Function
+
+    ''' <summary>Runs an action of the screen (its default instance, as the menu opens it) on the given grid lines.</summary>
+    Private Shared Function Aplicar(action As String, lines As Object, Optional done As Func(Of Boolean) = Nothing) As List(Of String)
+        Dim screen = DefaultForm("BitacoraFacturacionListo", fresh:=True)
         screen.Show()
-        DirectCast(screen.Controls.Find("DataGridView1", True)(0), DataGridView).DataSource = lines
+        Dim grid = DirectCast(screen.Controls.Find("DataGridView1", True)(0), DataGridView)
+        If TypeOf lines Is String Then
+            screen.Controls.Find("SearchTxt", True)(0).Text = lines
+            DirectCast(screen.Controls.Find("Button3", True)(0), Button).PerformClick()
+            For Each r As DataGridViewRow In grid.Rows
+                r.Cells("chk").Value = True
+            Next
+        Else
+            grid.DataSource = lines
+        End If
         Dim actions = DirectCast(screen.Controls.Find("ActionMerchantCB", True)(0), Telerik.WinControls.UI.RadDropDownList)
         actions.SelectedIndex = actions.Items.IndexOf(actions.Items.First(Function(i) i.Text = action))
         Dim t As New Timer
         Dim seen = AnswerBoxes(t)
+        Application.DoEvents()
         DirectCast(screen.Controls.Find("Button2", True)(0), Button).PerformClick()
         Dim until = Date.Now.AddSeconds(40)
         Do While Date.Now < until AndAlso Not (seen.Any(Function(s) s.StartsWith("Facturas enviadas") OrElse s.Contains("No hay pedidos")) OrElse (done IsNot Nothing AndAlso done()))
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
-        Application.DoEvents()
+        until = Date.Now.AddSeconds(1.5)
+        Do While Date.Now < until
+            Application.DoEvents()
+        Loop
         t.Stop()
         screen.Close()
         Return seen
@@ -79,8 +133,20 @@ Public Class EInvoicingTests
         Return dt
     End Function
 
+    ''' <summary>Mercadolibre orders of one line each that the screen's search finds by their reference.</summary>
+    Private Shared Function SearchableOrders(ParamArray refs() As String) As Integer()
+        Dim user = Db("INSERT INTO `user` (user_name, email, active) VALUES (@p0, @p0, 1); SELECT LAST_INSERT_ID()", Guid.NewGuid().ToString("N"))
+        Dim supplier = Db("INSERT INTO supplier (supplier_name, active) VALUES ('EINV Proveedor', 1); SELECT LAST_INSERT_ID()")
+        Return refs.Select(Function(r)
+                               Dim soid = NewOrder(r, "MEDELLIN")
+                               Db("UPDATE sale_order_header SET customer_id = 27, user_id = @p1, carrier_id = 1 WHERE sale_order_id = @p0", soid, user)
+                               Db("UPDATE product p JOIN sale_order_detail d ON d.product_id = p.product_id SET p.supplier_id = @p1 WHERE d.sale_order_id = @p0", soid, supplier)
+                               Return soid
+                           End Function).ToArray()
+    End Function
+
     Private Shared Function SavedInvoice(soid As Integer) As Object
-        Return Db("SELECT document_name FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1 LIMIT 1", soid)
+        Return Db("SELECT document_name FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1 ORDER BY document_number LIMIT 1", soid)
     End Function
 
     <Fact>
@@ -105,5 +171,160 @@ Public Class EInvoicingTests
         Dim seen = Aplicar("Fac.Cliente Final", Lines(soid, "EINV-NONE-1", chk:=False))
         Assert.Contains("No hay pedidos seleccionados.", seen)
         Assert.Null(SavedInvoice(soid))
+    End Sub
+    <Fact>
+    Public Sub ClienteFinalInvoicesTwoSearchedOrdersInOneInvoice()
+        Dim refs = {"CF1-" & Tag, "CF2-" & Tag}
+        Dim soids = SearchableOrders(refs)
+        Aplicar("Fac.Cliente Final", String.Join(",", refs), Function() CInt(Db("SELECT COUNT(DISTINCT Id) FROM tbl_Siigo_Request WHERE sale_order_id = @p0", soids(1))) = 2)
+        Assert.StartsWith("FV-1-", Convert.ToString(SavedInvoice(soids(0))))
+        Assert.Equal(SavedInvoice(soids(0)), SavedInvoice(soids(1)))
+    End Sub
+
+    Private Shared Function CreditNote(soid As Integer) As Object
+        Return Db("SELECT CONCAT(document_name, ' ', total) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 0 LIMIT 1", soid)
+    End Function
+
+    <Fact>
+    Public Sub NotaDeCreditoCreditsTheWholeInvoice()
+        Dim ref = "NC-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Db("UPDATE sale_order_detail SET quantity = 1 WHERE sale_order_id = @p0", soid)
+        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
+        Aplicar("Notas de Credito", ref, Function() CreditNote(soid) IsNot Nothing)
+        Assert.EndsWith(" 119.0000", CreditNote(soid))
+    End Sub
+
+    <Fact>
+    Public Sub NcParcialCreditsTheAmountTyped()
+        Dim ref = "NCP-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
+        Aplicar("NC Parcial", ref, Function() CreditNote(soid) IsNot Nothing)
+        Assert.EndsWith(" 50.0000", CreditNote(soid))
+    End Sub
+
+    <Fact>
+    Public Sub ExportacionPdfWritesTheInvoicePdf()
+        Dim ref = "PDF-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), ref & ".pdf")
+        Aplicar("Exportacion PDF", ref, Function() IO.File.Exists(file))
+        Assert.Equal("%PDF", IO.File.ReadAllText(file).Substring(0, 4))
+    End Sub
+
+    ''' <summary>Logs in (ModelUser.ds_userinfo, as Loginfrm does) as the seller of the order.</summary>
+    Private Shared Sub LogInAsSeller(soid As Integer, reinvoicing As Integer)
+        Db("UPDATE `user` SET sales_reinvoicing = @p1 WHERE user_id = (SELECT user_id FROM sale_order_header WHERE sale_order_id = @p0)", soid, reinvoicing)
+        Dim cmd As New MySqlCommand("SELECT * FROM `user` WHERE user_id = (SELECT user_id FROM sale_order_header WHERE sale_order_id = @s)")
+        cmd.Parameters.AddWithValue("@s", soid)
+        ModelUser.ds_userinfo = ModelMain._GetDataSet(cmd, "ds_userinfo")
+    End Sub
+
+    ''' <summary>Servicio a Clientes › Bitacora Ventas SC: searches the reference, ticks its lines and clicks the button.</summary>
+    Private Shared Function VentasCS(reference As String, button As String, done As Func(Of Boolean)) As List(Of String)
+        Dim screen = DefaultForm("BitacoraVentasCS")
+        screen.Show()
+        screen.Controls.Find("SearchTxt", True)(0).Text = reference
+        DirectCast(screen.Controls.Find("Button3", True)(0), Button).PerformClick()
+        For Each r As DataGridViewRow In DirectCast(screen.Controls.Find("DataGridView1", True)(0), DataGridView).Rows
+            r.Cells("chk").Value = True
+        Next
+        Dim t As New Timer
+        Dim seen = AnswerBoxes(t)
+        ' Raised as Click, since the designer hides and disables the Listo buttons.
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(screen.Controls.Find(button, True)(0), {EventArgs.Empty})
+        Dim until = Date.Now.AddSeconds(30)
+        Do While Date.Now < until AndAlso Not done()
+            Application.DoEvents()
+        Loop
+        t.Stop()
+        screen.Close()
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub ExcelListoWritesTheTickedLines()
+        Dim ref = "XL-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Dim folder = IO.Directory.CreateDirectory("C:/MerchantExportCOL").FullName
+        Dim before = IO.Directory.GetFiles(folder, "Listo_*.xlsx")
+        VentasCS(ref, "btnExportarListo", Function() IO.Directory.GetFiles(folder, "Listo_*.xlsx").Length > before.Length)
+        Dim file = IO.Directory.GetFiles(folder, "Listo_*.xlsx").Except(before).Single()
+        Using wb As New ClosedXML.Excel.XLWorkbook(file)
+            Assert.Contains(wb.Worksheet(1).CellsUsed(), Function(c) c.GetString() = ref)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnviarAfSendsEachLineToAutoFacturaAndLogsTheAnswer()
+        Dim ref = "AF-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Db("UPDATE product p JOIN sale_order_detail d ON d.product_id = p.product_id SET p.category_id = '43211500' WHERE d.sale_order_id = @p0", soid)
+        LogInAsSeller(soid, reinvoicing:=0)
+        Dim log = DirectCast(DefaultForm("WarehouseDeliveryOrderListLog", fresh:=True).Controls.Find("DataGridView1", True)(0), DataGridView)
+        VentasCS(ref, "Button1", Function() log.Rows.Count > 0)
+        Assert.Equal({soid.ToString(), "OK"}, {log.Rows(0).Cells(0).Value, log.Rows(0).Cells(1).Value})
+    End Sub
+
+    <Fact>
+    Public Sub EnviarListoMarksEachTickedLineAsSentToListo()
+        Dim ref = "EL-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Db("UPDATE product p JOIN sale_order_detail d ON d.product_id = p.product_id SET p.category_id = '43211500' WHERE d.sale_order_id = @p0", soid)
+        LogInAsSeller(soid, reinvoicing:=0)
+        Dim sent = Function() Db("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0", soid)
+        VentasCS(ref, "BtnEnviarListo", Function() sent() IsNot Nothing)
+        Assert.Equal("OK: ENVIADO A LISTO", sent())
+    End Sub
+
+    <Fact>
+    Public Sub FacListoCertifiesAConsolidatedInvoiceOnTheNextFolio()
+        Dim ref = "FL-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Dim serie = "T" & Tag.Substring(Tag.Length - 6)
+        Db("INSERT INTO sale_order_folio_listo (serie, folio, id_customer, invoice_type_id, estatus) VALUES (@p0, 1, 27, 1, 1)", serie)
+        LogInAsSeller(soid, reinvoicing:=1)
+        Dim saved = Function() Db("SELECT CONCAT_WS('|', serie, folio, invoice_total, UUID) FROM listo_request WHERE sale_order_id = @p0", soid)
+        VentasCS(ref, "btnFacturaListo", Function() saved() IsNot Nothing)
+        Assert.StartsWith(serie & "|1|238", Convert.ToString(saved()))
+        Assert.Equal(0, CInt(Db("SELECT estatus FROM sale_order_folio_listo WHERE serie = @p0", serie)))
+    End Sub
+
+    ''' <summary>A one-sheet workbook whose first row names the columns.</summary>
+    Private Shared Sub MakeWorkbook(ParamArray rows()() As Object)
+        Workbook = IO.Path.Combine(IO.Path.GetTempPath(), "einv-" & Tag & "-" & rows(1)(0).ToString() & ".xlsx")
+        Using wb As New ClosedXML.Excel.XLWorkbook()
+            Dim ws = wb.Worksheets.Add("Hoja1")
+            For r = 0 To rows.Length - 1
+                For c = 0 To rows(r).Length - 1
+                    ws.Cell(r + 1, c + 1).Value = rows(r)(c).ToString()
+                Next
+            Next
+            wb.SaveAs(Workbook)
+        End Using
+    End Sub
+
+    Private Shared Function AfAnswer(soid As Integer) As Object
+        Return Db("SELECT response_str FROM autofactura_request WHERE sale_order_id = @p0 AND source = 'XLS'", soid)
+    End Function
+
+    <Fact>
+    Public Sub ImpoExcelRecordsTheInvoicesOfTheWorkbook()
+        Dim ref = "IX-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        MakeWorkbook({"sale_order_id", "reference_order_number", "factura"}, {soid, ref, "F-" & Tag})
+        VentasCS(ref, "cmdImportarExcel", Function() AfAnswer(soid) IsNot Nothing)
+        Assert.Equal("OK: F-" & Tag, AfAnswer(soid))
+    End Sub
+
+    <Fact>
+    Public Sub EnvExcAfSendsTheWorkbookLinesToAutoFactura()
+        Dim ref = "EX-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        MakeWorkbook({"sale_order_id", "reference_order_number", "stock_id", "description", "price", "qty"}, {soid, ref, "43211500", "Lampara", "100", "2"})
+        VentasCS(ref, "cmdImportarAF", Function() AfAnswer(soid) IsNot Nothing)
+        Assert.StartsWith("OK: ", Convert.ToString(AfAnswer(soid)))
     End Sub
 End Class

@@ -1,7 +1,9 @@
 Imports System.IO
+Imports System.Reflection
 Imports ClosedXML.Excel
+Imports Telerik.WinControls.UI
 
-''' <summary>The screens behind the menu items that had no class: one job each, on rows made here.</summary>
+''' <summary>The screens behind the main menu's items: one job each, on rows made here.</summary>
 Public Class MenuScreensTests
     Private ReadOnly tag As String = "MNU" & New Random().Next(100000, 999999).ToString()
 
@@ -17,6 +19,50 @@ Public Class MenuScreensTests
     Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
+
+    ''' <summary>
+    ''' Logs in a warehouse 1 user (allowed to handle returns) as MDIParent1 starts, clicks the menu item (runs its handler) and hands its
+    ''' screen to act; the main window is closed after.
+    ''' </summary>
+    Private Sub FromMenu(handler As String, screen As String, act As Action(Of Form))
+        Dim user = tag & "U" & New Random().Next(1000, 9999).ToString()
+        Exec("INSERT INTO `user` (user_name, user_fullname, email, password, warehouse_id, active, warehouse_returns) VALUES (@p0, 'Prueba MNU', @p1, 'clave', 1, 1, 1)", user, user & "@x.co")
+        DialogsTests.Answer(("Loginfrm", Sub(f)
+                                            DialogsTests.Find(f, "UserTxt").Text = user
+                                            DialogsTests.Find(f, "PasswordTxt").Text = "clave"
+                                            DialogsTests.Click(f, "LoginBtn")
+                                        End Sub))
+        Dim forms As Object = GetType(MDIParent1).Assembly.GetType("BrilaLia.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim mdi As Form = forms.GetType().GetProperty("MDIParent1").GetValue(forms)
+        mdi.Show()
+        Try
+            mdi.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mdi, {mdi, EventArgs.Empty})
+            act(mdi.MdiChildren.Last(Function(f) f.Name = screen))
+        Finally
+            mdi.Close()
+        End Try
+    End Sub
+
+    Private Shared Function Grid(f As Form) As DataGridView
+        Return Ctl(Of DataGridView)(f, "DataGridView1")
+    End Function
+
+    ''' <summary>Types text in a box and presses Enter, as the scanner does.</summary>
+    Private Shared Sub Scan(f As Form, box As String, text As String)
+        Dim t = Ctl(Of TextBox)(f, box)
+        t.Text = text
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    ''' <summary>Selects the item showing text in a Telerik drop-down or list box.</summary>
+    Private Shared Sub Pick(f As Form, list As String, text As String)
+        Dim c As Object = f.Controls.Find(list, True)(0)
+        Dim items As RadListDataItemCollection = c.Items
+        c.SelectedIndex = items.ToList().FindIndex(Function(i) i.Text = text)
+    End Sub
+
+    Private Shared ReadOnly Yes As (String, Action(Of Form)) = ("RadMessageBoxForm", Sub(m) DialogsTests.Click(m, "btnYes"))
+    Private Shared ReadOnly MsgOk As (String, Action(Of Form)) = ("", Sub(m) m.Close()) ' Mono's MsgBox form has no name
 
     <Fact>
     Public Sub Bulk_order_file_creates_two_orders_and_reports_the_bad_row()
@@ -88,5 +134,162 @@ Public Class MenuScreensTests
         Assert.Equal(tag & "P", Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("seller_sku").Value)
         Assert.Equal(40D, CDec(Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("total_cost_tax_inc").Value))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub The_inventory_lists_show_the_stock_of_a_product_made_here()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "I")
+        Exec("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 4, 7)", p)
+        For Each s In {("VentasInventarioenuItem_Click", "WarehouseInventoryList", "qty_available"), ("ReporteXUbicacionToolStripMenuItem_Click", "WarehouseInventoryListByLocation", "quantity")}
+            FromMenu(s.Item1, s.Item2, Sub(f)
+                                           Ctl(Of TextBox)(f, "SearchTxt").Text = tag & "I"
+                                           DialogsTests.Click(f, "Button3")
+                                           Assert.Equal(1, Grid(f).Rows.Count)
+                                           Assert.Equal(7D, CDec(Grid(f).Rows(0).Cells(s.Item3).Value))
+                                       End Sub)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub A_sale_line_needing_purchase_is_sent_to_a_supplier_warehouse_for_dropshipping()
+        Dim wh = Exec("INSERT INTO warehouse (warehouse_name, reference, warehouse_type_id, active) VALUES (@p0, @p0, 3, 1)", tag)
+        Dim loc = Exec("INSERT INTO location (location_name, warehouse_id, location_type_id, active) VALUES (@p0, @p1, 1, 1)", tag, wh)
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', (SELECT MIN(supplier_id) FROM supplier), 1)", tag & "D")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, carrier_id, user_id, mediation_status) VALUES (@p0, 27, 1, 4, 1, '')", tag)
+        Dim sod = Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id) VALUES (@p0, @p1, 1, 1)", so, p)
+        FromMenu("ListaDeVentasToolStripMenuItem_Click", "PurchaseSaleOrderList", Sub(f)
+                                                                                     Ctl(Of TextBox)(f, "SearchTxt").Text = tag & "D"
+                                                                                     Pick(f, "CustomerIdCB", "--Todos--")
+                                                                                     DialogsTests.Click(f, "Button3")
+                                                                                     Grid(f).Rows(0).Cells("chk").Value = True
+                                                                                     Pick(f, "ActionMerchantCB", "Dropshipping")
+                                                                                     DialogsTests.Answer(Yes, ("DropshippingWarehouseList", Sub(d)
+                                                                                                                                               Dim g = Grid(d)
+                                                                                                                                               g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("location_id").Value) = loc).Cells(1)
+                                                                                                                                               DialogsTests.Click(d, "Button1")
+                                                                                                                                           End Sub), MsgOk)
+                                                                                     DialogsTests.Click(f, "Button1")
+                                                                                 End Sub)
+        Assert.Equal(8, CInt(DialogsTests.Db("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_detail_id = @p0", sod)))
+        Assert.Equal(loc, CInt(DialogsTests.Db("SELECT warehouse_id FROM sale_order_header WHERE sale_order_id = @p0", so)))
+    End Sub
+
+    <Fact>
+    Public Sub A_received_return_is_put_into_stock_at_the_return_location_picked()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "R")
+        Dim ret = Exec("INSERT INTO `return` (product_id, reference_order_number, tracking_number, channel_id, current_status, reason_id, merchandise_state_id, quantity, warehouse_id, date_created) VALUES (@p0, @p1, @p1, 1, 2, 1, 1, 2, 1, NOW())", p, tag)
+        FromMenu("PurchaseReturnsMenuItem_Click", "ReturnList", Sub(f)
+                                                                   Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                                   DialogsTests.Click(f, "Button3")
+                                                                   Grid(f).Rows(0).Cells("chk").Value = True
+                                                                   Pick(f, "ActionMerchantCB", "IngresarInventario")
+                                                                   DialogsTests.Answer(Yes, ("ReturnsLocationList", Sub(d)
+                                                                                                                       Dim g = Grid(d)
+                                                                                                                       g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("location_id").Value) = 412).Cells(1)
+                                                                                                                       DialogsTests.Click(d, "Button1")
+                                                                                                                   End Sub), MsgOk)
+                                                                   DialogsTests.Click(f, "Button2")
+                                                               End Sub)
+        Assert.Equal(2D, CDec(DialogsTests.Db("SELECT SUM(quantity) FROM product_location WHERE product_id = @p0 AND location_id = 412", p)))
+        Assert.Equal(5, CInt(DialogsTests.Db("SELECT current_status FROM `return` WHERE id_return = @p0", ret)))
+    End Sub
+
+    <Fact>
+    Public Sub The_drop_purchase_list_and_the_marketplace_balance_show_rows_made_here()
+        Dim customer = Exec("INSERT INTO customer (customer_name) VALUES (@p0)", tag)
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, total_price_tax_inc, total_cost_tax_inc, shipping_cost, date_add) VALUES (@p0, @p1, 200, 100, 10, NOW())", tag, customer)
+        Dim so2 = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, total_price_tax_inc, total_cost_tax_inc, shipping_cost, date_add) VALUES (@p0, @p1, 100, 40, 0, NOW())", tag & "B", customer)
+        Exec("INSERT INTO sale_order_statement (sale_order_id, comission) VALUES (@p0, 15)", so2)
+        Dim po = Exec("INSERT INTO purchase_order_header (supplier_id, reference, date_add) VALUES (NULL, @p0, NOW())", tag)
+        Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, unit_cost_tax_inc, purchase_type, linio_order_number, invoice_nbr) VALUES (@p0, 3, 20, 10, @p1, @p1)", po, tag)
+        FromMenu("ListadoDeComprasDropToolStripMenuItem_Click", "AccountingPurchaseOrderList", Sub(f)
+                                                                                                  Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                                                                  DialogsTests.Click(f, "Button3")
+                                                                                                  Assert.Equal(1, Grid(f).Rows.Count)
+                                                                                                  Assert.Equal(so, CInt(Grid(f).Rows(0).Cells("sale_order_id").Value))
+                                                                                                  Assert.Equal(60D, CDec(Grid(f).Rows(0).Cells("total_cost_tax_inc").Value))
+                                                                                              End Sub)
+        FromMenu("PorMarketplaceToolStripMenuItem_Click", "BalanceMK", Sub(f)
+                                                                          Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                                          DialogsTests.Click(f, "Button3")
+                                                                          Assert.Equal(1, Grid(f).Rows.Count)
+                                                                          Assert.Equal(2L, Convert.ToInt64(Grid(f).Rows(0).Cells("ordenes").Value))
+                                                                          Assert.Equal(135D, CDec(Grid(f).Rows(0).Cells("balance").Value))
+                                                                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_refund_saved_from_Nuevo_Reembolso_shows_in_the_refund_list()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
+        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
+        FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
+                                                              DialogsTests.Click(f, "Btnbuscar")
+                                                              DialogsTests.Click(f, "BtnCrear")
+                                                              Pick(f, "CmbDevolucion", "T-TOTAL")
+                                                              Pick(f, "CmbReembolso", "02-NEQUI")
+                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+                                                              f.Controls.Find("TxtCelular", True)(0).Text = "3001234567"
+                                                              DialogsTests.Answer(MsgOk)
+                                                              DialogsTests.Click(f, "BtnGuardar")
+                                                          End Sub)
+        Assert.Equal("2 T 100.0000 3001234567 6", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', payment_id, TipoDevolucion, Total, CLABE, refund_status_id) FROM sale_order_refunds WHERE sale_order_id = @p0", so)))
+        FromMenu("mnuListadoReembolsos_Click", "Listado", Sub(f)
+                                                             Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                             DialogsTests.Click(f, "BtnBuscar")
+                                                             Assert.Equal(1, Grid(f).Rows.Count)
+                                                             Assert.Equal("Solicitud nueva", CStr(Grid(f).Rows(0).Cells("refund_status_name").Value))
+                                                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_shipment_manifest_is_scanned_then_closed_and_printed()
+        Dim carrier = Exec("INSERT INTO carrier (carrier_name, active) VALUES (@p0, 1)", tag)
+        Dim batch As String = Nothing
+        FromMenu("EmbarqueNuevoToolStripMenuItem_Click", "WarehouseEmbarque", Sub(f)
+                                                                                 Pick(f, "CarrierListCB", tag)
+                                                                                 Scan(f, "TrackingNumberTXT", tag & "1")
+                                                                                 Scan(f, "TrackingNumberTXT", tag & "2")
+                                                                                 Scan(f, "TrackingNumberTXT", tag & "2")
+                                                                                 Assert.Equal(2, Grid(f).Rows.Count)
+                                                                                 batch = f.Controls.Find("BatchTxt", True)(0).Text
+                                                                                 DialogsTests.Answer(Yes)
+                                                                                 DialogsTests.Click(f, "Button1")
+                                                                             End Sub)
+        Assert.Equal(2L, Convert.ToInt64(DialogsTests.Db("SELECT COUNT(*) FROM shipment_manifest WHERE batch = @p0 AND carrier_id = @p1 AND date_printed IS NOT NULL", batch, carrier)))
+        Assert.Contains(tag & "2", File.ReadAllText("C:\MerchantExportCOL\manifiesto_" & batch & ".csv"))
+    End Sub
+
+    <Fact>
+    Public Sub An_order_is_packed_by_scanning_its_label_then_its_item()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, codebar, active) VALUES (@p0, 'Prueba', @p0, 1)", tag & "E")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, user_id, tracking_number, tracking_number_exception, mediation_status) VALUES (@p0, 27, 1, 1, @p1, '', '')", tag, tag & "EMP01")
+        Dim sod = Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id, date_add) VALUES (@p0, @p1, 1, 6, NOW())", so, p)
+        FromMenu("EmpaqueBetaToolStripMenuItem1_Click", "WarehouseEmpaqueBeta", Sub(f)
+                                                                                   Scan(f, "TrackingNumberTXT", tag & "EMP01")
+                                                                                   Assert.Equal(1, Grid(f).Rows.Count)
+                                                                                   Scan(f, "ItemTxt", tag & "E")
+                                                                               End Sub)
+        Assert.Equal(2, CInt(DialogsTests.Db("SELECT sale_order_status_id FROM sale_order_detail WHERE sale_order_detail_id = @p0", sod)))
+        Assert.Equal(1L, Convert.ToInt64(DialogsTests.Db("SELECT COUNT(*) FROM m_order_shipping WHERE sale_order_detail_id = @p0 AND tracking_number = @p1 AND warehouse_id = 1", sod, tag & "EMP01")))
+    End Sub
+
+    <Fact>
+    Public Sub The_sales_close_log_lists_the_month_lines_with_their_total()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', (SELECT MIN(supplier_id) FROM supplier), 1)", tag & "C")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, carrier_id, user_id, mediation_status) VALUES (@p0, 27, 1, 4, 1, '')", tag)
+        For Each q In {1, 2}
+            Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id, date_add) VALUES (@p0, @p1, @p2, 50, 2, NOW())", so, p, q)
+        Next
+        FromMenu("BitacoraCierreVentasToolStripMenuItem_Click", "BitacoraCierreVentas", Sub(f)
+                                                                                           Ctl(Of TextBox)(f, "SearchTxt").Text = tag & "C"
+                                                                                           Pick(f, "CustomerIdLB", "--Todos--")
+                                                                                           Pick(f, "RadDropPeriodAAAA", Today.Year.ToString())
+                                                                                           Pick(f, "RadDropPeriodMM", Today.Month.ToString("00"))
+                                                                                           DialogsTests.Click(f, "Button3")
+                                                                                           Assert.Equal(2, Grid(f).Rows.Count)
+                                                                                           Assert.Equal(150D, CDec(f.Controls.Find("TXTTotalAmount", True)(0).Text))
+                                                                                       End Sub)
     End Sub
 End Class

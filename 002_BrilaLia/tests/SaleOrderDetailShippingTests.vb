@@ -79,6 +79,8 @@ Public Class SaleOrderDetailShippingTests
         Dim shown As New Dictionary(Of String, String)
         Using b As New BitacoraVentas
             b.Show()
+            ' No channel picked: every channel.
+            DirectCast(Ctl(b, "CustomerIdLB"), ListBox).ClearSelected()
             Ctl(b, "SearchTxt").Text = CStr(so)
             DialogsTests.Click(b, "Button3")
             Dim grid = DirectCast(Ctl(b, "DataGridView1"), DataGridView)

@@ -16,6 +16,14 @@ namespace Telerik.WinControls.UI
         public RadElement RootElement { get; } = new RadElement();
         public void BeginInit() { }
         public void EndInit() { }
+        bool loading;
+        /// <summary>Mono raises Load again when Load itself makes the form an MDI child (the handle is made anew); .NET raises it once.</summary>
+        protected override void OnLoad(EventArgs e)
+        {
+            if (loading) return;
+            loading = true;
+            try { base.OnLoad(e); } finally { loading = false; }
+        }
         /// <summary>Under Mono a modal form disposed with no result leaves the forms behind it disabled: end its dialog first, as .NET does.</summary>
         protected override void Dispose(bool disposing)
         {

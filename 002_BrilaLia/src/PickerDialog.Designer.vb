@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class WarehouseOperadorEnRuta
+Partial Class PickerDialog
     Inherits Telerik.WinControls.UI.RadForm
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
@@ -42,7 +42,7 @@ Partial Class WarehouseOperadorEnRuta
         Me.GroupBox1.Size = New System.Drawing.Size(396, 240)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Operadores"
+        Me.GroupBox1.Text = ""
         '
         'DataGridView1
         '
@@ -79,7 +79,7 @@ Partial Class WarehouseOperadorEnRuta
         Me.Button2.Text = "Cancelar"
         Me.Button2.ThemeName = "Fluent"
         '
-        'WarehouseOperadorEnRuta
+        'PickerDialog
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -87,10 +87,10 @@ Partial Class WarehouseOperadorEnRuta
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
-        Me.Name = "WarehouseOperadorEnRuta"
+        Me.Name = "PickerDialog"
         Me.RootElement.ApplyShapeToControl = True
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Operador en ruta"
+        Me.Text = ""
         Me.ThemeName = "Fluent"
         Me.GroupBox1.ResumeLayout(False)
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
