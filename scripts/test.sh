@@ -27,4 +27,8 @@ for i in $(seq 1 40); do (exec 3<>/dev/tcp/127.0.0.1/8765) 2>/dev/null && break;
 for d in 002_BrilaLia/tests/bin/Debug/net48 001_MerchantBLLWinForm/tests/bin/Debug/net48; do
   mkdir -p "$d/C:/MerchantExportCOL/guias" "$d/C:/MerchantExportCOL/inv" "$d/C:/MerchantExportCOL/return" "$d/C:/MerchantExport/Temp"
 done
-xvfb-run -a dotnet test BrilaLia.slnx --no-build -nologo
+# One test project after the other: both use the one database and the stand-in's state.
+rc=0
+xvfb-run -a dotnet test 002_BrilaLia/tests/BrilaLia.Tests.vbproj --no-build -nologo || rc=1
+xvfb-run -a dotnet test 001_MerchantBLLWinForm/tests/MerchantBLLWinForm.Tests.csproj --no-build -nologo || rc=1
+exit $rc

@@ -58,6 +58,7 @@ Public Class MenuScreensTests
     Private Shared Sub Pick(f As Form, list As String, text As String)
         Dim c As Object = f.Controls.Find(list, True)(0)
         Dim items As RadListDataItemCollection = c.Items
+        If TypeOf c Is ListBox Then c.ClearSelected() ' a click picks the item alone
         c.SelectedIndex = items.ToList().FindIndex(Function(i) i.Text = text)
     End Sub
 
@@ -70,7 +71,7 @@ Public Class MenuScreensTests
             Exec("INSERT INTO product (seller_sku, product_name, cost_tax_inc, active) VALUES (@p0, 'Prueba', 50, 1)", tag & sku)
         Next
         Dim head = "referencia;cliente_id;tipo_id;paqueteria_id;destinatario;apellido;cedula;direccion;barrio;ciudad;departamento;codigo_dane;telefono;email;costo_envio;sku;cantidad;precio;comentarios"
-        Dim row = Function(ref As String, sku As String) $"{ref};1;1;1;Juan Perez;Gomez;123456;Calle 1;Centro;Bogota;Cundinamarca;11001;3001234567;a@b.co;0;{sku};2;116;prueba"
+        Dim row = Function(ref As String, sku As String) $"{ref};27;1;1;Juan Perez;Gomez;123456;Calle 1;Centro;Bogota;Cundinamarca;11001;3001234567;a@b.co;0;{sku};2;116;prueba"
         Dim file = Path.Combine(Path.GetTempPath(), tag & ".csv")
         IO.File.WriteAllLines(file, {head, row(tag & "-1", tag & "A"), row(tag & "-1", tag & "B"), row(tag & "-2", tag & "B"), row(tag & "-3", tag & "X")})
 
