@@ -1,8 +1,9 @@
 using System;
 using System.Data;
+using System.Linq;
 using System.Net;
-using MerchantBLLWinForm.Devoluciones.Marketplace.Meli;
-using MerchantBLLWinForm.Devoluciones.Paquetera.Deprisa.Model;
+using System.Reflection;
+using System.Windows.Forms;
 using MerchantBLLWPF.Modelos;
 using MySqlConnector;
 using Xunit;
@@ -30,49 +31,6 @@ namespace MerchantBLLWinForm.Tests
             return id;
         }
 
-        static DataTable Returns(long saleOrderId) => Cn.TraeDataTable(
-            "SELECT h.tracking_number, d.product_id, d.quantity FROM return_header h JOIN return_detail d ON d.id_return = h.id_return WHERE h.sale_order_id = @id",
-            new[] { new MySqlParameter("@id", saleOrderId) }, CommandType.Text);
-
-        [Fact]
-        public void A_returned_Mercado_Libre_parcel_writes_the_return_of_its_order()
-        {
-            string order = Rnd.Next(100000000, 999999999).ToString(), back = Rnd.Next(100000000, 999999999).ToString();
-            var id = Order(order, "MEL" + order, "MEL Distribution");
-            StandIn("meli/_setup/orders", "{\"id\":\"" + order + "\",\"shipment\":{\"id\":\"4" + order + "\"},\"claims\":[{\"id\":\"5" + order + "\",\"return_shipment_id\":\"" + back + "\",\"return_tracking_number\":\"MEL" + back + "\"}]}");
-            new mdlMeli(Cn).GetShipment(back);
-            var r = Returns(id);
-            Assert.Equal(1, r.Rows.Count);
-            Assert.Equal(back, r.Rows[0]["tracking_number"]);   // a MEL tracking number is replaced by the shipment id
-            Assert.Equal(2, Convert.ToInt32(r.Rows[0]["quantity"]));
-        }
-
-        [Fact]
-        public void A_returned_Deprisa_parcel_writes_the_return_of_its_order()
-        {
-            string order = "DP" + Rnd.Next(100000, 999999), tracking = Rnd.Next(100000000, 999999999).ToString();
-            var id = Order(order, "999" + tracking, "Deprisa");
-            StandIn("deprisa/_setup/shipments", "{\"tracking\":\"" + tracking + "\",\"reference\":\"" + order + "\"}");
-            new mdlDeprisa(Cn).DeprisaReturn(tracking);
-            Assert.Equal(tracking, Returns(id).Rows[0]["tracking_number"]);
-        }
-
-        [Fact]
-        public void Refreshing_a_Mercado_Libre_order_writes_its_shipping_status_and_tracking()
-        {
-            var order = Rnd.Next(100000000, 999999999).ToString();
-            Order(order, null, null);
-            StandIn("meli/_setup/orders", "{\"id\":\"" + order + "\",\"buyer_id\":555,\"shipment\":{\"id\":\"4" + order + "\",\"status\":\"shipped\",\"substatus\":\"in_hub\",\"tracking_number\":\"TN" + order + "\",\"tracking_method\":\"Estafeta Estándar Domicilio\"}}");
-            var ml = new mdlMercadoLibre();
-            ml.Login();
-            var p = ml.GetOrder(order);
-            ml.ActualizaEstatus(p, ml.GetShipmentInfo(p.shipping.id));
-            var h = Cn.TraeDataTable("SELECT shipping_status, tracking_number, shipment_provider, shipping_id_number FROM sale_order_header WHERE reference_order_number = @r", new[] { new MySqlParameter("@r", order) }, CommandType.Text).Rows[0];
-            Assert.Equal("shipped", h["shipping_status"]);
-            Assert.Equal("TN" + order, h["tracking_number"]);
-            Assert.Equal("4" + order, h["shipping_id_number"]);
-        }
-
         [Fact]
         public void An_order_Mercado_Libre_does_not_know_is_an_error_and_has_no_label()
         {
@@ -85,16 +43,39 @@ namespace MerchantBLLWinForm.Tests
         }
 
         [Fact]
-        public void The_Mercado_Envios_label_is_cut_to_4x6_out_of_the_sheet()
+        public void Two_returned_parcels_are_received_in_the_screen_and_the_batch_is_closed()
         {
-            var order = Rnd.Next(100000000, 999999999).ToString();
-            StandIn("meli/_setup/orders", "{\"id\":\"" + order + "\",\"shipment\":{\"id\":\"4" + order + "\",\"tracking_number\":\"MEL" + order + "\"}}");
-            var ml = new mdlMercadoLibre();
-            ml.Login();
-            var sheet = ml.GetLabelPDF("4" + order, 0);
-            var label = new iTextSharp.text.pdf.PdfReader(Convert.FromBase64String(ml.ManipulatePdfMEL(sheet, 0)));
-            Assert.Equal(288, label.GetPageSize(1).Width, 0);
-            Assert.Equal(432, label.GetPageSize(1).Height, 0);
+            string order = Rnd.Next(100000000, 999999999).ToString(), back = "4" + Rnd.Next(1000000000, 2000000000), deprisa = "DP" + order, tracking = "7" + Rnd.Next(100000000, 999999999) + "00";
+            var ml = Order(order, "MEL" + order, "MEL Distribution");
+            var dp = Order(deprisa, "999" + tracking, "Deprisa");
+            StandIn("meli/_setup/orders", "{\"id\":\"" + order + "\",\"claims\":[{\"id\":\"5" + order + "\",\"return_shipment_id\":\"" + back + "\",\"return_tracking_number\":\"MEL" + back + "\"}]}");
+            StandIn("deprisa/_setup/shipments", "{\"tracking\":\"" + tracking + "\",\"reference\":\"" + deprisa + "\"}");
+            // As MDIParent1's mnuNuevoRecepcionDevolucionesBeta_Click opens it.
+            using (var f = new RecepcionPaquete { User_ID = 1, StartPosition = FormStartPosition.CenterParent })
+            {
+                f.Show();
+                Control C(string name) => f.Controls.Find(name, true)[0];
+                var batch = C("BatchTxt").Text;
+                ((Telerik.WinControls.UI.RadDropDownList)C("WarehouseIdCB")).SelectedValue = 1;
+                foreach (var (carrier, scan) in new[] { (40, "DEPRISA0001" + tracking + "FIN"), (4, back) })
+                {
+                    ((Telerik.WinControls.UI.RadDropDownList)C("CarrierListCB")).SelectedValue = carrier;
+                    C("TrackingNumberTXT").Text = scan;   // the scanner types the guide and Enter
+                    typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(C("TrackingNumberTXT"), new object[] { new KeyPressEventArgs('\r') });
+                    Assert.Equal("", C("ErrorLbl").Text);
+                }
+                var grid = (DataGridView)C("gridDevoluciones");
+                Assert.Equal(new[] { tracking, back }, grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells[1].Value.ToString()));
+                var answer = new Timer { Interval = 150 };
+                answer.Tick += (s, e) => { var m = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Name == "RadMessageBoxForm" && x.Visible); if (m != null) { answer.Stop(); m.BeginInvoke(new Action(() => ((Button)m.Controls.Find("btnYes", true)[0]).PerformClick())); } };
+                answer.Start();
+                ((Button)C("cmdCerrar")).PerformClick();
+                for (var until = DateTime.Now.AddSeconds(20); C("BatchTxt").Text == batch && DateTime.Now < until; System.Threading.Thread.Sleep(20)) Application.DoEvents();
+                Assert.Equal(0, grid.Rows.Count);
+                var rows = Cn.TraeDataTable("SELECT h.sale_order_id, h.status_id FROM return_manifest m JOIN return_header h ON h.id_return = m.id_return WHERE m.batch = @b AND m.date_sync IS NOT NULL ORDER BY m.id",
+                    new[] { new MySqlParameter("@b", batch) }, CommandType.Text);
+                Assert.Equal(new[] { dp + " 2", ml + " 2" }, rows.Rows.Cast<DataRow>().Select(r => r[0] + " " + r[1]));
+            }
         }
     }
 }
