@@ -111,7 +111,7 @@ create table purchase_order_header (purchase_order_id int auto_increment primary
   total_tax_inc decimal(18,4) default 0, total_tax_exc decimal(18,4) default 0, appointment_date datetime, appointment_contact varchar(150), operator_id int,
   cancel_reason varchar(255), cancel_type varchar(50), canceled_by int, completed_date datetime, zoho_container_id varchar(100), user_id int,
   date_add datetime default current_timestamp, key (supplier_id));
-create table purchase_order_detail (purchase_order_detail_id int auto_increment primary key, purchase_order_id int, product_id int, quantity int default 0, quantity_rec int default 0,
+create table purchase_order_detail (purchase_order_detail_id int auto_increment primary key, purchase_order_id int, product_id int, quantity int default 0, quantity_rec int,
   unit_cost_tax_exc decimal(18,4) default 0, unit_cost_tax_inc decimal(18,4) default 0, discount decimal(18,4) default 0, purchase_order_status_id int default 1,
   purchase_type int default 1, linio_order_number varchar(100), combination varchar(150), invoice_nbr varchar(100), invoice_amount decimal(18,4), paynote_id int,
   reception_date datetime, user_id int, date_add datetime default current_timestamp, key (purchase_order_id), key (product_id), key (invoice_nbr));

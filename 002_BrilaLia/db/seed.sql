@@ -9,7 +9,7 @@ insert into sale_order_payment_list (payment_id, payment_name) values (1,'Mercad
 insert ignore into sale_mkp_status (status_name) values ('delivered'),('shipped'),('RECEIVED'),('buffered'),('manufacturing'),('CANCELED'),('cancelled'),('CLOSED'),('REFUNDED'),('NA'),('ready_to_ship'),('not_delivered');
 insert into sale_mediation_status (mediaton_status) values ('dispute_opened'),('dispute_closed'),('return_closed');
 insert into purchase_order_status (purchase_order_status_id, status_name) values
- (1,'Nueva'),(2,'Recibida'),(3,'Recibida incompleta'),(4,'En transito'),(5,'Cancelada'),(6,'PENDIENTE DE RECEPCIÓN'),(7,'Pendiente Parcialmente recibida');
+ (1,'Nueva'),(2,'Recibida'),(3,'Recibida incompleta'),(4,'Cancelada'),(5,'Programada'),(6,'PENDIENTE DE RECEPCIÓN'),(7,'Pendiente Parcialmente recibida');
 insert into purchase_order_substatus (purchase_order_substatus_id, substatus_name) values (1,'En tiempo'),(2,'Retrasada'),(3,'Con incidencia');
 insert into purchase_payment_status (purchase_payment_status_id, purchase_payment_status_name) values (1,'Pendiente de pago'),(2,'Pagada parcial'),(3,'Pagada');
 insert into purchase_type (id_purchase_type, purchase_type_name) values (1,'Nacional'),(2,'Importacion'),(3,'Consignacion'),(10,'Dropshipping');
