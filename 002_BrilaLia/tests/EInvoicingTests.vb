@@ -6,19 +6,11 @@ Imports System.Reflection
 
 Public Class EInvoicingTests
     Private Shared ReadOnly Tag As String = Date.Now.ToString("HHmmssfff")
-    ''' <summary>The file the open-file dialogs pick.</summary>
+    ''' <summary>The file the open-file dialogs pick, or the folder the folder picker picks.</summary>
     Private Shared Workbook As String
 
     Private Shared Function Db(sql As String, ParamArray p() As Object) As Object
-        Using cn As New MySqlConnection(Configuration.ConfigurationManager.ConnectionStrings("merchantu").ConnectionString)
-            cn.Open()
-            Using cmd As New MySqlCommand(sql, cn)
-                For i As Integer = 0 To p.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, p(i))
-                Next
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
+        Return DialogsTests.Db(sql, p)
     End Function
 
     ''' <summary>A one-line Colombian order shipped to <paramref name="city"/>; returns its sale_order_id.</summary>
@@ -60,6 +52,12 @@ Public Class EInvoicingTests
                                        name.Text = If(f.Text = "Guardar PDF", IO.Path.Combine(IO.Path.GetTempPath(), name.Text), Workbook)
                                        seen.Add(name.Text)
                                        f.BeginInvoke(New Action(AddressOf all.OfType(Of Button)().First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick))
+                                   ElseIf f.Text = "Browse For Folder" Then
+                                       ' Mono's folder picker (its tree reaches no folder outside Desktop): the picker is given the folder, then OK.
+                                       Dim tree = Descendants(f).OfType(Of TreeView)().First()
+                                       DirectCast(tree.GetType().GetField("parentDialog", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tree), FolderBrowserDialog).SelectedPath = Workbook
+                                       seen.Add(f.Text)
+                                       f.BeginInvoke(New Action(AddressOf Descendants(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick))
                                    ElseIf f.Text = "Numero de Indice" Then
                                        seen.Add(f.Text)
                                        f.BeginInvoke(New Action(AddressOf Descendants(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick))
@@ -205,13 +203,26 @@ Public Class EInvoicingTests
     End Sub
 
     <Fact>
-    Public Sub ExportacionPdfWritesTheInvoicePdf()
-        Dim ref = "PDF-" & Tag
-        Dim soid = SearchableOrders(ref)(0)
-        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), ref & ".pdf")
-        Aplicar("Exportacion PDF", ref, Function() IO.File.Exists(file))
+    Public Sub ExportacionPdfWritesTheInvoicePdfOrAZipOfThem()
+        Dim refs = {"PDF1-" & Tag, "PDF2-" & Tag}
+        Dim soids = SearchableOrders(refs)
+        For i = 0 To 1
+            Aplicar("Fac.Cliente Final/Automatica", Lines(soids(i), refs(i)))
+        Next
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), refs(0) & ".pdf")
+        Aplicar("Exportacion PDF", refs(0), Function() IO.File.Exists(file))
         Assert.Equal("%PDF", IO.File.ReadAllText(file).Substring(0, 4))
+        ' Two orders: a ZIP in the chosen folder (Workbook names it here) with each invoice's PDF.
+        Workbook = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "PDF-" & Tag)).FullName
+        Dim zip = Function() IO.Directory.GetFiles(Workbook, "*.zip").FirstOrDefault()
+        Aplicar("Exportacion PDF", String.Join(",", refs), Function() zip() IsNot Nothing AndAlso IO.Directory.GetDirectories(Workbook).Length = 0)
+        Dim unzipped = IO.Path.Combine(Workbook, "x")
+        IO.Compression.ZipFile.ExtractToDirectory(zip(), unzipped)
+        Assert.Equal(refs.Select(Function(r) r & ".pdf"), IO.Directory.GetFiles(unzipped).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(n) n))
+        For i = 0 To 1
+            Dim page = New iTextSharp.text.pdf.PdfReader(IO.Path.Combine(unzipped, refs(i) & ".pdf")).GetPageContent(1)
+            Assert.Contains($" {SavedInvoice(soids(i))})Tj", Text.Encoding.ASCII.GetString(page))
+        Next
     End Sub
 
     ''' <summary>Logs in (ModelUser.ds_userinfo, as Loginfrm does) as the seller of the order.</summary>
