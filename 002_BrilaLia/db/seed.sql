@@ -22,6 +22,8 @@ insert into payment_form (payment_form_id, payment_form_name) values (1,'Contado
 insert into bank_name (bank_id, bank_name) values (1,'BBVA'),(2,'Banorte'),(3,'Santander'),(4,'HSBC'),(5,'Citibanamex');
 insert into Bank_Name_COL (BANK_ID, bank_name) values (1,'Bancolombia'),(2,'Davivienda'),(3,'Banco de Bogota'),(4,'BBVA Colombia'),(5,'Nequi');
 insert into supplier_type (supplier_type_id, supplier_type_name) values (1,'Nacional'),(2,'Internacional'),(3,'Dropshipping');
+-- Supplier 54 is the one PurchaseSaleOrderList leaves out of its list.
+insert into supplier (supplier_id, supplier_name, active) values (54, 'Proveedor 54', 1);
 insert into company (company_id, company_name) values (1,'Merchant U');
 insert into channel (channel_id, channel_name) values (1,'Mercado Libre'),(2,'Amazon'),(3,'Linio'),(4,'Walmart'),(5,'Claro Shop');
 insert into product_type (product_type_id, product_type_name) values (1,'Producto'),(2,'Kit'),(3,'Servicio');

@@ -20,6 +20,11 @@ Public Class MenuScreensTests
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>A user of the test's own as the seller of its order: the screens join the order's user, and other tests delete theirs.</summary>
+    Private Function Seller() As Object
+        Return Exec("INSERT INTO `user` (user_name, active) VALUES (@p0, 1)", tag & "S")
+    End Function
+
     ''' <summary>
     ''' Logs in a warehouse 1 user (allowed to handle returns) as MDIParent1 starts, clicks the menu item (runs its handler) and hands its
     ''' screen to act; the main window is closed after.
@@ -155,8 +160,8 @@ Public Class MenuScreensTests
     Public Sub A_sale_line_needing_purchase_is_sent_to_a_supplier_warehouse_for_dropshipping()
         Dim wh = Exec("INSERT INTO warehouse (warehouse_name, reference, warehouse_type_id, active) VALUES (@p0, @p0, 3, 1)", tag)
         Dim loc = Exec("INSERT INTO location (location_name, warehouse_id, location_type_id, active) VALUES (@p0, @p1, 1, 1)", tag, wh)
-        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', (SELECT MIN(supplier_id) FROM supplier), 1)", tag & "D")
-        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, carrier_id, user_id, mediation_status) VALUES (@p0, 27, 1, 4, 1, '')", tag)
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', @p1, 1)", tag & "D", Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag))
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, carrier_id, user_id, mediation_status) VALUES (@p0, 27, 1, 4, @p1, '')", tag, Seller())
         Dim sod = Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id) VALUES (@p0, @p1, 1, 1)", so, p)
         FromMenu("ListaDeVentasToolStripMenuItem_Click", "PurchaseSaleOrderList", Sub(f)
                                                                                      Ctl(Of TextBox)(f, "SearchTxt").Text = tag & "D"
@@ -265,7 +270,7 @@ Public Class MenuScreensTests
     <Fact>
     Public Sub An_order_is_packed_by_scanning_its_label_then_its_item()
         Dim p = Exec("INSERT INTO product (seller_sku, product_name, codebar, active) VALUES (@p0, 'Prueba', @p0, 1)", tag & "E")
-        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, user_id, tracking_number, tracking_number_exception, mediation_status) VALUES (@p0, 27, 1, 1, @p1, '', '')", tag, tag & "EMP01")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, user_id, tracking_number, tracking_number_exception, mediation_status) VALUES (@p0, 27, 1, @p2, @p1, '', '')", tag, tag & "EMP01", Seller())
         Dim sod = Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id, date_add) VALUES (@p0, @p1, 1, 6, NOW())", so, p)
         FromMenu("EmpaqueBetaToolStripMenuItem1_Click", "WarehouseEmpaqueBeta", Sub(f)
                                                                                    Scan(f, "TrackingNumberTXT", tag & "EMP01")
@@ -278,8 +283,8 @@ Public Class MenuScreensTests
 
     <Fact>
     Public Sub The_sales_close_log_lists_the_month_lines_with_their_total()
-        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', (SELECT MIN(supplier_id) FROM supplier), 1)", tag & "C")
-        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, carrier_id, user_id, mediation_status) VALUES (@p0, 27, 1, 4, 1, '')", tag)
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', @p1, 1)", tag & "C", Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag))
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, carrier_id, user_id, mediation_status) VALUES (@p0, 27, 1, 4, @p1, '')", tag, Seller())
         For Each q In {1, 2}
             Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id, date_add) VALUES (@p0, @p1, @p2, 50, 2, NOW())", so, p, q)
         Next
