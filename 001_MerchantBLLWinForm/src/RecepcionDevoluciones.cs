@@ -2,10 +2,7 @@ using System;
 using System.Data;
 using System.Windows.Forms;
 using MerchantBLLWinForm.Devoluciones.Repository;
-using MerchantBLLWPF.Modelos;
-using MySqlConnector;
 using Telerik.WinControls;
-using Telerik.WinControls.UI;
 
 namespace MerchantBLLWinForm
 {
@@ -13,47 +10,35 @@ namespace MerchantBLLWinForm
     /// The returns reception batches made by RecepcionPaquete (return_manifest), one row per batch;
     /// a double click shows the received returns of the batch below.
     /// </summary>
-    public partial class RecepcionDevoluciones : RadForm
+    public partial class RecepcionDevoluciones : ListadoBusqueda
     {
-        public int User_ID { get; set; }
-        public DataTable Datos { get; private set; }
-
         public RecepcionDevoluciones()
         {
             this.InitializeComponent();
         }
 
-        private void RecepcionDevoluciones_Load(object sender, EventArgs e)
+        protected override string Unidad => "lotes";
+        protected override string NombreExportar => "recepcion_devoluciones";
+
+        protected override string Consulta(string buscar)
         {
-            dtpDesde.Value = DateTime.Today.AddDays(-7);
-            dtpHasta.Value = DateTime.Today;
+            string sql = @"SELECT rm.batch, c.carrier_name, w.reference AS almacen, u.user_name, MIN(rm.date_created) AS date_created,
+                COUNT(rm.id) AS total, COUNT(rm.date_sync) AS sincronizados
+                FROM return_manifest rm
+                INNER JOIN carrier c ON c.carrier_id = rm.carrier_id
+                INNER JOIN warehouse w ON w.warehouse_id = rm.warehouse_id
+                INNER JOIN `user` u ON u.user_id = rm.user_id
+                WHERE rm.date_created >= @d1 AND rm.date_created < @d2";
+            if (buscar != "")
+                sql += " AND rm.batch IN (SELECT batch FROM return_manifest WHERE batch LIKE @l OR trackingnumber_return = @s)";
+            return sql + " GROUP BY rm.batch, c.carrier_name, w.reference, u.user_name ORDER BY date_created DESC";
         }
 
-        private void cmdBuscar_Click(object sender, EventArgs e)
+        /// <summary>A new search empties the batch shown below.</summary>
+        protected override void cmdBuscar_Click(object sender, EventArgs e)
         {
-            try
-            {
-                string sql = @"SELECT rm.batch, c.carrier_name, w.reference AS almacen, u.user_name, MIN(rm.date_created) AS date_created,
-                    COUNT(rm.id) AS total, COUNT(rm.date_sync) AS sincronizados
-                    FROM return_manifest rm
-                    INNER JOIN carrier c ON c.carrier_id = rm.carrier_id
-                    INNER JOIN warehouse w ON w.warehouse_id = rm.warehouse_id
-                    INNER JOIN `user` u ON u.user_id = rm.user_id
-                    WHERE rm.date_created >= @d1 AND rm.date_created < @d2";
-                string buscar = txtBuscar.Text.Trim();
-                if (buscar != "")
-                    sql += " AND rm.batch IN (SELECT batch FROM return_manifest WHERE batch LIKE @l OR trackingnumber_return = @s)";
-                Datos = new clsConexion().TraeDataTable(sql + " GROUP BY rm.batch, c.carrier_name, w.reference, u.user_name ORDER BY date_created DESC", new MySqlParameter[] {
-                    new MySqlParameter("@d1", dtpDesde.Value.Date), new MySqlParameter("@d2", dtpHasta.Value.Date.AddDays(1)),
-                    new MySqlParameter("@s", buscar), new MySqlParameter("@l", "%" + buscar + "%") }, CommandType.Text);
-                grid.DataSource = Datos;
-                gridDetalle.DataSource = null;
-                GroupBox1.Text = "Busqueda - Resultado: " + Datos.Rows.Count.ToString("N0") + " lotes";
-            }
-            catch (Exception ex)
-            {
-                RadMessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, RadMessageIcon.Error);
-            }
+            gridDetalle.DataSource = null;
+            base.cmdBuscar_Click(sender, e);
         }
 
         private void grid_CellDoubleClick(object sender, DataGridViewCellEventArgs e)
@@ -65,10 +50,10 @@ namespace MerchantBLLWinForm
         }
 
         /// <summary>Exports the batch shown below when there is one, else the list of batches.</summary>
-        private void cmdExportar_Click(object sender, EventArgs e)
+        protected override void cmdExportar_Click(object sender, EventArgs e)
         {
             if (gridDetalle.DataSource is DataTable detalle) Exportar.Guardar(detalle, "recepcion_devoluciones_detalle");
-            else Exportar.Guardar(Datos, "recepcion_devoluciones");
+            else base.cmdExportar_Click(sender, e);
         }
     }
 }
