@@ -1,7 +1,6 @@
 ' Jobs of issue 10 run through the program: the user logs in as MDIParent1 starts, the screen opens through its menu
 ' handler (the menu items are hidden), and the marketplaces and Pegaso are the stand-in services.
 Imports System.Net
-Imports System.Reflection
 
 Public Class BalanceCatalogueTests
     Private Shared ReadOnly Rnd As New Random()
@@ -22,17 +21,7 @@ Public Class BalanceCatalogueTests
     Private Shared Function OpenFromMenu(handler As String, screen As String, ByRef mdi As Form) As Form
         DialogsTests.Db("DELETE FROM `user` WHERE user_name = 'bct_user'")
         DialogsTests.Db("INSERT INTO `user` (user_name, user_fullname, email, password, active, product_edit, product_publication_actions) VALUES ('bct_user', 'Prueba BCT', 'bct@test.local', 'bct-clave', 1, 1, 1)")
-        DialogsTests.Answer(("Loginfrm", Sub(f)
-                                            DialogsTests.Find(f, "UserTxt").Text = "bct_user"
-                                            DialogsTests.Find(f, "PasswordTxt").Text = "bct-clave"
-                                            DialogsTests.Click(f, "LoginBtn")
-                                        End Sub))
-        Dim myProject As Type = GetType(MDIParent1).Assembly.GetType("BrilaLia.My.MyProject")
-        Dim forms As Object = myProject.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        mdi = forms.GetType().GetProperty("MDIParent1").GetValue(forms)
-        mdi.Show()
-        mdi.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mdi, {mdi, EventArgs.Empty})
-        Return mdi.MdiChildren.Last(Function(f) f.Name = screen)
+        Return DialogsTests.OpenFromMenu("bct_user", "bct-clave", handler, screen, mdi)
     End Function
 
     Private Shared Sub PickAction(f As Form, action As String)

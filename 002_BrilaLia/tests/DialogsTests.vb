@@ -53,6 +53,23 @@ Public Class DialogsTests
         t.Start()
     End Sub
 
+    ''' <summary>
+    ''' Starts the program's main window as the user logs in (MDIParent1_Load shows Loginfrm), clicks a menu item
+    ''' (runs its handler) and returns its screen; mdi is the main window, for the caller to close.
+    ''' </summary>
+    Friend Shared Function OpenFromMenu(user As String, password As String, handler As String, screen As String, ByRef mdi As Form) As Form
+        Answer(("Loginfrm", Sub(f)
+                                Find(f, "UserTxt").Text = user
+                                Find(f, "PasswordTxt").Text = password
+                                Click(f, "LoginBtn")
+                            End Sub))
+        Dim forms As Object = GetType(MDIParent1).Assembly.GetType("BrilaLia.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        mdi = forms.GetType().GetProperty("MDIParent1").GetValue(forms)
+        mdi.Show()
+        mdi.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mdi, {mdi, EventArgs.Empty})
+        Return mdi.MdiChildren.Last(Function(f) f.Name = screen)
+    End Function
+
     Friend Shared Function Find(f As Form, name As String) As Control
         Return f.Controls.Find(name, True)(0)
     End Function

@@ -32,19 +32,11 @@ Public Class MenuScreensTests
     Private Sub FromMenu(handler As String, screen As String, act As Action(Of Form))
         Dim user = tag & "U" & New Random().Next(1000, 9999).ToString()
         Exec("INSERT INTO `user` (user_name, user_fullname, email, password, warehouse_id, active, warehouse_returns) VALUES (@p0, 'Prueba MNU', @p1, 'clave', 1, 1, 1)", user, user & "@x.co")
-        DialogsTests.Answer(("Loginfrm", Sub(f)
-                                            DialogsTests.Find(f, "UserTxt").Text = user
-                                            DialogsTests.Find(f, "PasswordTxt").Text = "clave"
-                                            DialogsTests.Click(f, "LoginBtn")
-                                        End Sub))
-        Dim forms As Object = GetType(MDIParent1).Assembly.GetType("BrilaLia.My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Dim mdi As Form = forms.GetType().GetProperty("MDIParent1").GetValue(forms)
-        mdi.Show()
+        Dim mdi As Form = Nothing
         Try
-            mdi.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mdi, {mdi, EventArgs.Empty})
-            act(mdi.MdiChildren.Last(Function(f) f.Name = screen))
+            act(DialogsTests.OpenFromMenu(user, "clave", handler, screen, mdi))
         Finally
-            mdi.Close()
+            mdi?.Close()
         End Try
     End Sub
 
