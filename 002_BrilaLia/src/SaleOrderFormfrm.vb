@@ -456,7 +456,7 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
             TotalItems = TotalItems + 1
             TotPieces += DataGridView1.Rows(i).Cells("quantity").Value
             TotalPrice += DataGridView1.Rows(i).Cells("total").Value
-            TotalCost += DataGridView1.Rows(i).Cells("cost").Value
+            TotalCost += DataGridView1.Rows(i).Cells("quantity").Value * DataGridView1.Rows(i).Cells("cost").Value
         Next
 
         ' Writing this box fires TxtExtendedPrice_TextChanged when the text changes, which clears

@@ -319,5 +319,6 @@ Public Class DialogsTests
         Assert.Equal("Orden de Venta creada: " & so_id, shown)
         Assert.Equal("2:150.00 3:100.00", CStr(Db("SELECT GROUP_CONCAT(payment_id, ':', ROUND(mount, 2) ORDER BY id SEPARATOR ' ') FROM sale_order_pays WHERE sale_order_id = @p0", so_id)))
         Assert.Equal("2 3", CStr(Db("SELECT CONCAT(COUNT(*), ' ', SUM(quantity)) FROM sale_order_detail WHERE sale_order_id = @p0", so_id)))
+        Assert.Equal(120D, CDec(Db("SELECT total_cost_tax_inc FROM sale_order_header WHERE sale_order_id = @p0", so_id)))
     End Sub
 End Class
