@@ -101,14 +101,14 @@ Partial Public Class BitacoraVentas
             SaleOrderDetailForm.ProductNameTxt.Text = DataGridView1.CurrentRow.Cells("product_name").Value
             SaleOrderDetailForm.SaleOrderStatusIdTxt.Text = DataGridView1.CurrentRow.Cells("sale_order_status_id").Value
             SaleOrderDetailForm.SaleOrderStatusNameTxt.Text = DataGridView1.CurrentRow.Cells("status_name").Value
-            If IsDBNull(DataGridView1.CurrentRow.Cells("shipping_recipient").Value) Then
+            If IsDBNull(DataGridView1.CurrentRow.Cells("payment_name").Value) Then
                 SaleOrderDetailForm.PaymentNameTxt.Text = "NA"
             Else
-                SaleOrderDetailForm.PaymentNameTxt.Text = DataGridView1.CurrentRow.Cells("shipping_recipient").Value
+                SaleOrderDetailForm.PaymentNameTxt.Text = DataGridView1.CurrentRow.Cells("payment_name").Value
             End If
 
 
-            ' A missing shipping id shows as 0, unlike the recipient, which falls back to "NA".
+            ' A missing shipping id shows as 0, unlike the payment name, which falls back to "NA".
             If IsDBNull(DataGridView1.CurrentRow.Cells("shipping_id_number").Value) Then
                 SaleOrderDetailForm.ShippingIdNumberTxt.Text = 0
             Else
@@ -206,14 +206,15 @@ Partial Public Class BitacoraVentas
                 .TXTProductID.Text = _ProductID
                 .ShowDialog()
             End With
-        ElseIf e.ColumnIndex = 45 Then
+        ElseIf e.ColumnIndex = 46 Then
             Dim Tipo As BitacoraVentas_ListaFacturas.Tipo = BitacoraVentas_ListaFacturas.Tipo.Factura
             Dim _sale_order_id As String = DataGridView1.CurrentRow.Cells("sale_order_id").Value
             Dim _CustomerID As String = DataGridView1.CurrentRow.Cells("customer_id").Value
             BitacoraVentas_ListaFacturas.sale_order_id = _sale_order_id
             BitacoraVentas_ListaFacturas.customer_id = _CustomerID
+            BitacoraVentas_ListaFacturas._Tipo = Tipo
             BitacoraVentas_ListaFacturas.ShowDialog()
-        ElseIf e.ColumnIndex = 46 Then
+        ElseIf e.ColumnIndex = 47 Then
             Dim Tipo As BitacoraVentas_ListaFacturas.Tipo = BitacoraVentas_ListaFacturas.Tipo.Notas
             Dim _sale_order_id As String = DataGridView1.CurrentRow.Cells("sale_order_id").Value
             Dim _CustomerID As String = DataGridView1.CurrentRow.Cells("customer_id").Value

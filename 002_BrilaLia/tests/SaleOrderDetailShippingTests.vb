@@ -87,18 +87,29 @@ Public Class SaleOrderDetailShippingTests
             Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("sale_order_id").Value) = so)
             grid.CurrentCell = row.Cells(2)
             DialogsTests.Answer(("SaleOrderDetailForm", Sub(f)
-                                                            For Each n In {"SaleOrderIdTxt", "SellerSkuTxt", "CarrierTxt", "isKitLBL"}
+                                                            For Each n In {"SaleOrderIdTxt", "SellerSkuTxt", "CarrierTxt", "isKitLBL", "PaymentNameTxt"}
                                                                 shown(n) = Ctl(f, n).Text
                                                             Next
                                                             shown("tabs") = String.Join(",", DirectCast(Ctl(f, "MainTab"), TabControl).TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
                                                             f.Close()
                                                         End Sub))
             GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(2, row.Index)})
+            ' Notas, then Facturas: each opens the list in its own mode.
+            shown("lists") = ""
+            For Each column In {"Total_notas", "Total_facturas"}
+                DialogsTests.Answer(("BitacoraVentas_ListaFacturas", Sub(f)
+                                                                         shown("lists") &= f.Text & "|"
+                                                                         f.Close()
+                                                                     End Sub))
+                GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row.Index)})
+            Next
         End Using
         Assert.Equal(CStr(so), shown("SaleOrderIdTxt"))
         Assert.Equal(CStr(Db("SELECT p.seller_sku FROM sale_order_detail d JOIN product p ON p.product_id = d.product_id WHERE d.sale_order_id = @p0", so)), shown("SellerSkuTxt"))
         Assert.Equal("Coordinadora", shown("CarrierTxt"))
         Assert.Equal("TabPage1,TabPage4", shown("tabs"))
+        Assert.Equal(CStr(Db("SELECT payment_name FROM sale_order_payment_list WHERE payment_id = 1")), shown("PaymentNameTxt"))
+        Assert.Equal("Notas de Crédito del Pedido|Facturas del Pedido|", shown("lists"))
     End Sub
 
     <Fact>
