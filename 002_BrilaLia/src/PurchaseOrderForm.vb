@@ -101,6 +101,7 @@ Public Class PurchaseOrderForm
                 HourAppointment.Value = _DataSetPOH.Tables(0).Rows(0)("appointment_date")
             End If
             AppointmentContactTXT.Text = _DataSetPOH.Tables(0).Rows(0)("appointment_contact").ToString
+            PaymentFormCB.SelectedIndex = Math.Max(0, PaymentFormCB.FindStringExact(_DataSetPOH.Tables(0).Rows(0)("payment_form").ToString))
 
             LoadProductListSuggestByProductName(_ds_product_list)
             LoadProductListSuggestBySellerSku(_ds_product_list)
@@ -644,14 +645,13 @@ Public Class PurchaseOrderForm
         'Cita con proveedor antes de la llegada
         Dim _datetime_appointment As DateTime
         Try
-            ' Joins the date and time pickers' texts into one value. If the text does not parse,
-            ' the appointment falls back to tomorrow at the current time.
-            _datetime_appointment = System.Convert.ToDateTime(DateAppointment.Text & " " & HourAppointment.Text)
+            ' Joins the date picker's day and the hour picker's time of day into one value.
+            _datetime_appointment = DateAppointment.Value.Date + HourAppointment.Value.TimeOfDay
         Catch ex As Exception
             _datetime_appointment = DateTime.Now.AddDays(1)
         End Try
 
-        _appointment_date_received = String.Format("{0:yyyy-MM-dd hh:mm:ss}", _datetime_appointment)
+        _appointment_date_received = String.Format("{0:yyyy-MM-dd HH:mm:ss}", _datetime_appointment)
         _appointment_contact_received = AppointmentContactTXT.Text
 
         If _rowscount <= 0 Then

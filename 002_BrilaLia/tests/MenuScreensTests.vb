@@ -217,6 +217,27 @@ Public Class MenuScreensTests
     End Sub
 
     <Fact>
+    Public Sub An_opened_purchase_order_saves_its_payment_form_and_the_hour_picked()
+        Dim supplier = Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag)
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', @p1, 1)", tag & "P", supplier)
+        Dim po = Exec("INSERT INTO purchase_order_header (company_id, supplier_id, reference, purchase_type_id, purchase_order_status_id, payment_form, appointment_date, date_add) " &
+                      "VALUES (1, @p0, @p1, 1, 1, 'Credito 30', '2027-03-05 10:00:00', NOW())", supplier, tag)
+        Exec("INSERT INTO purchase_order_detail (purchase_order_id, product_id, quantity, unit_cost_tax_inc, unit_cost_tax_exc, purchase_type, combination, purchase_order_status_id) VALUES (@p0, @p1, 2, 116, 100, 1, '', 1)", po, p)
+        FromMenu("ListaDeOrdenesDeCompraToolStripMenuItem_Click", "PurchaseOrderList", Sub(f)
+                                                                                          Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                                                          DialogsTests.Click(f, "Button3")
+                                                                                          Grid(f).CurrentCell = Grid(f).Rows(0).Cells("purchase_order_id")
+                                                                                          GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(f), {New DataGridViewCellEventArgs(Grid(f).CurrentCell.ColumnIndex, 0)})
+                                                                                          Dim order = f.MdiParent.MdiChildren.Last(Function(c) c.Name = "PurchaseOrderForm")
+                                                                                          ' The Cita tab is never shown; the user picks 19:30 there.
+                                                                                          Ctl(Of DateTimePicker)(order, "HourAppointment").Value = New Date(2027, 3, 5, 19, 30, 0)
+                                                                                          DialogsTests.Answer(MsgOk)
+                                                                                          DialogsTests.Click(order, "Button1")
+                                                                                      End Sub)
+        Assert.Equal("Credito 30 2027-03-05 19:30:00", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', payment_form, appointment_date) FROM purchase_order_header WHERE purchase_order_id = @p0", po)))
+    End Sub
+
+    <Fact>
     Public Sub A_refund_saved_from_Nuevo_Reembolso_shows_in_the_refund_list()
         Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
