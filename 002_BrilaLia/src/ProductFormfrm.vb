@@ -646,7 +646,7 @@ Public Class ProductFormfrm
 
                     ' New products are always created with active "1". The Activo checkbox is read
                     ' only on the update path.
-                    Dim new_product_id As Integer = ModelProduct._addProduct(product_name, product_type_id, supplier_sku, oem_sku, seller_sku, marca, codebar, upc, "1", category_id, supplier_id, cost_tax_inc, original_price, "0", v_weight, weight, height, length, width, user_id, "0", "0", "0", "0", package_q, avoid_packing_count, box_weight, box_height, box_length, box_width, box_q)
+                    Dim new_product_id As Integer = ModelProduct._addProduct(product_name, product_type_id, supplier_sku, oem_sku, seller_sku, marca, codebar, upc, "1", category_id, supplier_id, cost_tax_inc, product_price, "0", v_weight, weight, height, length, width, user_id, "0", "0", "0", "0", package_q, avoid_packing_count, box_weight, box_height, box_length, box_width, box_q)
 
                     ' _addProduct returns 0 for a failed insert, and then nothing else is sent or
                     ' stored.
@@ -709,7 +709,7 @@ Public Class ProductFormfrm
 
                     ' is_kit is taken from the checkbox here and overwrites the flag that Button5
                     ' sets from the kit grid.
-                    ModelProduct._ProductFullUpdate(product_name, product_type_id, supplier_sku, oem_sku, seller_sku, marca, codebar, upc, active, category_id, supplier_id, cost_tax_inc, original_price, "0", v_weight, weight, height, length, width, user_id, product_id, "0", "0", "0", is_kit, package_q, avoid_packing_count, box_weight, box_height, box_length, box_width, box_q)
+                    ModelProduct._ProductFullUpdate(product_name, product_type_id, supplier_sku, oem_sku, seller_sku, marca, codebar, upc, active, category_id, supplier_id, cost_tax_inc, product_price, "0", v_weight, weight, height, length, width, user_id, product_id, "0", "0", "0", is_kit, package_q, avoid_packing_count, box_weight, box_height, box_length, box_width, box_q)
                     RadMessageBox.Show("El producto se actualizo correctamente.", "Producto actualizado", MessageBoxButtons.OK, RadMessageIcon.Info)
                     Me.Close()
 

@@ -112,6 +112,7 @@ Public Class BalanceCatalogueTests
             DialogsTests.Click(f, "BtnUpdProductInfo")
             Dim id = DialogsTests.Db("SELECT product_id FROM product WHERE seller_sku = @p0", sku)
             Assert.Equal({"Producto creado correctamente. SKU: " & id}, messages)
+            Assert.Equal(120D, CDec(DialogsTests.Db("SELECT default_price FROM product WHERE product_id = @p0", id)))
             ' The catalogue knows the SKU now: sending it again updates it.
             Assert.EndsWith("actualizado", New MerchantBLLWPF.Pegaso_Original.SERVERParametrosPortTypeClient().PRODUCTOS(CInt(id), "Batidora BCT", "52141502", "Pieza", sku, "H87", "X", "", sku))
         Finally
