@@ -541,13 +541,13 @@ WHERE 1 = 1 "
                 Dim nombreArchivo As String = ""
 
                 Dim _Command As New MySqlCommand
-                ' A proof whose bytes contain the text PDF gives no row here. Only a Nothing
-                ' result picks .pdf; any table, even an empty one, picks .jpg.
+                ' A proof whose bytes contain the text PDF gives no row here, which picks .pdf;
+                ' a row picks .jpg.
                 _Command.CommandText = "SELECT * FROM sale_order_refunds where comprobante NOT like '%PDF%' and sale_order_id=@sale_order_id ORDER BY FechaSolicitudDevolucion; "
                 _Command.Parameters.AddWithValue("@sale_order_id", sale_order_id)
                 Dim res As DataTable = _GetDataTable(_Command)
 
-                If IsNothing(res) Then
+                If IsNothing(res) OrElse res.Rows.Count = 0 Then
                     nombreArchivo = ".pdf"
                 Else
                     nombreArchivo = ".jpg"
@@ -605,7 +605,7 @@ WHERE 1 = 1 "
                 _Command.CommandText = "SELECT * FROM sale_order_refunds where comprobante NOT like '%PDF%' and sale_order_id=" & sale_order_id & " ORDER BY FechaSolicitudDevolucion; "
                 Dim res As DataTable = _GetDataTable(_Command)
 
-                If IsNothing(res) Then
+                If IsNothing(res) OrElse res.Rows.Count = 0 Then
                     nombreArchivo = ".pdf"
                 Else
                     nombreArchivo = ".jpg"

@@ -22,7 +22,7 @@ Public Class Reembolsos1
             SQL.Parameters.AddWithValue("@pedido", SearchTxt.Text)
             Dim DT As DataTable = _GetDataTable(SQL)
             Dim Count As Integer
-            If IsNothing(DT) Then
+            If IsNothing(DT) OrElse DT.Rows.Count = 0 Then
                 Count = 0
                 MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
                 Exit Sub

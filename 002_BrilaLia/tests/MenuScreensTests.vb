@@ -243,6 +243,12 @@ Public Class MenuScreensTests
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
         Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
         FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              ' An order number that doesn't exist: the message, and Crear opens no refund.
+                                                              f.Controls.Find("SearchTxt", True)(0).Text = "0"
+                                                              DialogsTests.Answer(MsgOk)
+                                                              DialogsTests.Click(f, "Btnbuscar")
+                                                              DialogsTests.Click(f, "BtnCrear")
+                                                              Assert.False(f.Controls.Find("GroupReembolso", True)(0).Enabled)
                                                               f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
                                                               DialogsTests.Click(f, "Btnbuscar")
                                                               DialogsTests.Click(f, "BtnCrear")
@@ -259,6 +265,14 @@ Public Class MenuScreensTests
                                                              DialogsTests.Click(f, "BtnBuscar")
                                                              Assert.Equal(1, Grid(f).Rows.Count)
                                                              Assert.Equal("Solicitud nueva", CStr(Grid(f).Rows(0).Cells("refund_status_name").Value))
+                                                             ' A PDF proof is written as .pdf (the file viewer can't be started here: its error is answered).
+                                                             DialogsTests.Db("UPDATE sale_order_refunds SET Comprobante = @p0 WHERE sale_order_id = @p1", Text.Encoding.ASCII.GetBytes("%PDF-1.4 prueba"), so)
+                                                             Dim before = Date.Now.AddSeconds(-1)
+                                                             Grid(f).Rows(0).Cells("chk").Value = True
+                                                             Pick(f, "ActionMerchantCB", "Ver comprobante")
+                                                             DialogsTests.Answer(MsgOk)
+                                                             DialogsTests.Click(f, "BtnAplicar")
+                                                             Assert.Equal({".pdf"}, Directory.GetFiles("C:/MerchantExport", "Temp*").Where(Function(t) File.GetLastWriteTime(t) >= before).Select(Function(t) Path.GetExtension(t)))
                                                          End Sub)
     End Sub
 
