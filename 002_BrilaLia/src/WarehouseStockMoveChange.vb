@@ -201,8 +201,18 @@ Public Class WarehouseStockMoveChange
     End Sub
 
     Public Sub _addStockMoveRow(user As Object, product_id As Object, origen As Object, destino As Object, status_id As Object, move_type_id As Object, quantity As Object, fecha As Object, comentarios As Object)
-        Dim cmd As New MySqlCommand
-        MessageBox.Show("revisar tabla de stock move")
+        Dim cmd As New MySqlCommand("INSERT INTO stock_move (user_id, product_id, source_location_id, destination_location_id, status_id, move_type_id, quantity, date_created, comments) " &
+                                    "VALUES (@user_id, @product_id, @source_location_id, @destination_location_id, @status_id, @move_type_id, @quantity, @date_created, @comments)")
+        cmd.Parameters.AddWithValue("@user_id", user)
+        cmd.Parameters.AddWithValue("@product_id", product_id)
+        cmd.Parameters.AddWithValue("@source_location_id", origen)
+        cmd.Parameters.AddWithValue("@destination_location_id", destino)
+        cmd.Parameters.AddWithValue("@status_id", status_id)
+        cmd.Parameters.AddWithValue("@move_type_id", move_type_id)
+        cmd.Parameters.AddWithValue("@quantity", quantity)
+        cmd.Parameters.AddWithValue("@date_created", fecha)
+        cmd.Parameters.AddWithValue("@comments", comentarios)
+        _InsertUpdateData(cmd)
     End Sub
     Sub LimpiaCaptura()
         TxtSearchSellerSku.Text = ""

@@ -277,6 +277,38 @@ Public Class DialogsTests
     End Sub
 
     <Fact>
+    Public Sub StockMoveAdjustmentIsSavedFromTheTraceabilityScreen()
+        Dim tag As String = "DLG-AJ-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim user_id = Db("INSERT INTO `user` (user_name, active) VALUES (@p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim product_id = Db("INSERT INTO product (product_name, seller_sku, active) VALUES ('Producto DLG ajuste', @p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim location_id = Db("INSERT INTO location (location_name, barcode, warehouse_id) VALUES (@p0, @p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim f As Form = DefaultForm("WarehouseStockMoves")
+        ' A supervisor's level: Ajuste opens without the check.
+        MdiLabel().Text = "1"
+        MdiLabel("UserID_lbl").Text = CStr(user_id)
+        Try
+            f.Show()
+            Answer(("WarehouseStockMoveChange", Sub(d)
+                                                    DirectCast(Find(d, "SourceWHCB"), Telerik.WinControls.UI.RadDropDownList).SelectedValue = location_id
+                                                    Find(d, "TxtSearchSellerSku").Text = tag & " *" & CStr(product_id) & " -> Producto DLG ajuste"
+                                                    Find(d, "txtTotal").Text = "4"
+                                                    Find(d, "txtComentarios").Text = "Ajuste " & tag
+                                                    Click(d, "btnAgregar")
+                                                    Click(d, "btnGuardar")
+                                                End Sub),
+                   ("", Sub(m) m.AcceptButton.PerformClick()),
+                   ("", Sub(m) m.Close()),
+                   ("WarehouseStockMoveChange", Sub(d) d.Close()))
+            Click(f, "btnAjusteTrazabilidad")
+        Finally
+            MdiLabel().Text = "0"
+            MdiLabel("UserID_lbl").Text = "0"
+            f.Dispose()
+        End Try
+        Assert.Equal(String.Join(" ", user_id, location_id, location_id, 2, 4, 4, "Ajuste " & tag), CStr(Db("SELECT CONCAT_WS(' ', user_id, source_location_id, destination_location_id, status_id, move_type_id, quantity, comments) FROM stock_move WHERE product_id = @p0", product_id)))
+    End Sub
+
+    <Fact>
     Public Sub NewSaleOrderIsSavedWithItsPayments()
         Dim tag As String = "DLG-SO-" & Guid.NewGuid().ToString("N").Substring(0, 8)
         MdiLabel("UserID_lbl").Text = CStr(Db("SELECT MIN(user_id) FROM `user`"))
