@@ -80,7 +80,8 @@ insert into merchant_action (action_form, action_name, action_order) values
  ('WarehouseDeliveryOrderListbyWarehouse','DescargarGuia',3),('WarehouseDeliveryOrderListbyWarehouse','EstatusPaqueteria',4),('WarehouseDeliveryOrderListbyWarehouse','Entregado',5),
  ('WarehouseDeliveryOrderListbyWarehouse','Embarcado',6),
  ('BitacoraVentasBalance','-------',0),('BitacoraVentasBalance','ActualizarInfoML',1),
- ('WarehouseDeliveryOrderList','-------',0),('WarehouseDeliveryOrderList','ImprimirGuia',1),('WarehouseDeliveryOrderList','DescargarGuia',2);
+ ('WarehouseDeliveryOrderList','-------',0),('WarehouseDeliveryOrderList','Surtido',1),('WarehouseDeliveryOrderList','Pendiente',2),('WarehouseDeliveryOrderList','Cancelar',3),
+ ('WarehouseDeliveryOrderList','Enviado',4),('WarehouseDeliveryOrderList','Entregado',5),('WarehouseDeliveryOrderList','DescargarGuia',6),('WarehouseDeliveryOrderList','ActualizaEstatusMkp',7);
 
 insert into m_configuration (name, value) values
  ('ENDPOINT_FEDEX_CARTAPORTE','http://127.0.0.1:8765/fedex/cartaporte/v1/shipments'),

@@ -74,7 +74,7 @@ Public Class LabelsMarketplaceTests
         For Each r As DataGridViewRow In Ctl(f, "DataGridView1").Rows
             r.Cells("chk").Value = True
         Next
-        DirectCast(Ctl(f, "ActionMerchantCB"), Telerik.WinControls.UI.RadDropDownList).SelectedValue = action
+        Ctl(f, "ActionMerchantCB").SelectedValue = action ' a RadDropDownList, or Salidas' ComboBox
         DialogsTests.Answer(answers)
         DialogsTests.Click(f, "Button2")
     End Sub
@@ -176,6 +176,8 @@ Public Class LabelsMarketplaceTests
         DialogsTests.Click(f, "BtnPrintLabel")
         Assert.True(Printed(since), "No label printed")
         Assert.Equal(1, New iTextSharp.text.pdf.PdfReader(IO.File.ReadAllBytes("C:\MerchantExportCOL\guias\" & order & ".pdf")).NumberOfPages)
+        Apply(f, CStr(order), "Enviado", Yes, MsgOk)
+        Assert.Equal(11, Status(order))
     End Sub
 
     <Fact>
