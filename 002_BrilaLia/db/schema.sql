@@ -436,10 +436,8 @@ select r.id, r.tracking_number, r.carrier_name, r.batch, r.reception_status, st.
 from return_package_reception r left join reception_status st on st.status_id = r.reception_status left join `user` u on u.user_id = r.user_id;
 
 create view mu_v_picking_list_info as
-select pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carrier_name, count(pl.sale_order_id) as sale_order_id, min(pl.date_created) as date_created,
-  u.user_name
-from picking_list pl left join warehouse w on w.warehouse_id = pl.warehouse_id left join `user` u on u.user_id = pl.user_id
-group by pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carrier_name, u.user_name;
+select pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carrier_name, pl.sale_order_id, pl.date_created, u.user_name
+from picking_list pl left join warehouse w on w.warehouse_id = pl.warehouse_id left join `user` u on u.user_id = pl.user_id;
 
 create view mu_v_transferheaderinfo as
 select t.transfer_id, t.reference, t.comments, t.source_location_id, sl.reference as source_location_reference, t.destination_location_id,

@@ -183,12 +183,15 @@ Public Class LabelsMarketplaceTests
     <Fact>
     Public Sub PickingListIsPrintedAndExported()
         LogIn()
-        Dim order = NewOrder("MEL Distribution", False)
+        Dim order = NewOrder("MEL Distribution", False), other = NewOrder("Estafeta", False)
         Dim batch = "PL" & Rnd.Next(1000000, 9999999)
-        Db("INSERT INTO picking_list (batch, sale_order_id, warehouse_id, carrier_name, user_id) VALUES (@p0, @p1, 1, 'MEL Distribution', @p2)", batch, order, ModelUser.ds_userinfo.Tables(0).Rows(0)("user_id"))
+        For Each o In {(order, "MEL Distribution"), (other, "Estafeta")}
+            Db("INSERT INTO picking_list (batch, sale_order_id, warehouse_id, carrier_name, user_id) VALUES (@p0, @p1, 1, @p2, @p3)", batch, o.Item1, o.Item2, ModelUser.ds_userinfo.Tables(0).Rows(0)("user_id"))
+        Next
         Dim f = Screen("WarehousePickingList")
         Ctl(f, "SearchTxt").Text = batch
         DialogsTests.Click(f, "Button3")
+        Assert.Equal(2, CInt(Ctl(f, "DataGridView1").Rows(0).Cells("cont").Value)) ' two orders, one a carrier
         Ctl(f, "DataGridView1").Rows(0).Cells("chk").Value = True
         Dim since = DateTime.Now
         DirectCast(Ctl(f, "ActionMerchantCB"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 0 ' Imprimir
@@ -200,7 +203,7 @@ Public Class LabelsMarketplaceTests
         DialogsTests.Answer(Yes, MsgOk)
         DialogsTests.Click(f, "Button2")
         Using wb As New XLWorkbook("C:\MerchantExportCOL\PickingList_" & batch & ".xlsx")
-            Assert.Equal(order, wb.Worksheet(1).Cell(2, 2).GetValue(Of Integer)())
+            Assert.Equal(Math.Min(order, other), wb.Worksheet(1).Cell(2, 2).GetValue(Of Integer)())
         End Using
     End Sub
 End Class
