@@ -5,7 +5,8 @@ insert into sale_order_status (sale_order_status_id, status_name) values
  (1,'Pendiente'),(2,'Surtido'),(3,'Dropshipping'),(4,'Garantia'),(5,'Cancelado'),(6,'Asignado'),(7,'Guia impresa'),(8,'En devolucion'),
  (9,'Reenvio'),(10,'Pendiente proveedor'),(11,'Enviado'),(12,'Entregado'),(13,'Reembolsado'),(14,'Devuelto'),(16,'Cerrado');
 insert into sale_order_type (sale_order_type_id, order_sale_name) values (1,'Menudeo'),(2,'Mayoreo'),(3,'Marketplace');
-insert into sale_order_payment_list (payment_id, payment_name) values (1,'Mercado Pago'),(2,'Efectivo'),(3,'Transferencia'),(4,'Tarjeta'),(5,'Deposito');
+-- 1-4 are also the refund methods Reembolsos1 saves as payment_id (01 MERCADO PAGO ... 04 Tranferencia).
+insert into sale_order_payment_list (payment_id, payment_name) values (1,'Mercado Pago'),(2,'Nequi'),(3,'Daviplata'),(4,'Transferencia'),(5,'Deposito'),(6,'Efectivo'),(7,'Tarjeta');
 insert ignore into sale_mkp_status (status_name) values ('delivered'),('shipped'),('RECEIVED'),('buffered'),('manufacturing'),('CANCELED'),('cancelled'),('CLOSED'),('REFUNDED'),('NA'),('ready_to_ship'),('not_delivered');
 insert into sale_mediation_status (mediaton_status) values ('dispute_opened'),('dispute_closed'),('return_closed');
 insert into purchase_order_status (purchase_order_status_id, status_name) values
@@ -20,7 +21,12 @@ insert into credit_note_type (credit_note_type_id, description) values (1,'Devol
 insert into payment_method (payment_method_id, description) values (1,'Transferencia'),(2,'Cheque'),(3,'Efectivo'),(4,'Anticipo');
 insert into payment_form (payment_form_id, payment_form_name) values (1,'Contado'),(2,'Credito');
 insert into bank_name (bank_id, bank_name) values (1,'BBVA'),(2,'Banorte'),(3,'Santander'),(4,'HSBC'),(5,'Citibanamex');
-insert into Bank_Name_COL (BANK_ID, bank_name) values (1,'Bancolombia'),(2,'Davivienda'),(3,'Banco de Bogota'),(4,'BBVA Colombia'),(5,'Nequi');
+-- the banks Reembolsos1 offers, by the three-digit code it saves (998 for Mercado Pago refunds)
+insert into Bank_Name_COL (BANK_ID, bank_name) values (1,'Banco de Bogotá'),(2,'Banco Popular'),(6,'Banco Itaú'),(7,'Bancolombia'),(9,'Banco Citibank Colombia'),
+ (12,'Banco GNB Sudameris'),(13,'BBVA'),(19,'Scotiabank - Red Multibanca Colpatria'),(23,'Banco de Occidente'),(32,'Banco Caja Social'),(40,'Banco Agrario'),
+ (51,'Banco Davivienda S.A.'),(52,'Banco AV Villas'),(53,'Banco W S. A.'),(58,'Banco Credifinanciera S. A.'),(59,'Bancamía'),(60,'Banco Pichincha S. A.'),
+ (61,'Bancoomeva'),(62,'Banco Falabella S. A.'),(63,'Banco Finandina S. A.'),(65,'Banco Santander de Negocios'),(66,'Banco Cooperativo Coopcentral'),
+ (67,'Mibanco S. A.'),(69,'Banco Serfinanza'),(73,'Banco Unión'),(998,'MercadoPago'),(999,'Sin Banco');
 insert into supplier_type (supplier_type_id, supplier_type_name) values (1,'Nacional'),(2,'Internacional'),(3,'Dropshipping');
 -- Supplier 54 is the one PurchaseSaleOrderList leaves out of its list.
 insert into supplier (supplier_id, supplier_name, active) values (54, 'Proveedor 54', 1);

@@ -250,7 +250,7 @@ Public Class Reembolsos1
             SQL.Parameters.AddWithValue("@rut", TexRut.Text)
             SQL.Parameters.AddWithValue("@tipo_cuenta", CmbTipoCuenta.Text.Substring(0, 2).ToString)
             SQL.Parameters.AddWithValue("@clabe", cellular)
-            SQL.Parameters.AddWithValue("@banco", CmbBanco.Text.Substring(0, 3).ToString)
+            SQL.Parameters.AddWithValue("@banco", CmbBanco.Text.Trim.Substring(0, 3).ToString)
             ' The user id is read from the main window's label.
             SQL.Parameters.AddWithValue("@usuario", MDIParent1.UserID_lbl.Text)
             SQL.Parameters.AddWithValue("@celular", TxtCelular.Text)

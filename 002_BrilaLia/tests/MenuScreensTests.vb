@@ -238,6 +238,7 @@ Public Class MenuScreensTests
                                                              DialogsTests.Click(f, "BtnBuscar")
                                                              Assert.Equal(1, Grid(f).Rows.Count)
                                                              Assert.Equal("Solicitud nueva", CStr(Grid(f).Rows(0).Cells("refund_status_name").Value))
+                                                             Assert.Equal("Nequi Sin Banco", Grid(f).Rows(0).Cells("payment_name").Value & " " & Grid(f).Rows(0).Cells("bank_name").Value)
                                                          End Sub)
     End Sub
 
