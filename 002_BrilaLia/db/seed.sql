@@ -31,6 +31,7 @@ insert into supplier_type (supplier_type_id, supplier_type_name) values (1,'Naci
 -- Supplier 54 is the one PurchaseSaleOrderList leaves out of its list.
 insert into supplier (supplier_id, supplier_name, active) values (54, 'Proveedor 54', 1);
 insert into company (company_id, company_name) values (1,'Merchant U');
+insert into brands (official_store_id, name) values (1,'Sin marca');
 insert into channel (channel_id, channel_name) values (1,'Mercado Libre'),(2,'Amazon'),(3,'Linio'),(4,'Walmart'),(5,'Claro Shop');
 insert into product_type (product_type_id, product_type_name) values (1,'Producto'),(2,'Kit'),(3,'Servicio');
 insert into product_mkp_status (mkp, status_name) values ('ML','active'),('ML','paused'),('ML','closed'),('ML','under_review');

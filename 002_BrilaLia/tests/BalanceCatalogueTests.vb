@@ -97,7 +97,6 @@ Public Class BalanceCatalogueTests
     Public Sub A_new_product_is_saved_and_registered_in_the_Pegaso_catalogue()
         Dim sku As String = "bct-" & Rnd.Next(100000000, 999999999).ToString()
         Exec("INSERT INTO supplier (supplier_name, active) VALUES ('Proveedor BCT', 1)")
-        Exec("INSERT INTO brands (name) VALUES ('Marca BCT')")
         Dim mdi As Form = Nothing, f = OpenFromMenu("NuevoProductoToolStripMenuItem_Click", "ProductFormfrm", mdi)
         Try
             For Each field In {("TXTProductName", "Batidora BCT"), ("CategoryTxt", "52141502"), ("TXTSellerSku", sku), ("TXTCostTaxInc", "80"), ("TXTPrice", "120")}
