@@ -69,6 +69,9 @@ create table supplier (supplier_id int auto_increment primary key, supplier_name
   supplier_address1 varchar(255), supplier_address2 varchar(255), supplier_address3 varchar(255), supplier_zipcode varchar(10),
   contact_name varchar(150), contact_email varchar(150), contact_phone varchar(50), contact_phone_2 varchar(50), discount decimal(18,4) default 0,
   interval_payday int default 0, active tinyint default 1, date_created datetime default current_timestamp);
+-- SupplierForm writes name/fiscalname, the other screens read supplier_name/supplier_fiscal_name: one name serves both
+create trigger supplier_names before insert on supplier for each row set new.supplier_name = ifnull(new.supplier_name, new.name), new.name = ifnull(new.name, new.supplier_name),
+  new.supplier_fiscal_name = ifnull(new.supplier_fiscal_name, new.fiscalname), new.fiscalname = ifnull(new.fiscalname, new.supplier_fiscal_name);
 create table warehouse (warehouse_id int auto_increment primary key, warehouse_name varchar(150), reference varchar(100), warehouse_type_id int default 1, active tinyint default 1,
   company varchar(150), contact_name varchar(150), contact_email varchar(150), contact_phone varchar(50), address_1 varchar(255), address_2 varchar(255),
   city varchar(100), state varchar(100), statecode varchar(10), zipcode varchar(10), country varchar(50), comments_reference varchar(255));
