@@ -52,9 +52,12 @@ insert into carrier (carrier_id, carrier_name, active) values
  (1,'Fedex',1),(4,'Mercado Libre',1),(5,'DHL',1),(6,'RedPack',1),(8,'UPS',1),(16,'HandU',1),(18,'Estafeta',1),(20,'HandU Nacional',1),(33,'Blue Express',1),
  (36,'Estafeta Devoluciones',1),(37,'DHL Devoluciones',1),(39,'FedEx Devoluciones',1),(40,'Deprisa',1),(54,'Coordinadora',1),(72,'Amazon',1);
 insert into warehouse_type (warehouse_type_id, warehouse_type_name) values (1,'Propio'),(2,'Fulfillment'),(3,'Proveedor');
-insert into warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, country) values
- (1,'Almacen principal','ALMEX',1,1,'Merchant U','MX'),(3,'Fulfillment','FBL',2,1,'Merchant U','MX'),(11,'Sydarex','VALLEJO',1,1,'Merchant U','MX'),
- (28,'Almacen 28','SEVILLA',1,1,'Merchant U','MX'),(34,'Almacen 34','CTI',1,1,'Merchant U','MX');
+insert into warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, country, contact_name, contact_phone, address_1, address_2, city, state, statecode, zipcode) values
+ (1,'Almacen principal','ALMEX',1,1,'Merchant U','MX','Almacen ALMEX','5550000001','Calle Norte 35 No. 100','Col. Industrial Vallejo','Ciudad de Mexico','Ciudad de Mexico','DF','02300'),
+ (3,'Fulfillment','FBL',2,1,'Merchant U','MX','Fulfillment','5550000003','Av. Ceylan 959','Col. Industrial Vallejo','Ciudad de Mexico','Ciudad de Mexico','DF','02300'),
+ (11,'Sydarex','VALLEJO',1,1,'Merchant U','MX','Almacen Vallejo','5550000011','Poniente 140 No. 720','Col. Industrial Vallejo','Ciudad de Mexico','Ciudad de Mexico','DF','02300'),
+ (28,'Almacen 28','SEVILLA',1,1,'Merchant U','MX','Almacen Sevilla','5550000028','Calle Sevilla 28','Col. Juarez','Ciudad de Mexico','Ciudad de Mexico','DF','06600'),
+ (34,'Almacen 34','CTI',1,1,'Merchant U','MX','Almacen CTI','5550000034','Av. Central 34','Col. San Pablo Xalpa','Tlalnepantla','Estado de Mexico','MX','54090');
 insert into location_type (location_type_id, location_type_name) values (1,'Venta'),(3,'Proveedor'),(6,'Venta reserva'),(8,'FBL');
 insert into location (location_id, location_name, barcode, warehouse_id, location_type_id) values
  (1,'tienda','tienda',1,1),(3,'proveedor','proveedor',1,1),(18,'cliente','cliente',1,1), (4,'almex','almex',1,1),(5,'almex_fiscal','almex_fiscal',1,1),(6,'fbm','fbm',3,1),(7,'fbm_reserva','fbm_reserva',3,6),(8,'fba','fba',3,1),(9,'fba_reserva','fba_reserva',3,6),
