@@ -443,8 +443,8 @@ select pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carr
 from picking_list pl left join warehouse w on w.warehouse_id = pl.warehouse_id left join `user` u on u.user_id = pl.user_id;
 
 create view mu_v_transferheaderinfo as
-select t.transfer_id, t.reference, t.comments, t.source_location_id, sl.reference as source_location_reference, t.destination_location_id,
-  dl.reference as destination_location_reference, t.status_id, ts.status_name, t.substatus_id, tss.subsatatus_name,
+select t.transfer_id, t.reference, t.comments, t.source_location_id, sl.location_name as source_location_reference, t.destination_location_id,
+  dl.location_name as destination_location_reference, t.status_id, ts.status_name, t.substatus_id, tss.subsatatus_name,
   (select count(*) from transfer_detail d where d.transfer_id = t.transfer_id) as total_items,
   (select sum(d.quantity) from transfer_detail d where d.transfer_id = t.transfer_id) as total_qty, u.user_fullname, t.date_created
 from transfer_header t left join mu_v_locationinfo sl on sl.location_id = t.source_location_id left join mu_v_locationinfo dl on dl.location_id = t.destination_location_id
