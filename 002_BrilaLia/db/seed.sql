@@ -18,7 +18,7 @@ insert into invoice_status (status_id, status_name) values (1,'Pendiente Docs'),
 insert into paynote_status (status_id, status_name) values (1,'Abierta'),(2,'Cancelada'),(3,'Facturado');
 insert into accounts_payable_status (accounts_payable_status_id, accounts_payable_status_name) values (1,'Pendiente'),(2,'Programada'),(3,'Pagada'),(4,'Cancelada');
 insert into credit_note_type (credit_note_type_id, description) values (1,'Devolucion'),(2,'Descuento'),(3,'Bonificacion');
-insert into payment_method (payment_method_id, description) values (1,'Transferencia'),(2,'Cheque'),(3,'Efectivo'),(4,'Anticipo');
+insert into payment_method (payment_method_id, description) values (1,'Transferencia'),(2,'Cheque'),(3,'Efectivo'),(100,'Anticipo');
 insert into payment_form (payment_form_id, payment_form_name) values (1,'Contado'),(2,'Credito');
 insert into bank_name (bank_id, bank_name) values (1,'BBVA'),(2,'Banorte'),(3,'Santander'),(4,'HSBC'),(5,'Citibanamex');
 -- the banks Reembolsos1 offers, by the three-digit code it saves (998 for Mercado Pago refunds)
