@@ -387,8 +387,8 @@ from `return` r left join product p on p.product_id = r.product_id left join sup
 create view mu_v_paynote as
 select d.purchase_order_detail_id, d.purchase_order_id, d.invoice_nbr, d.reception_date, h.supplier_id, s.supplier_name,
   date_add(d.reception_date, interval ifnull(s.interval_payday,0) day) as payday, i.invoice_id, i.invoice_status_id as Cod_invoice_status,
-  ist.status_name as invoice_status, pi.paynote_id, pst.status_name as paynote_status, pt.purchase_type_name,
-  i.invoice_amount as total_invoice_amount
+  ist.status_name as invoice_status, ifnull(pi.paynote_id, 'P / NP') as paynote_id, ifnull(pst.status_name, 'Por pagar') as paynote_status, pt.purchase_type_name,
+  ifnull(round(i.invoice_amount / 1.16, 2), ifnull(sum(ifnull(d.quantity_rec, d.quantity) * d.invoice_amount), 0)) as total_invoice_amount
 from purchase_order_detail d join purchase_order_header h on h.purchase_order_id = d.purchase_order_id left join supplier s on s.supplier_id = h.supplier_id
   left join invoice i on i.invoice_nbr = d.invoice_nbr and i.supplier_id = h.supplier_id left join invoice_status ist on ist.status_id = i.invoice_status_id
   left join paynote_invoice pi on pi.invoice_id = i.invoice_id and pi.document_type = 1 left join paynote pn on pn.paynote_id = pi.paynote_id

@@ -15,7 +15,7 @@ insert into purchase_order_substatus (purchase_order_substatus_id, substatus_nam
 insert into purchase_payment_status (purchase_payment_status_id, purchase_payment_status_name) values (1,'Pendiente de pago'),(2,'Pagada parcial'),(3,'Pagada');
 insert into purchase_type (id_purchase_type, purchase_type_name) values (1,'Nacional'),(2,'Importacion'),(3,'Consignacion'),(10,'Dropshipping');
 insert into invoice_status (status_id, status_name) values (1,'Pendiente Docs'),(2,'Revisado');
-insert into paynote_status (status_id, status_name) values (1,'Abierta'),(2,'Cancelada'),(3,'Facturado');
+insert into paynote_status (status_id, status_name) values (1,'Pendiente'),(2,'Cancelada'),(3,'Pagado');
 insert into accounts_payable_status (accounts_payable_status_id, accounts_payable_status_name) values (1,'Pendiente'),(2,'Programada'),(3,'Pagada'),(4,'Cancelada');
 insert into credit_note_type (credit_note_type_id, description) values (1,'Devolucion'),(2,'Descuento'),(3,'Bonificacion');
 insert into payment_method (payment_method_id, description) values (1,'Transferencia'),(2,'Cheque'),(3,'Efectivo'),(100,'Anticipo');

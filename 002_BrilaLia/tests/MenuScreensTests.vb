@@ -291,4 +291,49 @@ Public Class MenuScreensTests
                                                                                            Assert.Equal(150D, CDec(f.Controls.Find("TXTTotalAmount", True)(0).Text))
                                                                                        End Sub)
     End Sub
+
+    <Fact>
+    Public Sub An_invoice_is_paid_in_part_from_Cuentas_por_Pagar_and_the_rest_from_an_advance()
+        Dim supplier = Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag)
+        Dim po = Exec("INSERT INTO purchase_order_header (supplier_id) VALUES (@p0)", supplier)
+        Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, quantity_rec, invoice_nbr, invoice_amount, reception_date) VALUES (@p0, 10, 10, @p1, 120, NOW())", po, tag)
+        Dim advance = Exec("INSERT INTO advance_supplier (supplier_id, amount) VALUES (@p0, 500)", supplier)
+        Dim row As Func(Of Form, DataGridViewRow) = Function(f) Grid(f).Rows(0)
+        Dim amount As String = Nothing
+        FromMenu("FacturasProveedorToolStripMenuItem_Click", "AccountingInvoiceList", Sub(f)
+            Ctl(Of Control)(f, "SearchTXT").Text = tag
+            DialogsTests.Click(f, "SearchBTN")
+            Assert.Equal("P / NP 1200.00 1392.00", row(f).Cells("paynote_id").Value & " " & CDec(row(f).Cells("total_invoice_amount").Value).ToString("0.00") & " " & CDec(row(f).Cells("total_invoice").Value).ToString("0.00"))
+            row(f).Cells("chk").Value = True
+            DialogsTests.Answer(("AccountingPayment", Sub(d)
+                                                          amount = Ctl(Of Control)(d, "AmountTXT").Text
+                                                          Pick(d, "PaymentMethodCBX", "Transferencia")
+                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "T1"
+                                                          Ctl(Of Control)(d, "payTXT").Text = "1000"
+                                                          DialogsTests.Click(d, "SavePayBTN")
+                                                      End Sub), MsgOk)
+            DialogsTests.Click(f, "CreatePaynoteBTN")
+            Assert.Equal("1,392.00", amount)
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(x) x.Name = "AccountingPayment" AndAlso x.Visible)
+            Assert.Equal("Pendiente", row(f).Cells("paynote_status").Value)
+            Assert.True(row(f).Cells("chk").ReadOnly) ' an invoice in a pay note is not paid again from here
+            ' the rest (392.00) through the pay note, from the supplier's advance
+            Grid(f).CurrentCell = row(f).Cells(4)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(f), {New DataGridViewCellEventArgs(4, 0)})
+            Dim note = Application.OpenForms.Cast(Of Form)().Last(Function(x) x.Name = "AccountingPaynoteForm")
+            DialogsTests.Answer(("AccountingPayment", Sub(d)
+                                                          Pick(d, "BankNameCBX", "BBVA")
+                                                          Pick(d, "PaymentMethodCBX", "Anticipo")
+                                                          Ctl(Of RadDropDownList)(d, "AdvanceSupplierNameCBX").SelectedIndex = 1
+                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "A1"
+                                                          Ctl(Of Control)(d, "payTXT").Text = Ctl(Of Control)(d, "AmountTXT").Text
+                                                          DialogsTests.Click(d, "SavePayBTN")
+                                                      End Sub))
+            Ctl(Of TabControl)(note, "TabControl1").SelectedIndex = 1 ' Pago
+            DialogsTests.Click(note, "NewPayBTN")
+            note.Close()
+            Assert.Equal("Pagado", row(f).Cells("paynote_status").Value)
+        End Sub)
+        Assert.Equal(108D, CDec(DialogsTests.Db("SELECT advance_supplier_amount FROM mu_v_advance_supplier_concat WHERE advance_supplier_id = @p0", advance)))
+    End Sub
 End Class
