@@ -336,4 +336,48 @@ Public Class MenuScreensTests
         End Sub)
         Assert.Equal(108D, CDec(DialogsTests.Db("SELECT advance_supplier_amount FROM mu_v_advance_supplier_concat WHERE advance_supplier_id = @p0", advance)))
     End Sub
+
+    <Fact>
+    Public Sub A_supplier_saved_from_its_form_shows_by_its_name_in_the_list()
+        FromMenu("ProveedoresToolStripMenuItem_Click", "SupplierListfrm", Sub(f)
+            DialogsTests.Answer(("SupplierForm", Sub(d)
+                                                     For Each box In {("SupplierNameTxt", tag), ("FiscalNameTxt", tag & " SA"), ("ContactEmailTxt", "c@x.co"), ("ContactNameTxt", "Ana"), ("ContactPhoneTxt", "5551234")}
+                                                         Ctl(Of Control)(d, box.Item1).Text = box.Item2
+                                                     Next
+                                                     DialogsTests.Click(d, "Button1")
+                                                 End Sub))
+            DialogsTests.Click(f, "Button1")
+            Assert.Contains(Grid(f).Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("supplier_name").Value & "/" & r.Cells("supplier_fiscal_name").Value = tag & "/" & tag & " SA")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Cotiza_Envios_quotes_from_the_warehouse_it_offers()
+        FromMenu("CotizaEnviosToolStripMenuItem_Click", "ShippmentQuote", Sub(f)
+            Scan(f, "TxtShippingPostalcode", "44100")
+            For Each box In {("WeightTXT", "2"), ("LenghtTXT", "30"), ("WidthTXT", "20"), ("HeightTXT", "10")}
+                Ctl(Of Control)(f, box.Item1).Text = box.Item2
+            Next
+            DialogsTests.Click(f, "BtnShippmentQuote")
+            Assert.Contains(Ctl(Of DataGridView)(f, "ShippmentQuoteDataGridView").Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells(2).Value) = "FEDEX_EXPRESS_SAVER")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Transfers_show_their_locations_and_Bin_Transfer_only_transfer_moves()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "T")
+        Exec("INSERT INTO transfer_header (reference, source_location_id, destination_location_id, status_id) VALUES (@p0, 4, 412, 1)", tag)
+        ModelStock._ProductStockUpdate(p, 5, 1, tag, "", 3, 4) ' a purchase receipt: proveedor -> almex
+        ModelStock._ProductStockUpdate(p, 2, 2, tag, "", 4, 412) ' a transfer: almex -> almex_returns
+        FromMenu("TransferenciasToolStripMenuItem_Click", "WarehouseTransferList", Sub(f)
+            Ctl(Of Control)(f, "SearchTxt").Text = tag
+            DialogsTests.Click(f, "Button3")
+            Assert.Equal("almex > almex_returns", Grid(f).Rows(0).Cells("source_location_reference").Value & " > " & Grid(f).Rows(0).Cells("destination_location_reference").Value)
+        End Sub)
+        FromMenu("BinTransferToolStripMenuItem_Click", "WarehouseBinTransfer", Sub(f)
+            Ctl(Of Control)(f, "SearchTxt").Text = tag & "T"
+            DialogsTests.Click(f, "Button3")
+            Assert.Equal({"almex > almex_returns"}, Grid(f).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("origen").Value & " > " & r.Cells("destino").Value))
+        End Sub)
+    End Sub
 End Class

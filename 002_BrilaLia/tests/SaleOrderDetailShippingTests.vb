@@ -168,8 +168,9 @@ Public Class SaleOrderDetailShippingTests
     Public Sub QuoteListsOnlyEnabledProvidersPricedServices()
         Db("UPDATE enviame_providers SET status = 0 WHERE provider = 'Servientrega'")
         Try
-            Dim rows = Quote(NewOrder())
+            Dim so = NewOrder(), rows = Quote(so)
             Assert.NotEmpty(rows)
+            Assert.Contains("""from_place"":""DF""", CStr(Db("SELECT request_str FROM pcg_request WHERE sale_order_id = @p0", CStr(so)))) ' ALMEX's state code
             Assert.All(rows, Sub(r)
                                  Assert.Contains(r(1), {"Coordinadora", "Deprisa"})
                                  Assert.NotEqual("click", r(2))
