@@ -243,6 +243,37 @@ Public Class MenuScreensTests
     End Sub
 
     <Fact>
+    Public Sub A_refund_by_bank_transfer_prints_its_method_and_bank()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
+        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
+        FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
+                                                              DialogsTests.Click(f, "Btnbuscar")
+                                                              DialogsTests.Click(f, "BtnCrear")
+                                                              Pick(f, "CmbDevolucion", "T-TOTAL")
+                                                              Pick(f, "CmbReembolso", "04-Tranferencia")
+                                                              Pick(f, "CmbBanco", " 007-Bancolombia")
+                                                              Pick(f, "CmbTipoCuenta", "CH-Cuenta Ahorros")
+                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+                                                              f.Controls.Find("TexCuentaBancaria", True)(0).Text = "123456789"
+                                                              DialogsTests.Answer(MsgOk)
+                                                              DialogsTests.Click(f, "BtnGuardar")
+                                                          End Sub)
+        FromMenu("mnuListadoReembolsos_Click", "Listado", Sub(f)
+                                                             Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                             DialogsTests.Click(f, "BtnBuscar")
+                                                             Grid(f).Rows(0).Cells("chk").Value = True
+                                                             Pick(f, "ActionMerchantCB", "Imprimir Comprobante")
+                                                             DialogsTests.Answer(MsgOk) ' the PDF is written; Mono has no viewer to open it (README)
+                                                             DialogsTests.Click(f, "BtnAplicar")
+                                                         End Sub)
+        Dim pdf = Directory.GetFiles("C:/MerchantExport", "Reembolso " & so & " *.pdf").OrderBy(Function(x) File.GetLastWriteTime(x)).Last()
+        Dim pdftotext = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Contains("Transferencia" & vbLf & "123456789" & vbLf & "Bancolombia", pdftotext.StandardOutput.ReadToEnd())
+    End Sub
+
+    <Fact>
     Public Sub A_shipment_manifest_is_scanned_then_closed_and_printed()
         Dim carrier = Exec("INSERT INTO carrier (carrier_name, active) VALUES (@p0, 1)", tag)
         Dim batch As String = Nothing
