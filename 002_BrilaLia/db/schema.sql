@@ -69,6 +69,9 @@ create table supplier (supplier_id int auto_increment primary key, supplier_name
   supplier_address1 varchar(255), supplier_address2 varchar(255), supplier_address3 varchar(255), supplier_zipcode varchar(10),
   contact_name varchar(150), contact_email varchar(150), contact_phone varchar(50), contact_phone_2 varchar(50), discount decimal(18,4) default 0,
   interval_payday int default 0, active tinyint default 1, date_created datetime default current_timestamp);
+-- SupplierForm writes name/fiscalname, the other screens read supplier_name/supplier_fiscal_name: one name serves both
+create trigger supplier_names before insert on supplier for each row set new.supplier_name = ifnull(new.supplier_name, new.name), new.name = ifnull(new.name, new.supplier_name),
+  new.supplier_fiscal_name = ifnull(new.supplier_fiscal_name, new.fiscalname), new.fiscalname = ifnull(new.fiscalname, new.supplier_fiscal_name);
 create table warehouse (warehouse_id int auto_increment primary key, warehouse_name varchar(150), reference varchar(100), warehouse_type_id int default 1, active tinyint default 1,
   company varchar(150), contact_name varchar(150), contact_email varchar(150), contact_phone varchar(50), address_1 varchar(255), address_2 varchar(255),
   city varchar(100), state varchar(100), statecode varchar(10), zipcode varchar(10), country varchar(50), comments_reference varchar(255));
@@ -384,8 +387,8 @@ from `return` r left join product p on p.product_id = r.product_id left join sup
 create view mu_v_paynote as
 select d.purchase_order_detail_id, d.purchase_order_id, d.invoice_nbr, d.reception_date, h.supplier_id, s.supplier_name,
   date_add(d.reception_date, interval ifnull(s.interval_payday,0) day) as payday, i.invoice_id, i.invoice_status_id as Cod_invoice_status,
-  ist.status_name as invoice_status, pi.paynote_id, pst.status_name as paynote_status, pt.purchase_type_name,
-  i.invoice_amount as total_invoice_amount
+  ist.status_name as invoice_status, ifnull(pi.paynote_id, 'P / NP') as paynote_id, ifnull(pst.status_name, 'Por pagar') as paynote_status, pt.purchase_type_name,
+  ifnull(round(i.invoice_amount / 1.16, 2), ifnull(sum(ifnull(d.quantity_rec, d.quantity) * d.invoice_amount), 0)) as total_invoice_amount
 from purchase_order_detail d join purchase_order_header h on h.purchase_order_id = d.purchase_order_id left join supplier s on s.supplier_id = h.supplier_id
   left join invoice i on i.invoice_nbr = d.invoice_nbr and i.supplier_id = h.supplier_id left join invoice_status ist on ist.status_id = i.invoice_status_id
   left join paynote_invoice pi on pi.invoice_id = i.invoice_id and pi.document_type = 1 left join paynote pn on pn.paynote_id = pi.paynote_id
@@ -436,14 +439,12 @@ select r.id, r.tracking_number, r.carrier_name, r.batch, r.reception_status, st.
 from return_package_reception r left join reception_status st on st.status_id = r.reception_status left join `user` u on u.user_id = r.user_id;
 
 create view mu_v_picking_list_info as
-select pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carrier_name, count(pl.sale_order_id) as sale_order_id, min(pl.date_created) as date_created,
-  u.user_name
-from picking_list pl left join warehouse w on w.warehouse_id = pl.warehouse_id left join `user` u on u.user_id = pl.user_id
-group by pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carrier_name, u.user_name;
+select pl.batch, pl.adittional_batch, pl.warehouse_id, w.warehouse_name, pl.carrier_name, pl.sale_order_id, pl.date_created, u.user_name
+from picking_list pl left join warehouse w on w.warehouse_id = pl.warehouse_id left join `user` u on u.user_id = pl.user_id;
 
 create view mu_v_transferheaderinfo as
-select t.transfer_id, t.reference, t.comments, t.source_location_id, sl.reference as source_location_reference, t.destination_location_id,
-  dl.reference as destination_location_reference, t.status_id, ts.status_name, t.substatus_id, tss.subsatatus_name,
+select t.transfer_id, t.reference, t.comments, t.source_location_id, sl.location_name as source_location_reference, t.destination_location_id,
+  dl.location_name as destination_location_reference, t.status_id, ts.status_name, t.substatus_id, tss.subsatatus_name,
   (select count(*) from transfer_detail d where d.transfer_id = t.transfer_id) as total_items,
   (select sum(d.quantity) from transfer_detail d where d.transfer_id = t.transfer_id) as total_qty, u.user_fullname, t.date_created
 from transfer_header t left join mu_v_locationinfo sl on sl.location_id = t.source_location_id left join mu_v_locationinfo dl on dl.location_id = t.destination_location_id

@@ -5,7 +5,8 @@ insert into sale_order_status (sale_order_status_id, status_name) values
  (1,'Pendiente'),(2,'Surtido'),(3,'Dropshipping'),(4,'Garantia'),(5,'Cancelado'),(6,'Asignado'),(7,'Guia impresa'),(8,'En devolucion'),
  (9,'Reenvio'),(10,'Pendiente proveedor'),(11,'Enviado'),(12,'Entregado'),(13,'Reembolsado'),(14,'Devuelto'),(16,'Cerrado');
 insert into sale_order_type (sale_order_type_id, order_sale_name) values (1,'Menudeo'),(2,'Mayoreo'),(3,'Marketplace');
-insert into sale_order_payment_list (payment_id, payment_name) values (1,'Mercado Pago'),(2,'Efectivo'),(3,'Transferencia'),(4,'Tarjeta'),(5,'Deposito');
+-- 1-4 are also the refund methods Reembolsos1 saves as payment_id (01 MERCADO PAGO ... 04 Tranferencia).
+insert into sale_order_payment_list (payment_id, payment_name) values (1,'Mercado Pago'),(2,'Nequi'),(3,'Daviplata'),(4,'Transferencia'),(5,'Deposito'),(6,'Efectivo'),(7,'Tarjeta');
 insert ignore into sale_mkp_status (status_name) values ('delivered'),('shipped'),('RECEIVED'),('buffered'),('manufacturing'),('CANCELED'),('cancelled'),('CLOSED'),('REFUNDED'),('NA'),('ready_to_ship'),('not_delivered');
 insert into sale_mediation_status (mediaton_status) values ('dispute_opened'),('dispute_closed'),('return_closed');
 insert into purchase_order_status (purchase_order_status_id, status_name) values
@@ -14,17 +15,23 @@ insert into purchase_order_substatus (purchase_order_substatus_id, substatus_nam
 insert into purchase_payment_status (purchase_payment_status_id, purchase_payment_status_name) values (1,'Pendiente de pago'),(2,'Pagada parcial'),(3,'Pagada');
 insert into purchase_type (id_purchase_type, purchase_type_name) values (1,'Nacional'),(2,'Importacion'),(3,'Consignacion'),(10,'Dropshipping');
 insert into invoice_status (status_id, status_name) values (1,'Pendiente Docs'),(2,'Revisado');
-insert into paynote_status (status_id, status_name) values (1,'Abierta'),(2,'Cancelada'),(3,'Facturado');
+insert into paynote_status (status_id, status_name) values (1,'Pendiente'),(2,'Cancelada'),(3,'Pagado');
 insert into accounts_payable_status (accounts_payable_status_id, accounts_payable_status_name) values (1,'Pendiente'),(2,'Programada'),(3,'Pagada'),(4,'Cancelada');
 insert into credit_note_type (credit_note_type_id, description) values (1,'Devolucion'),(2,'Descuento'),(3,'Bonificacion');
-insert into payment_method (payment_method_id, description) values (1,'Transferencia'),(2,'Cheque'),(3,'Efectivo'),(4,'Anticipo');
+insert into payment_method (payment_method_id, description) values (1,'Transferencia'),(2,'Cheque'),(3,'Efectivo'),(100,'Anticipo');
 insert into payment_form (payment_form_id, payment_form_name) values (1,'Contado'),(2,'Credito');
 insert into bank_name (bank_id, bank_name) values (1,'BBVA'),(2,'Banorte'),(3,'Santander'),(4,'HSBC'),(5,'Citibanamex');
-insert into Bank_Name_COL (BANK_ID, bank_name) values (1,'Bancolombia'),(2,'Davivienda'),(3,'Banco de Bogota'),(4,'BBVA Colombia'),(5,'Nequi');
+-- the banks Reembolsos1 offers, by the three-digit code it saves (998 for Mercado Pago refunds)
+insert into Bank_Name_COL (BANK_ID, bank_name) values (1,'Banco de Bogotá'),(2,'Banco Popular'),(6,'Banco Itaú'),(7,'Bancolombia'),(9,'Banco Citibank Colombia'),
+ (12,'Banco GNB Sudameris'),(13,'BBVA'),(19,'Scotiabank - Red Multibanca Colpatria'),(23,'Banco de Occidente'),(32,'Banco Caja Social'),(40,'Banco Agrario'),
+ (51,'Banco Davivienda S.A.'),(52,'Banco AV Villas'),(53,'Banco W S. A.'),(58,'Banco Credifinanciera S. A.'),(59,'Bancamía'),(60,'Banco Pichincha S. A.'),
+ (61,'Bancoomeva'),(62,'Banco Falabella S. A.'),(63,'Banco Finandina S. A.'),(65,'Banco Santander de Negocios'),(66,'Banco Cooperativo Coopcentral'),
+ (67,'Mibanco S. A.'),(69,'Banco Serfinanza'),(73,'Banco Unión'),(998,'MercadoPago'),(999,'Sin Banco');
 insert into supplier_type (supplier_type_id, supplier_type_name) values (1,'Nacional'),(2,'Internacional'),(3,'Dropshipping');
 -- Supplier 54 is the one PurchaseSaleOrderList leaves out of its list.
 insert into supplier (supplier_id, supplier_name, active) values (54, 'Proveedor 54', 1);
 insert into company (company_id, company_name) values (1,'Merchant U');
+insert into brands (official_store_id, name) values (1,'Sin marca');
 insert into channel (channel_id, channel_name) values (1,'Mercado Libre'),(2,'Amazon'),(3,'Linio'),(4,'Walmart'),(5,'Claro Shop');
 insert into product_type (product_type_id, product_type_name) values (1,'Producto'),(2,'Kit'),(3,'Servicio');
 insert into product_mkp_status (mkp, status_name) values ('ML','active'),('ML','paused'),('ML','closed'),('ML','under_review');
@@ -45,9 +52,12 @@ insert into carrier (carrier_id, carrier_name, active) values
  (1,'Fedex',1),(4,'Mercado Libre',1),(5,'DHL',1),(6,'RedPack',1),(8,'UPS',1),(16,'HandU',1),(18,'Estafeta',1),(20,'HandU Nacional',1),(33,'Blue Express',1),
  (36,'Estafeta Devoluciones',1),(37,'DHL Devoluciones',1),(39,'FedEx Devoluciones',1),(40,'Deprisa',1),(54,'Coordinadora',1),(72,'Amazon',1);
 insert into warehouse_type (warehouse_type_id, warehouse_type_name) values (1,'Propio'),(2,'Fulfillment'),(3,'Proveedor');
-insert into warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, country) values
- (1,'Almacen principal','ALMEX',1,1,'Merchant U','MX'),(3,'Fulfillment','FBL',2,1,'Merchant U','MX'),(11,'Sydarex','VALLEJO',1,1,'Merchant U','MX'),
- (28,'Almacen 28','SEVILLA',1,1,'Merchant U','MX'),(34,'Almacen 34','CTI',1,1,'Merchant U','MX');
+insert into warehouse (warehouse_id, warehouse_name, reference, warehouse_type_id, active, company, country, contact_name, contact_phone, address_1, address_2, city, state, statecode, zipcode) values
+ (1,'Almacen principal','ALMEX',1,1,'Merchant U','MX','Almacen ALMEX','5550000001','Calle Norte 35 No. 100','Col. Industrial Vallejo','Ciudad de Mexico','Ciudad de Mexico','DF','02300'),
+ (3,'Fulfillment','FBL',2,1,'Merchant U','MX','Fulfillment','5550000003','Av. Ceylan 959','Col. Industrial Vallejo','Ciudad de Mexico','Ciudad de Mexico','DF','02300'),
+ (11,'Sydarex','VALLEJO',1,1,'Merchant U','MX','Almacen Vallejo','5550000011','Poniente 140 No. 720','Col. Industrial Vallejo','Ciudad de Mexico','Ciudad de Mexico','DF','02300'),
+ (28,'Almacen 28','SEVILLA',1,1,'Merchant U','MX','Almacen Sevilla','5550000028','Calle Sevilla 28','Col. Juarez','Ciudad de Mexico','Ciudad de Mexico','DF','06600'),
+ (34,'Almacen 34','CTI',1,1,'Merchant U','MX','Almacen CTI','5550000034','Av. Central 34','Col. San Pablo Xalpa','Tlalnepantla','Estado de Mexico','MX','54090');
 insert into location_type (location_type_id, location_type_name) values (1,'Venta'),(3,'Proveedor'),(6,'Venta reserva'),(8,'FBL');
 insert into location (location_id, location_name, barcode, warehouse_id, location_type_id) values
  (1,'tienda','tienda',1,1),(3,'proveedor','proveedor',1,1),(18,'cliente','cliente',1,1), (4,'almex','almex',1,1),(5,'almex_fiscal','almex_fiscal',1,1),(6,'fbm','fbm',3,1),(7,'fbm_reserva','fbm_reserva',3,6),(8,'fba','fba',3,1),(9,'fba_reserva','fba_reserva',3,6),
@@ -80,7 +90,8 @@ insert into merchant_action (action_form, action_name, action_order) values
  ('WarehouseDeliveryOrderListbyWarehouse','DescargarGuia',3),('WarehouseDeliveryOrderListbyWarehouse','EstatusPaqueteria',4),('WarehouseDeliveryOrderListbyWarehouse','Entregado',5),
  ('WarehouseDeliveryOrderListbyWarehouse','Embarcado',6),
  ('BitacoraVentasBalance','-------',0),('BitacoraVentasBalance','ActualizarInfoML',1),
- ('WarehouseDeliveryOrderList','-------',0),('WarehouseDeliveryOrderList','ImprimirGuia',1),('WarehouseDeliveryOrderList','DescargarGuia',2);
+ ('WarehouseDeliveryOrderList','-------',0),('WarehouseDeliveryOrderList','Surtido',1),('WarehouseDeliveryOrderList','Pendiente',2),('WarehouseDeliveryOrderList','Cancelar',3),
+ ('WarehouseDeliveryOrderList','Enviado',4),('WarehouseDeliveryOrderList','Entregado',5),('WarehouseDeliveryOrderList','DescargarGuia',6),('WarehouseDeliveryOrderList','ActualizaEstatusMkp',7);
 
 insert into m_configuration (name, value) values
  ('ENDPOINT_FEDEX_CARTAPORTE','http://127.0.0.1:8765/fedex/cartaporte/v1/shipments'),

@@ -265,6 +265,7 @@ Public Class MenuScreensTests
                                                              DialogsTests.Click(f, "BtnBuscar")
                                                              Assert.Equal(1, Grid(f).Rows.Count)
                                                              Assert.Equal("Solicitud nueva", CStr(Grid(f).Rows(0).Cells("refund_status_name").Value))
+                                                             Assert.Equal("Nequi Sin Banco", Grid(f).Rows(0).Cells("payment_name").Value & " " & Grid(f).Rows(0).Cells("bank_name").Value)
                                                              ' A PDF proof is written as .pdf (the file viewer can't be started here: its error is answered).
                                                              DialogsTests.Db("UPDATE sale_order_refunds SET Comprobante = @p0 WHERE sale_order_id = @p1", Text.Encoding.ASCII.GetBytes("%PDF-1.4 prueba"), so)
                                                              Dim before = Date.Now.AddSeconds(-1)
@@ -274,6 +275,37 @@ Public Class MenuScreensTests
                                                              DialogsTests.Click(f, "BtnAplicar")
                                                              Assert.Equal({".pdf"}, Directory.GetFiles("C:/MerchantExport", "Temp*").Where(Function(t) File.GetLastWriteTime(t) >= before).Select(Function(t) Path.GetExtension(t)))
                                                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_refund_by_bank_transfer_prints_its_method_and_bank()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
+        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
+        FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
+                                                              DialogsTests.Click(f, "Btnbuscar")
+                                                              DialogsTests.Click(f, "BtnCrear")
+                                                              Pick(f, "CmbDevolucion", "T-TOTAL")
+                                                              Pick(f, "CmbReembolso", "04-Tranferencia")
+                                                              Pick(f, "CmbBanco", " 007-Bancolombia")
+                                                              Pick(f, "CmbTipoCuenta", "CH-Cuenta Ahorros")
+                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+                                                              f.Controls.Find("TexCuentaBancaria", True)(0).Text = "123456789"
+                                                              DialogsTests.Answer(MsgOk)
+                                                              DialogsTests.Click(f, "BtnGuardar")
+                                                          End Sub)
+        FromMenu("mnuListadoReembolsos_Click", "Listado", Sub(f)
+                                                             Ctl(Of TextBox)(f, "SearchTxt").Text = tag
+                                                             DialogsTests.Click(f, "BtnBuscar")
+                                                             Grid(f).Rows(0).Cells("chk").Value = True
+                                                             Pick(f, "ActionMerchantCB", "Imprimir Comprobante")
+                                                             DialogsTests.Answer(MsgOk) ' the PDF is written; Mono has no viewer to open it (README)
+                                                             DialogsTests.Click(f, "BtnAplicar")
+                                                         End Sub)
+        Dim pdf = Directory.GetFiles("C:/MerchantExport", "Reembolso " & so & " *.pdf").OrderBy(Function(x) File.GetLastWriteTime(x)).Last()
+        Dim pdftotext = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Contains("Transferencia" & vbLf & "123456789" & vbLf & "Bancolombia", pdftotext.StandardOutput.ReadToEnd())
     End Sub
 
     <Fact>
@@ -324,5 +356,94 @@ Public Class MenuScreensTests
                                                                                            Assert.Equal(2, Grid(f).Rows.Count)
                                                                                            Assert.Equal(150D, CDec(f.Controls.Find("TXTTotalAmount", True)(0).Text))
                                                                                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub An_invoice_is_paid_in_part_from_Cuentas_por_Pagar_and_the_rest_from_an_advance()
+        Dim supplier = Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag)
+        Dim po = Exec("INSERT INTO purchase_order_header (supplier_id) VALUES (@p0)", supplier)
+        Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, quantity_rec, invoice_nbr, invoice_amount, reception_date) VALUES (@p0, 10, 10, @p1, 120, NOW())", po, tag)
+        Dim advance = Exec("INSERT INTO advance_supplier (supplier_id, amount) VALUES (@p0, 500)", supplier)
+        Dim row As Func(Of Form, DataGridViewRow) = Function(f) Grid(f).Rows(0)
+        Dim amount As String = Nothing
+        FromMenu("FacturasProveedorToolStripMenuItem_Click", "AccountingInvoiceList", Sub(f)
+            Ctl(Of Control)(f, "SearchTXT").Text = tag
+            DialogsTests.Click(f, "SearchBTN")
+            Assert.Equal("P / NP 1200.00 1392.00", row(f).Cells("paynote_id").Value & " " & CDec(row(f).Cells("total_invoice_amount").Value).ToString("0.00") & " " & CDec(row(f).Cells("total_invoice").Value).ToString("0.00"))
+            row(f).Cells("chk").Value = True
+            DialogsTests.Answer(("AccountingPayment", Sub(d)
+                                                          amount = Ctl(Of Control)(d, "AmountTXT").Text
+                                                          Pick(d, "PaymentMethodCBX", "Transferencia")
+                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "T1"
+                                                          Ctl(Of Control)(d, "payTXT").Text = "1000"
+                                                          DialogsTests.Click(d, "SavePayBTN")
+                                                      End Sub), MsgOk)
+            DialogsTests.Click(f, "CreatePaynoteBTN")
+            Assert.Equal("1,392.00", amount)
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(x) x.Name = "AccountingPayment" AndAlso x.Visible)
+            Assert.Equal("Pendiente", row(f).Cells("paynote_status").Value)
+            Assert.True(row(f).Cells("chk").ReadOnly) ' an invoice in a pay note is not paid again from here
+            ' the rest (392.00) through the pay note, from the supplier's advance
+            Grid(f).CurrentCell = row(f).Cells(4)
+            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(f), {New DataGridViewCellEventArgs(4, 0)})
+            Dim note = Application.OpenForms.Cast(Of Form)().Last(Function(x) x.Name = "AccountingPaynoteForm")
+            DialogsTests.Answer(("AccountingPayment", Sub(d)
+                                                          Pick(d, "BankNameCBX", "BBVA")
+                                                          Pick(d, "PaymentMethodCBX", "Anticipo")
+                                                          Ctl(Of RadDropDownList)(d, "AdvanceSupplierNameCBX").SelectedIndex = 1
+                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "A1"
+                                                          Ctl(Of Control)(d, "payTXT").Text = Ctl(Of Control)(d, "AmountTXT").Text
+                                                          DialogsTests.Click(d, "SavePayBTN")
+                                                      End Sub))
+            Ctl(Of TabControl)(note, "TabControl1").SelectedIndex = 1 ' Pago
+            DialogsTests.Click(note, "NewPayBTN")
+            note.Close()
+            Assert.Equal("Pagado", row(f).Cells("paynote_status").Value)
+        End Sub)
+        Assert.Equal(108D, CDec(DialogsTests.Db("SELECT advance_supplier_amount FROM mu_v_advance_supplier_concat WHERE advance_supplier_id = @p0", advance)))
+    End Sub
+
+    <Fact>
+    Public Sub A_supplier_saved_from_its_form_shows_by_its_name_in_the_list()
+        FromMenu("ProveedoresToolStripMenuItem_Click", "SupplierListfrm", Sub(f)
+            DialogsTests.Answer(("SupplierForm", Sub(d)
+                                                     For Each box In {("SupplierNameTxt", tag), ("FiscalNameTxt", tag & " SA"), ("ContactEmailTxt", "c@x.co"), ("ContactNameTxt", "Ana"), ("ContactPhoneTxt", "5551234")}
+                                                         Ctl(Of Control)(d, box.Item1).Text = box.Item2
+                                                     Next
+                                                     DialogsTests.Click(d, "Button1")
+                                                 End Sub))
+            DialogsTests.Click(f, "Button1")
+            Assert.Contains(Grid(f).Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("supplier_name").Value & "/" & r.Cells("supplier_fiscal_name").Value = tag & "/" & tag & " SA")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Cotiza_Envios_quotes_from_the_warehouse_it_offers()
+        FromMenu("CotizaEnviosToolStripMenuItem_Click", "ShippmentQuote", Sub(f)
+            Scan(f, "TxtShippingPostalcode", "44100")
+            For Each box In {("WeightTXT", "2"), ("LenghtTXT", "30"), ("WidthTXT", "20"), ("HeightTXT", "10")}
+                Ctl(Of Control)(f, box.Item1).Text = box.Item2
+            Next
+            DialogsTests.Click(f, "BtnShippmentQuote")
+            Assert.Contains(Ctl(Of DataGridView)(f, "ShippmentQuoteDataGridView").Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells(2).Value) = "FEDEX_EXPRESS_SAVER")
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Transfers_show_their_locations_and_Bin_Transfer_only_transfer_moves()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "T")
+        Exec("INSERT INTO transfer_header (reference, source_location_id, destination_location_id, status_id) VALUES (@p0, 4, 412, 1)", tag)
+        ModelStock._ProductStockUpdate(p, 5, 1, tag, "", 3, 4) ' a purchase receipt: proveedor -> almex
+        ModelStock._ProductStockUpdate(p, 2, 2, tag, "", 4, 412) ' a transfer: almex -> almex_returns
+        FromMenu("TransferenciasToolStripMenuItem_Click", "WarehouseTransferList", Sub(f)
+            Ctl(Of Control)(f, "SearchTxt").Text = tag
+            DialogsTests.Click(f, "Button3")
+            Assert.Equal("almex > almex_returns", Grid(f).Rows(0).Cells("source_location_reference").Value & " > " & Grid(f).Rows(0).Cells("destination_location_reference").Value)
+        End Sub)
+        FromMenu("BinTransferToolStripMenuItem_Click", "WarehouseBinTransfer", Sub(f)
+            Ctl(Of Control)(f, "SearchTxt").Text = tag & "T"
+            DialogsTests.Click(f, "Button3")
+            Assert.Equal({"almex > almex_returns"}, Grid(f).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("origen").Value & " > " & r.Cells("destino").Value))
+        End Sub)
     End Sub
 End Class
