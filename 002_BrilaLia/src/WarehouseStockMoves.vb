@@ -978,22 +978,6 @@ Public Class WarehouseStockMoves
     End Sub
 
     ''' <summary>
-    ''' Mono's grid drops the selected rows on Delete without raising UserDeletingRow, so the key
-    ''' asks here for each selected row and removes only the rows that were deleted.
-    ''' </summary>
-    Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
-        If e.KeyCode <> Keys.Delete Then Return
-        e.Handled = True
-        For Each row As DataGridViewRow In DataGridView1.SelectedRows.Cast(Of DataGridViewRow)().ToList()
-            Dim args As New DataGridViewRowCancelEventArgs(row)
-            DataGridView1_UserDeletingRow(DataGridView1, args)
-            row.Selected = False
-            If Not args.Cancel Then DataGridView1.Rows.Remove(row)
-        Next
-        sumaPiezas()
-    End Sub
-
-    ''' <summary>
     ''' Same alpha-level gate as row deletion. The change dialog opens only when the label is not
     ''' "0", and the label is checked again after the login dialog.
     ''' </summary>

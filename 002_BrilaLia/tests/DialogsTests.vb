@@ -78,6 +78,12 @@ Public Class DialogsTests
         DirectCast(Find(f, name), Button).PerformClick()
     End Sub
 
+    ''' <summary>A key pressed on the control as the message loop hands it on: first the forms' command keys, then KeyDown.</summary>
+    Friend Shared Sub PressKey(c As Control, key As Keys)
+        Dim m As Message = Message.Create(c.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        If Not c.PreProcessMessage(m) Then GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
+    End Sub
+
     ''' <summary>The program's default instance (My.Forms) of the named screen, which its menu and callers use.</summary>
     Private Shared Function DefaultForm(name As String) As Form
         Dim myProject As Type = GetType(LoginAlphaLevel).Assembly.GetType("BrilaLia.My.MyProject")
@@ -266,7 +272,7 @@ Public Class DialogsTests
                 End If
                 ' The user selects the row and presses Delete.
                 grid.Rows(0).Selected = True
-                GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Delete)})
+                PressKey(grid, Keys.Delete)
                 Assert.Equal(If(password = "mala", "1 0 1", "0 1 0"), CStr(Db("SELECT CONCAT((SELECT COUNT(*) FROM stock_move WHERE id = @p0), ' ', (SELECT COUNT(*) FROM stock_move_bitacora WHERE id = @p0 AND deleted_by = @p1), ' ', @p2)", move_id, user_id, grid.Rows.Count)))
             Next
         Finally
@@ -274,6 +280,44 @@ Public Class DialogsTests
             MdiLabel("UserID_lbl").Text = "0"
             f.Dispose()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletedPurchaseLineLeavesTheOrderAndReleasesItsSaleLines()
+        Dim tag As String = "DLG-PD-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim supplier_id = Db("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1); SELECT LAST_INSERT_ID()", tag)
+        Dim po_id = Db("INSERT INTO purchase_order_header (company_id, supplier_id, reference, purchase_order_status_id, payment_form) VALUES (1, @p0, @p1, 1, 'Contado'); SELECT LAST_INSERT_ID()", supplier_id, tag)
+        Dim products As New List(Of Object)
+        For Each cost In {290, 116}
+            products.Add(Db("INSERT INTO product (product_name, seller_sku, supplier_id, active) VALUES ('Producto DLG compra', @p0, @p1, 1); SELECT LAST_INSERT_ID()", tag & cost, supplier_id))
+            Db("INSERT INTO purchase_order_detail (purchase_order_id, product_id, combination, quantity, unit_cost_tax_exc, unit_cost_tax_inc) VALUES (@p0, @p1, '', 2, @p2, @p3)", po_id, products.Last(), cost / 1.16, cost)
+            ' The sale line the purchase line was ordered for.
+            Db("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, flag) VALUES (0, @p0, 2, @p1)", products.Last(), po_id)
+        Next
+        ' Opened as Compras > Listado de Compras does, inside the main window.
+        Dim mdi As Form = DefaultForm("MDIParent1")
+        MdiLabel("UserID_lbl").Text = "1"
+        mdi.Show()
+        Dim f As Form = DefaultForm("PurchaseOrderForm")
+        Find(f, "SourceLBL").Text = "0"
+        Find(f, "PurchaseOrderIdTXT").Text = CStr(po_id)
+        f.Show()
+        ' The user selects the second line and presses Delete: No keeps it, Yes deletes it.
+        Dim grid As DataGridView = Find(f, "DataGridView1")
+        For Each button In {"btnNo", "btnYes"}
+            Answer(("RadMessageBoxForm", Sub(m) Click(m, button)))
+            grid.Rows(1).Selected = True
+            PressKey(grid, Keys.Delete)
+            Assert.Equal(If(button = "btnNo", 2, 1), grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+        Next
+        DirectCast(Find(f, "PaymentFormCB"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 0
+        Answer(("", Sub(m) m.Close()))
+        Click(f, "Button1")
+        MdiLabel("UserID_lbl").Text = "0"
+        mdi.Close()
+        Assert.Equal("1 580.00 " & CStr(po_id) & ",-", CStr(Db("SELECT CONCAT((SELECT COUNT(*) FROM purchase_order_detail WHERE purchase_order_id = @p0), ' ', " &
+                                                          "(SELECT ROUND(total_tax_inc, 2) FROM purchase_order_header WHERE purchase_order_id = @p0), ' ', " &
+                                                          "(SELECT GROUP_CONCAT(IFNULL(flag, '-') ORDER BY product_id) FROM sale_order_detail WHERE product_id IN (@p1, @p2)))", po_id, products(0), products(1))))
     End Sub
 
     <Fact>

@@ -30,6 +30,42 @@ namespace Telerik.WinControls.UI
             if (disposing && Modal && DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
             base.Dispose(disposing);
         }
+        /// <summary>
+        /// Mono's DataGridView drops the selected rows on Delete without raising UserDeletingRow and UserDeletedRow, so the
+        /// screens' handlers never ask or cancel. Delete on a grid of this form runs DeleteRows as its last KeyDown handler,
+        /// after the screen's own, and it does what .NET's grid does.
+        /// </summary>
+        protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
+        {
+            if (keyData == Keys.Delete && FromHandle(msg.HWnd) is DataGridView grid && grid.FindForm() == this)
+            {
+                grid.KeyDown -= DeleteRows;
+                grid.KeyDown += DeleteRows;
+            }
+            return base.ProcessCmdKey(ref msg, keyData);
+        }
+        void DeleteRows(object sender, KeyEventArgs e)
+        {
+            var grid = (DataGridView)sender;
+            if (e.KeyData != Keys.Delete || e.Handled || !grid.AllowUserToDeleteRows) return;
+            var rows = new DataGridViewRow[grid.SelectedRows.Count];
+            grid.SelectedRows.CopyTo(rows, 0);
+            foreach (var row in rows)
+            {
+                if (row.IsNewRow || row.Index < 0) continue;
+                var deleting = new DataGridViewRowCancelEventArgs(row);
+                Raise(grid, "OnUserDeletingRow", deleting);
+                // a handler that reloads the grid (AccountingPayNotesForm) has already taken the row out
+                if (row.Index < 0) continue;
+                // Mono's grid removes the rows still selected once the KeyDown handlers are done
+                row.Selected = false;
+                if (deleting.Cancel) continue;
+                if (grid.DataSource != null) grid.BindingContext[grid.DataSource, grid.DataMember].RemoveAt(row.Index); else grid.Rows.Remove(row);
+                Raise(grid, "OnUserDeletedRow", new DataGridViewRowEventArgs(row));
+            }
+        }
+        static void Raise<T>(DataGridView grid, string name, T e) =>
+            ((Action<T>)Delegate.CreateDelegate(typeof(Action<T>), grid, typeof(DataGridView).GetMethod(name, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)))(e);
     }
 
     public class RadLabel : Label, ISupportInitialize
