@@ -930,6 +930,7 @@ Public Class PurchaseOrderForm
                 _Command_del_detail_po.CommandText = "UPDATE sale_order_detail SET flag = NULL WHERE flag = @flag AND product_id = @product_id"
                 _Command_del_detail_po.Parameters.AddWithValue("@flag", _purchase_order_id)
                 _Command_del_detail_po.Parameters.AddWithValue("@product_id", _product_id)
+                _InsertUpdateData(_Command_del_detail_po)
                 _Totals()
             End If
         End If
