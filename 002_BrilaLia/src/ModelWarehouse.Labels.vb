@@ -204,7 +204,10 @@ Partial Public Module ModelWarehouse
             doc.DefaultPageSettings.Landscape = landscape
             Dim n As Integer = 0
             AddHandler doc.PrintPage, Sub(s, e)
-                                          e.HasMorePages = drawPage(e.Graphics, If(fullPage, e.PageBounds, e.MarginBounds), n)
+                                          ' drawn in points: in hundredths of an inch Mono's printer puts the lines there but the text in points
+                                          e.Graphics.PageUnit = GraphicsUnit.Point
+                                          Dim r As Rectangle = If(fullPage, e.PageBounds, e.MarginBounds)
+                                          e.HasMorePages = drawPage(e.Graphics, New Rectangle(r.X * 72 \ 100, r.Y * 72 \ 100, r.Width * 72 \ 100, r.Height * 72 \ 100), n)
                                           n += 1
                                       End Sub
             doc.Print()

@@ -184,6 +184,10 @@ Public Class LabelsMarketplaceTests
         Dim order = NewOrder("MEL Distribution", False)
         Dim batch = "PL" & Rnd.Next(1000000, 9999999)
         Db("INSERT INTO picking_list (batch, sale_order_id, warehouse_id, carrier_name, user_id) VALUES (@p0, @p1, 1, 'MEL Distribution', @p2)", batch, order, ModelUser.ds_userinfo.Tables(0).Rows(0)("user_id"))
+        ' 80 lines in all: more than a page holds
+        For i = 1 To 79
+            Db("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, sale_order_status_id) SELECT sale_order_id, product_id, 1, 6 FROM sale_order_detail WHERE sale_order_id = @p0 LIMIT 1", order)
+        Next
         Dim f = Screen("WarehousePickingList")
         Ctl(f, "SearchTxt").Text = batch
         DialogsTests.Click(f, "Button3")
@@ -192,7 +196,9 @@ Public Class LabelsMarketplaceTests
         DirectCast(Ctl(f, "ActionMerchantCB"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 0 ' Imprimir
         DialogsTests.Answer(Yes, MsgOk)
         DialogsTests.Click(f, "Button2")
-        Assert.True(Printed(since, Function(t) t.Contains("Picking List " & batch)), "No picking list printed")
+        ' every row (its order) and the last column (its carrier, cut to the column) on the pages, the rest on page 2
+        Assert.True(Printed(since, Function(t) t.Contains("Picking List " & batch) AndAlso t.Contains("Pagina 2") AndAlso
+                                               System.Text.RegularExpressions.Regex.Matches(t, CStr(order)).Count = 80 AndAlso System.Text.RegularExpressions.Regex.Matches(t, "MEL Distrib").Count = 80), "No picking list printed with all its rows and columns")
 
         DirectCast(Ctl(f, "ActionMerchantCB"), Telerik.WinControls.UI.RadDropDownList).SelectedIndex = 1 ' Exportar
         DialogsTests.Answer(Yes, MsgOk)
