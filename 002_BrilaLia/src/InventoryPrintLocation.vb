@@ -46,9 +46,9 @@ Public Class InventoryPrintLocation
             miPdfWriter = PdfWriter.GetInstance(miDoc, New FileStream(PDF_File, FileMode.Create, FileAccess.Write, FileShare.None))
 
             miDoc.Open()                                  'Abrimos el documento
-            ' Relative path, so LOGO4.JPG is looked up from the process's current directory; a
-            ' missing file ends in the catch.
-            IMAGEN = Image.GetInstance("LOGO4.JPG")
+            ' LOGO4.JPG from the program's folder (a relative name becomes a UNC path under Mono);
+            ' a missing file ends in the catch.
+            IMAGEN = Image.GetInstance(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LOGO4.JPG"))
             CONTA_REP = 0
             ' An empty or non-numeric folio throws here, after the file has been created, and ends
             ' in the generic error message.

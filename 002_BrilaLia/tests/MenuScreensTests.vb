@@ -260,6 +260,25 @@ Public Class MenuScreensTests
     End Sub
 
     <Fact>
+    Public Sub The_location_sheets_of_an_aisle_are_written_as_a_PDF_with_the_logo()
+        For i = 1 To 2
+            Exec("INSERT INTO inventories_locations_almex (warehouse_id, LOCATION, PASILLO, Y, OrderID) VALUES (11, @p0, @p1, 2, @p2)", tag & "-" & i, tag, i)
+        Next
+        FromMenu("ImpresiónUbicacionesToolStripMenuItem_Click", "InventoryPrintLocation", Sub(f)
+                                                                                             Ctl(Of ComboBox)(f, "CmbAlmacen").Text = "11-ALMEX"
+                                                                                             Ctl(Of ComboBox)(f, "CmbPasillo").Text = tag
+                                                                                             Ctl(Of TextBox)(f, "TexFolio").Text = "100"
+                                                                                             ' Mono opens no viewer for the PDF written: its error box
+                                                                                             DialogsTests.Answer(("", Sub(m) m.Close()))
+                                                                                             DialogsTests.Click(f, "BtnImprimir")
+                                                                                         End Sub)
+        ' read by another program, as a viewer does (the screen keeps the file open): the logo on the page
+        Dim pdf As String = Path.GetFullPath(Directory.GetFiles("C:/MerchantExportCOL").Single(Function(x) x.Contains("IMPRESION_UBICACIONES_PASILLO_ " & tag & "_")))
+        Dim p = Process.Start(New ProcessStartInfo("pdfimages", "-list """ & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Matches("\n\s*1\s+0\s+image\s", p.StandardOutput.ReadToEnd())
+    End Sub
+
+    <Fact>
     Public Sub An_order_is_packed_by_scanning_its_label_then_its_item()
         Dim p = Exec("INSERT INTO product (seller_sku, product_name, codebar, active) VALUES (@p0, 'Prueba', @p0, 1)", tag & "E")
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, sale_order_type_id, user_id, tracking_number, tracking_number_exception, mediation_status) VALUES (@p0, 27, 1, @p2, @p1, '', '')", tag, tag & "EMP01", Seller())
