@@ -54,6 +54,7 @@ Partial Class CodigosDane
         '
         'dgvCodigos
         '
+        Me.dgvCodigos.AllowUserToAddRows = False
         Me.dgvCodigos.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.DisplayedCells
         Me.dgvCodigos.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvCodigos.Location = New System.Drawing.Point(8, 21)

@@ -308,6 +308,16 @@ Public Class DialogsTests
                                      Click(d, "btnAceptar")
                                  End Sub))
         Click(f, "cmdAgregarPago")
+        ' Info de Envio: the city lookup lists the codes searched, and a double click fills the shipping fields.
+        Answer(("CodigosDane", Sub(d)
+                                   Find(d, "txtsearch").Text = "MEDELLIN"
+                                   Dim codes As DataGridView = Find(d, "dgvCodigos")
+                                   codes.CurrentCell = codes.Rows(0).Cells(0)
+                                   GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(codes, {New DataGridViewCellEventArgs(0, 0)})
+                               End Sub))
+        DirectCast(Find(f, "TabControl1"), TabControl).SelectedTab = Find(f, "TabPage2")
+        Click(f, "RadButton1")
+        Assert.Equal("05001 MEDELLIN ANTIOQUIA MEDELLIN", String.Join(" ", {"TxtShippingDAN", "TxtShippingCity", "TxtShipping_state", "TxtShippingNeighborhood"}.Select(Function(n) Find(f, n).Text)))
         Dim shown As String = Nothing
         Answer(("RadMessageBoxForm", Sub(m)
                                          shown = Find(m, "lblMessage").Text
