@@ -168,8 +168,9 @@ Public Class NC_XMONTO
 
             Dim nuevaBitacora As New BitacoraFacturacionListo
             BitacoraFacturacionListo.cat_nota_credito = True
-            ' Hide rather than Close leaves this instance undisposed.
-            Me.Hide()
+            ' Ends the dialog as Hide does on Windows (under Mono, Hide leaves the screens behind it disabled); the
+            ' instance stays undisposed for the caller to read the amount.
+            Me.DialogResult = DialogResult.Cancel
 
         Catch ex As Exception
             MessageBox.Show("Ocurrió un error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

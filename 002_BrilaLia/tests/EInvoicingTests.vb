@@ -117,6 +117,8 @@ Public Class EInvoicingTests
             Application.DoEvents()
         Loop
         t.Stop()
+        ' Its dialogs ended, the screen is usable again.
+        Assert.True(screen.Enabled)
         screen.Close()
         Return seen
     End Function
@@ -251,6 +253,8 @@ Public Class EInvoicingTests
             Application.DoEvents()
         Loop
         t.Stop()
+        ' Its dialogs ended, the screen is usable again.
+        Assert.True(screen.Enabled)
         screen.Close()
         Return seen
     End Function

@@ -217,6 +217,27 @@ Public Class MenuScreensTests
     End Sub
 
     <Fact>
+    Public Sub An_advance_saved_from_Anticipos_is_recorded_and_its_list_stays_usable()
+        Dim supplier = Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag & " Proveedor")
+        FromMenu("AnticiposToolStripMenuItem_Click", "AccountingAdvanceSupplierList", Sub(f)
+                                                                                         Dim shown As Boolean = False
+                                                                                         DialogsTests.Answer(("AccountingAdvanceSupplier", Sub(d)
+                                                                                                                                               Pick(d, "SupplierIdCBX", tag & " Proveedor")
+                                                                                                                                               d.Controls.Find("AmountTXT", True)(0).Text = "250"
+                                                                                                                                               DialogsTests.Click(d, "SaveAdvanceBTN")
+                                                                                                                                           End Sub),
+                                                                                                             ("", Sub(m)
+                                                                                                                      shown = True
+                                                                                                                      m.Close()
+                                                                                                                  End Sub))
+                                                                                         DialogsTests.Click(f, "CreateAdvanceSupplierBTN")
+                                                                                         ' Guardar disposes the dialog, then says so: its box shows and the screens behind are usable again.
+                                                                                         Assert.True(shown AndAlso f.Enabled AndAlso f.MdiParent.Enabled)
+                                                                                     End Sub)
+        Assert.Equal(250D, CDec(DialogsTests.Db("SELECT amount FROM advance_supplier WHERE supplier_id = @p0", supplier)))
+    End Sub
+
+    <Fact>
     Public Sub A_refund_saved_from_Nuevo_Reembolso_shows_in_the_refund_list()
         Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)

@@ -24,11 +24,29 @@ namespace Telerik.WinControls.UI
             loading = true;
             try { base.OnLoad(e); } finally { loading = false; }
         }
-        /// <summary>Under Mono a modal form disposed with no result leaves the forms behind it disabled: end its dialog first, as .NET does.</summary>
+        bool disposeAfterDialog;
+        /// <summary>
+        /// Under Mono a modal form disposed inside its own dialog leaves that dialog waiting on the destroyed window, the
+        /// forms behind it disabled and the next message box unshown: end its dialog and hide it, as .NET does, and dispose
+        /// it once ShowDialog returns.
+        /// </summary>
         protected override void Dispose(bool disposing)
         {
-            if (disposing && Modal && DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+            if (disposing && Modal)
+            {
+                if (DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+                Hide();
+                disposeAfterDialog = true;
+                return;
+            }
             base.Dispose(disposing);
+        }
+        public new DialogResult ShowDialog() => ShowDialog(null);
+        public new DialogResult ShowDialog(IWin32Window owner)
+        {
+            DialogResult result = base.ShowDialog(owner);
+            if (disposeAfterDialog) { disposeAfterDialog = false; Dispose(); }
+            return result;
         }
     }
 
