@@ -208,9 +208,19 @@ Public Class DialogsTests
                                                              Click(d, "Button1")
                                                          End Sub),
                ("", Sub(m) m.Close()))
+        ' The screen disposes itself after the receipt: no error follows it.
+        Dim errors As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
         Click(f, "Button1")
+        Dim until As Date = Date.Now.AddSeconds(1)
+        Do While Date.Now < until
+            Application.DoEvents()
+        Loop
+        RemoveHandler Application.ThreadException, onError
         f.Dispose()
         mdi.Close()
+        Assert.Equal("", String.Join(" ", errors.Select(Function(x) x.Message).Distinct()))
         Assert.Equal("2 3 " & tag, CStr(Db("SELECT CONCAT(purchase_order_status_id, ' ', quantity_rec, ' ', invoice_nbr) FROM purchase_order_detail WHERE purchase_order_id = @p0", po_id)))
         Assert.Equal(3, CInt(Db("SELECT SUM(quantity) FROM stock_move WHERE product_id = @p0 AND destination_location_id = @p1 AND source = @p2", product_id, location_id, po_id)))
     End Sub

@@ -25,10 +25,13 @@ namespace Telerik.WinControls.UI
             try { base.OnLoad(e); } finally { loading = false; }
         }
         bool disposeAfterDialog;
+        readonly List<IntPtr> handles = new List<IntPtr>();
+        protected override void OnHandleCreated(EventArgs e) { handles.Add(Handle); base.OnHandleCreated(e); }
         /// <summary>
         /// Under Mono a modal form disposed inside its own dialog leaves that dialog waiting on the destroyed window, the
         /// forms behind it disabled and the next message box unshown: end its dialog and hide it, as .NET does, and dispose
-        /// it once ShowDialog returns.
+        /// it once ShowDialog returns. When Load makes the form an MDI child, Mono leaves one of its windows behind, whose
+        /// paints throw "Cannot access a disposed object" once the form is gone: that window goes with the form.
         /// </summary>
         protected override void Dispose(bool disposing)
         {
@@ -39,6 +42,15 @@ namespace Telerik.WinControls.UI
                 disposeAfterDialog = true;
                 return;
             }
+            if (disposing)
+                foreach (IntPtr h in handles)
+                    if (h != (IsHandleCreated ? Handle : IntPtr.Zero) && FromHandle(h) == this)
+                    {
+                        var left = new NativeWindow();
+                        left.AssignHandle(h);
+                        left.DestroyHandle();
+                    }
+            handles.Clear();
             base.Dispose(disposing);
         }
         public new DialogResult ShowDialog() => ShowDialog(null);
