@@ -214,9 +214,19 @@ Public Class DialogsTests
                                                              Click(d, "Button1")
                                                          End Sub),
                ("", Sub(m) m.Close()))
+        ' The screen disposes itself after the receipt: no error follows it.
+        Dim errors As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
         Click(f, "Button1")
+        Dim until As Date = Date.Now.AddSeconds(1)
+        Do While Date.Now < until
+            Application.DoEvents()
+        Loop
+        RemoveHandler Application.ThreadException, onError
         f.Dispose()
         mdi.Close()
+        Assert.Equal("", String.Join(" ", errors.Select(Function(x) x.Message).Distinct()))
         Assert.Equal("2 3 " & tag, CStr(Db("SELECT CONCAT(purchase_order_status_id, ' ', quantity_rec, ' ', invoice_nbr) FROM purchase_order_detail WHERE purchase_order_id = @p0", po_id)))
         Assert.Equal(3, CInt(Db("SELECT SUM(quantity) FROM stock_move WHERE product_id = @p0 AND destination_location_id = @p1 AND source = @p2", product_id, location_id, po_id)))
     End Sub
@@ -383,6 +393,16 @@ Public Class DialogsTests
                                      Click(d, "btnAceptar")
                                  End Sub))
         Click(f, "cmdAgregarPago")
+        ' Info de Envio: the city lookup lists the codes searched, and a double click fills the shipping fields.
+        Answer(("CodigosDane", Sub(d)
+                                   Find(d, "txtsearch").Text = "MEDELLIN"
+                                   Dim codes As DataGridView = Find(d, "dgvCodigos")
+                                   codes.CurrentCell = codes.Rows(0).Cells(0)
+                                   GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(codes, {New DataGridViewCellEventArgs(0, 0)})
+                               End Sub))
+        DirectCast(Find(f, "TabControl1"), TabControl).SelectedTab = Find(f, "TabPage2")
+        Click(f, "RadButton1")
+        Assert.Equal("05001 MEDELLIN ANTIOQUIA MEDELLIN", String.Join(" ", {"TxtShippingDAN", "TxtShippingCity", "TxtShipping_state", "TxtShippingNeighborhood"}.Select(Function(n) Find(f, n).Text)))
         Dim shown As String = Nothing
         Answer(("RadMessageBoxForm", Sub(m)
                                          shown = Find(m, "lblMessage").Text

@@ -24,10 +24,33 @@ namespace Telerik.WinControls.UI
             loading = true;
             try { base.OnLoad(e); } finally { loading = false; }
         }
-        /// <summary>Under Mono a modal form disposed with no result leaves the forms behind it disabled: end its dialog first, as .NET does.</summary>
+        bool disposeAfterDialog;
+        readonly List<IntPtr> handles = new List<IntPtr>();
+        protected override void OnHandleCreated(EventArgs e) { handles.Add(Handle); base.OnHandleCreated(e); }
+        /// <summary>
+        /// Under Mono a modal form disposed inside its own dialog leaves that dialog waiting on the destroyed window, the
+        /// forms behind it disabled and the next message box unshown: end its dialog and hide it, as .NET does, and dispose
+        /// it once ShowDialog returns. When Load makes the form an MDI child, Mono leaves one of its windows behind, whose
+        /// paints throw "Cannot access a disposed object" once the form is gone: that window goes with the form.
+        /// </summary>
         protected override void Dispose(bool disposing)
         {
-            if (disposing && Modal && DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+            if (disposing && Modal)
+            {
+                if (DialogResult == DialogResult.None) DialogResult = DialogResult.Cancel;
+                Hide();
+                disposeAfterDialog = true;
+                return;
+            }
+            if (disposing)
+                foreach (IntPtr h in handles)
+                    if (h != (IsHandleCreated ? Handle : IntPtr.Zero) && FromHandle(h) == this)
+                    {
+                        var left = new NativeWindow();
+                        left.AssignHandle(h);
+                        left.DestroyHandle();
+                    }
+            handles.Clear();
             base.Dispose(disposing);
         }
         /// <summary>
@@ -66,6 +89,13 @@ namespace Telerik.WinControls.UI
         }
         static void Raise<T>(DataGridView grid, string name, T e) =>
             ((Action<T>)Delegate.CreateDelegate(typeof(Action<T>), grid, typeof(DataGridView).GetMethod(name, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)))(e);
+        public new DialogResult ShowDialog() => ShowDialog(null);
+        public new DialogResult ShowDialog(IWin32Window owner)
+        {
+            DialogResult result = base.ShowDialog(owner);
+            if (disposeAfterDialog) { disposeAfterDialog = false; Dispose(); }
+            return result;
+        }
     }
 
     public class RadLabel : Label, ISupportInitialize
