@@ -364,7 +364,7 @@ Public Class DialogsTests
     <Fact>
     Public Sub NewSaleOrderIsSavedWithItsPayments()
         Dim tag As String = "DLG-SO-" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        MdiLabel("UserID_lbl").Text = CStr(Db("SELECT MIN(user_id) FROM `user`"))
+        MdiLabel("UserID_lbl").Text = CStr(Db("INSERT INTO `user` (user_name, active) VALUES (@p0, 1); SELECT LAST_INSERT_ID()", tag))
         ' As Ventas > Nueva opens it.
         Dim f As Form = DefaultForm("SaleOrderFormfrm")
         Find(f, "TxtSaleOrderId").Text = "0"
