@@ -38,13 +38,14 @@ Public Class DialogsTests
         End Using
     End Function
 
-    ''' <summary>Acts on the named open forms in turn; each act is posted, so a modal box it opens does not stop the ticks.</summary>
+    ''' <summary>Acts on the named open forms in turn; each act is posted, so a modal box it opens does not stop the ticks.
+    ''' The main window is never one of them (it has no name, like Mono's message box).</summary>
     Friend Shared Sub Answer(ParamArray steps() As (Name As String, Act As Action(Of Form)))
         Dim i As Integer = 0
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
                                If i >= steps.Length Then t.Stop() : Return
-                               Dim f As Form = Application.OpenForms.Cast(Of Form)().ToList().LastOrDefault(Function(x) x.Name = steps(i).Name AndAlso x.Visible)
+                               Dim f As Form = Application.OpenForms.Cast(Of Form)().ToList().LastOrDefault(Function(x) x.Name = steps(i).Name AndAlso x.Visible AndAlso Not x.IsMdiContainer)
                                If f Is Nothing Then Return
                                i += 1
                                Dim act As Action(Of Form) = steps(i - 1).Act
