@@ -85,6 +85,11 @@ Public Class DialogsTests
         If Not c.PreProcessMessage(m) Then GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
     End Sub
 
+    ''' <summary>A double click on a grid's cell, as the user's: the grid raises CellDoubleClick.</summary>
+    Friend Shared Sub DoubleClick(grid As DataGridView, column As Integer, row As Integer)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
+    End Sub
+
     ''' <summary>The program's default instance (My.Forms) of the named screen, which its menu and callers use.</summary>
     Private Shared Function DefaultForm(name As String) As Form
         Dim myProject As Type = GetType(LoginAlphaLevel).Assembly.GetType("BrilaLia.My.MyProject")
@@ -399,7 +404,7 @@ Public Class DialogsTests
                                    Find(d, "txtsearch").Text = "MEDELLIN"
                                    Dim codes As DataGridView = Find(d, "dgvCodigos")
                                    codes.CurrentCell = codes.Rows(0).Cells(0)
-                                   GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(codes, {New DataGridViewCellEventArgs(0, 0)})
+                                   DoubleClick(codes, 0, 0)
                                End Sub))
         DirectCast(Find(f, "TabControl1"), TabControl).SelectedTab = Find(f, "TabPage2")
         Click(f, "RadButton1")

@@ -227,7 +227,7 @@ Public Class MenuScreensTests
                                                                                           Ctl(Of TextBox)(f, "SearchTxt").Text = tag
                                                                                           DialogsTests.Click(f, "Button3")
                                                                                           Grid(f).CurrentCell = Grid(f).Rows(0).Cells("purchase_order_id")
-                                                                                          GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(f), {New DataGridViewCellEventArgs(Grid(f).CurrentCell.ColumnIndex, 0)})
+                                                                                          DialogsTests.DoubleClick(Grid(f), Grid(f).CurrentCell.ColumnIndex, 0)
                                                                                           Dim order = f.MdiParent.MdiChildren.Last(Function(c) c.Name = "PurchaseOrderForm")
                                                                                           ' The Cita tab is never shown; the user picks 19:30 there.
                                                                                           Ctl(Of DateTimePicker)(order, "HourAppointment").Value = New Date(2027, 3, 5, 19, 30, 0)
@@ -258,11 +258,17 @@ Public Class MenuScreensTests
         Assert.Equal(250D, CDec(DialogsTests.Db("SELECT amount FROM advance_supplier WHERE supplier_id = @p0", supplier)))
     End Sub
 
-    <Fact>
-    Public Sub A_refund_saved_from_Nuevo_Reembolso_shows_in_the_refund_list()
+    ''' <summary>A one-line order of 100 for customer 27, which Nuevo Reembolso finds by its number; returns its id.</summary>
+    Private Function RefundableOrder() As Integer
         Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
         Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
+        Return so
+    End Function
+
+    <Fact>
+    Public Sub A_refund_saved_from_Nuevo_Reembolso_shows_in_the_refund_list()
+        Dim so = RefundableOrder()
         FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
                                                               ' An order number that doesn't exist: the message, and Crear opens no refund.
                                                               f.Controls.Find("SearchTxt", True)(0).Text = "0"
@@ -300,9 +306,7 @@ Public Class MenuScreensTests
 
     <Fact>
     Public Sub A_refund_by_bank_transfer_prints_its_method_and_bank()
-        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
-        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
-        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
+        Dim so = RefundableOrder()
         FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
                                                               f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
                                                               DialogsTests.Click(f, "Btnbuscar")
@@ -425,7 +429,7 @@ Public Class MenuScreensTests
             Assert.True(row(f).Cells("chk").ReadOnly) ' an invoice in a pay note is not paid again from here
             ' the rest (392.00) through the pay note, from the supplier's advance
             Grid(f).CurrentCell = row(f).Cells(4)
-            GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid(f), {New DataGridViewCellEventArgs(4, 0)})
+            DialogsTests.DoubleClick(Grid(f), 4, 0)
             Dim note = Application.OpenForms.Cast(Of Form)().Last(Function(x) x.Name = "AccountingPaynoteForm")
             DialogsTests.Answer(("AccountingPayment", Sub(d)
                                                           Pick(d, "BankNameCBX", "BBVA")

@@ -93,7 +93,7 @@ Public Class SaleOrderDetailShippingTests
                                                             shown("tabs") = String.Join(",", DirectCast(Ctl(f, "MainTab"), TabControl).TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
                                                             f.Close()
                                                         End Sub))
-            GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(2, row.Index)})
+            DialogsTests.DoubleClick(grid, 2, row.Index)
             ' Notas, then Facturas: each opens the list in its own mode.
             shown("lists") = ""
             For Each column In {"Total_notas", "Total_facturas"}
@@ -101,7 +101,7 @@ Public Class SaleOrderDetailShippingTests
                                                                          shown("lists") &= f.Text & "|"
                                                                          f.Close()
                                                                      End Sub))
-                GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row.Index)})
+                DialogsTests.DoubleClick(grid, grid.Columns(column).Index, row.Index)
             Next
         End Using
         Assert.Equal(CStr(so), shown("SaleOrderIdTxt"))
