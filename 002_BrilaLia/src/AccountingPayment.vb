@@ -401,7 +401,7 @@ Public Class AccountingPayment
             Dim cmd As New MySqlConnector.MySqlCommand
             Dim ds_list5 As New DataSet
 
-            ' Lists only advances with a positive amount for AccountingPaynoteForm.supplierId,
+            ' Lists only advances with a positive amount for the supplier being paid (supplier_id),
             ' with a 0 placeholder first.
             With Me.AdvanceSupplierNameCBX
                 cmd.CommandText = "SELECT 0 as 'advance_supplier_id', '--Elija una opcion--' as 'advance_supplier_name' UNION
@@ -410,7 +410,7 @@ Public Class AccountingPayment
                                 advance_supplier_name
                                 FROM mu_v_advance_supplier_concat
                                 WHERE
-                                advance_supplier_amount > 0 AND supplier_id = '" & AccountingPaynoteForm.supplierId & "'"
+                                advance_supplier_amount > 0 AND supplier_id = '" & supplier_id & "'"
                 ds_list5 = ModelMain._GetDataSet(cmd, "ds")
                 .DataSource = ds_list5.Tables(0)
                 .DisplayMember = "advance_supplier_name"

@@ -201,12 +201,18 @@ Partial Public Module ModelWarehouse
             doc.DocumentName = title
             doc.PrinterSettings.PrinterName = _printerName()
             If paper IsNot Nothing Then doc.DefaultPageSettings.PaperSize = paper
-            doc.DefaultPageSettings.Landscape = landscape
+            ' landscape is drawn turned on portrait pages: Mono's printer keeps a landscape setting on the first page only
             Dim n As Integer = 0
             AddHandler doc.PrintPage, Sub(s, e)
                                           ' drawn in points: in hundredths of an inch Mono's printer puts the lines there but the text in points
+                                          e.Graphics.ResetTransform()
                                           e.Graphics.PageUnit = GraphicsUnit.Point
                                           Dim r As Rectangle = If(fullPage, e.PageBounds, e.MarginBounds)
+                                          If landscape Then
+                                              e.Graphics.TranslateTransform(e.PageBounds.Width * 72 \ 100, 0)
+                                              e.Graphics.RotateTransform(90)
+                                              r = New Rectangle(r.Y, e.PageBounds.Width - r.Right, r.Height, r.Width)
+                                          End If
                                           e.HasMorePages = drawPage(e.Graphics, New Rectangle(r.X * 72 \ 100, r.Y * 72 \ 100, r.Width * 72 \ 100, r.Height * 72 \ 100), n)
                                           n += 1
                                       End Sub

@@ -56,6 +56,8 @@ Public Class Reembolsos1
 
     Private Sub Limpiar()
         TxtCantidadDev.Text = ""
+        ' Mono's Clear keeps the selected index: selecting later reads past the new items
+        DwCantidadDevolver.SelectedIndex = -1
         DwCantidadDevolver.Items.Clear()
         CmbReembolso.SelectedIndex = -1
         CmbDevolucion.SelectedIndex = -1
@@ -106,6 +108,7 @@ Public Class Reembolsos1
             If TxtCantidad.Text > 1 Then
                 TxtCantidadDev.Enabled = False
                 TxtCantidadDev.Text = ""
+                DwCantidadDevolver.SelectedIndex = -1
                 DwCantidadDevolver.Items.Clear()
                 For i As Integer = 1 To TxtCantidad.Text
                     DwCantidadDevolver.Items.Add(i)
@@ -122,6 +125,7 @@ Public Class Reembolsos1
         ElseIf CmbDevolucion.Text = "T-TOTAL" Then
             TxtCantidadDev.Enabled = False
             numero = Decimal.Parse(TxtPrecio.Text, New System.Globalization.CultureInfo("es-MX"))
+            DwCantidadDevolver.SelectedIndex = -1
             DwCantidadDevolver.Items.Clear()
             DwCantidadDevolver.Text = TxtCantidad.Text
             TxtCantidadDev.Text = numero.ToString("N2")
@@ -130,6 +134,7 @@ Public Class Reembolsos1
             ' "0.00".
             TxtCantidadDev.Enabled = True
             TxtCantidadDev.Text = ""
+            DwCantidadDevolver.SelectedIndex = -1
             DwCantidadDevolver.Items.Clear()
             DwCantidadDevolver.Text = "0.00"
             TxtCantidadDev.Focus()

@@ -84,7 +84,7 @@ Public Class LabelsMarketplaceTests
     Private Shared ReadOnly MsgOk As (String, Action(Of Form)) = ("", Sub(m) m.DialogResult = DialogResult.OK) ' Mono's MsgBox form has no name
 
     ''' <summary>Whether the CUPS PDF printer writes, from `since` on (within 30 s), `count` PDFs or one whose text passes `fits`.</summary>
-    Private Shared Function Printed(since As DateTime, Optional fits As Func(Of String, Boolean) = Nothing, Optional count As Integer = 1) As Boolean
+    Friend Shared Function Printed(since As DateTime, Optional fits As Func(Of String, Boolean) = Nothing, Optional count As Integer = 1) As Boolean
         For i = 1 To 60
             Dim files = If(Directory.Exists(PdfDir), Directory.GetFiles(PdfDir, "*.pdf").Where(Function(x) File.GetLastWriteTime(x) >= since.AddSeconds(-1)).ToArray(), {})
             If If(fits Is Nothing, files.Length >= count, files.Any(Function(x) fits(Text(x)))) Then Return True

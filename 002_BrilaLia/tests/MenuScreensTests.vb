@@ -258,11 +258,11 @@ Public Class MenuScreensTests
         Assert.Equal(250D, CDec(DialogsTests.Db("SELECT amount FROM advance_supplier WHERE supplier_id = @p0", supplier)))
     End Sub
 
-    ''' <summary>A one-line order of 100 for customer 27, which Nuevo Reembolso finds by its number; returns its id.</summary>
-    Private Function RefundableOrder() As Integer
+    ''' <summary>A one-line order of `pieces` at 100 for customer 27, which Nuevo Reembolso finds by its number; returns its id.</summary>
+    Private Function RefundableOrder(Optional pieces As Integer = 1) As Integer
         Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "F")
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, shipping_recipient, date_add) VALUES (@p0, 27, 'Ana Lopez', NOW())", tag)
-        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, 1, 100, 2)", so, p)
+        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc, sale_order_status_id) VALUES (@p0, @p1, @p2, 100, 2)", so, p, pieces)
         Return so
     End Function
 
@@ -302,6 +302,25 @@ Public Class MenuScreensTests
                                                              DialogsTests.Click(f, "BtnAplicar")
                                                              Assert.Equal({".pdf"}, Directory.GetFiles("C:/MerchantExport", "Temp*").Where(Function(t) File.GetLastWriteTime(t) >= before).Select(Function(t) Path.GetExtension(t)))
                                                          End Sub)
+        ' two partial refunds, one after the other in one screen
+        Dim three = RefundableOrder(3), two = RefundableOrder(2)
+        FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              For Each o In {(three, 2), (two, 1)}
+                                                                  f.Controls.Find("SearchTxt", True)(0).Text = o.Item1.ToString()
+                                                                  DialogsTests.Click(f, "Btnbuscar")
+                                                                  DialogsTests.Click(f, "BtnCrear")
+                                                                  Pick(f, "CmbDevolucion", "P-PARCIAL")
+                                                                  ' the pieces picked: the last of the first order, past the second one's count
+                                                                  Ctl(Of DomainUpDown)(f, "DwCantidadDevolver").SelectedIndex = o.Item2
+                                                                  Pick(f, "CmbReembolso", "02-NEQUI")
+                                                                  Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+                                                                  f.Controls.Find("TxtCelular", True)(0).Text = "3001234567"
+                                                                  DialogsTests.Answer(MsgOk)
+                                                                  DialogsTests.Click(f, "BtnGuardar")
+                                                              Next
+                                                          End Sub)
+        Assert.Equal("P 3 300.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, CantidadDevolver, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", three)))
+        Assert.Equal("P 2 200.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, CantidadDevolver, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", two)))
     End Sub
 
     <Fact>
@@ -336,7 +355,7 @@ Public Class MenuScreensTests
     <Fact>
     Public Sub A_shipment_manifest_is_scanned_then_closed_and_printed()
         Dim carrier = Exec("INSERT INTO carrier (carrier_name, active) VALUES (@p0, 1)", tag)
-        Dim batch As String = Nothing
+        Dim batch As String = Nothing, since = Date.Now
         FromMenu("EmbarqueNuevoToolStripMenuItem_Click", "WarehouseEmbarque", Sub(f)
                                                                                  Pick(f, "CarrierListCB", tag)
                                                                                  Scan(f, "TrackingNumberTXT", tag & "1")
@@ -344,10 +363,16 @@ Public Class MenuScreensTests
                                                                                  Scan(f, "TrackingNumberTXT", tag & "2")
                                                                                  Assert.Equal(2, Grid(f).Rows.Count)
                                                                                  batch = f.Controls.Find("BatchTxt", True)(0).Text
+                                                                                 ' 61 guides in all: the manifest takes two landscape pages
+                                                                                 For i = 3 To 61
+                                                                                     DialogsTests.Db("INSERT INTO shipment_manifest (batch, tracking_number, carrier_id, warehouse_id, user_id) SELECT batch, @p0, carrier_id, warehouse_id, user_id FROM shipment_manifest WHERE batch = @p1 LIMIT 1", tag & i, batch)
+                                                                                 Next
                                                                                  DialogsTests.Answer(Yes)
                                                                                  DialogsTests.Click(f, "Button1")
                                                                              End Sub)
-        Assert.Equal(2L, Convert.ToInt64(DialogsTests.Db("SELECT COUNT(*) FROM shipment_manifest WHERE batch = @p0 AND carrier_id = @p1 AND date_printed IS NOT NULL", batch, carrier)))
+        Assert.Equal(61L, Convert.ToInt64(DialogsTests.Db("SELECT COUNT(*) FROM shipment_manifest WHERE batch = @p0 AND carrier_id = @p1 AND date_printed IS NOT NULL", batch, carrier)))
+        ' every column on page 2 too (pdftotext ends each page with a form feed, and writes "fi" as one letter)
+        Assert.True(LabelsMarketplaceTests.Printed(since, Function(t) t.Contains("de embarque " & tag) AndAlso t.Split(ChrW(12))(1).Contains("Pagina 2") AndAlso t.Split(ChrW(12))(1).Contains("date_printed")), "No manifest with every column on page 2")
         Assert.Contains(tag & "2", File.ReadAllText("C:\MerchantExportCOL\manifiesto_" & batch & ".csv"))
     End Sub
 
@@ -406,12 +431,27 @@ Public Class MenuScreensTests
     Public Sub An_invoice_is_paid_in_part_from_Cuentas_por_Pagar_and_the_rest_from_an_advance()
         Dim supplier = Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag)
         Dim po = Exec("INSERT INTO purchase_order_header (supplier_id) VALUES (@p0)", supplier)
-        Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, quantity_rec, invoice_nbr, invoice_amount, reception_date) VALUES (@p0, 10, 10, @p1, 120, NOW())", po, tag)
+        Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, quantity_rec, invoice_nbr, invoice_amount, reception_date) VALUES (@p0, 10, 10, @p1, 120, NOW())", po, tag & "A")
+        Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, quantity_rec, invoice_nbr, invoice_amount, reception_date) VALUES (@p0, 1, 1, @p1, 50, NOW())", po, tag & "B")
         Dim advance = Exec("INSERT INTO advance_supplier (supplier_id, amount) VALUES (@p0, 500)", supplier)
         Dim row As Func(Of Form, DataGridViewRow) = Function(f) Grid(f).Rows(0)
         Dim amount As String = Nothing
         FromMenu("FacturasProveedorToolStripMenuItem_Click", "AccountingInvoiceList", Sub(f)
-            Ctl(Of Control)(f, "SearchTXT").Text = tag
+            ' invoice B (58.00) is paid from the list with the supplier's advance, before any pay note was opened
+            Ctl(Of Control)(f, "SearchTXT").Text = tag & "B"
+            DialogsTests.Click(f, "SearchBTN")
+            row(f).Cells("chk").Value = True
+            DialogsTests.Answer(("AccountingPayment", Sub(d)
+                                                          Pick(d, "BankNameCBX", "BBVA")
+                                                          Pick(d, "PaymentMethodCBX", "Anticipo")
+                                                          Ctl(Of RadDropDownList)(d, "AdvanceSupplierNameCBX").SelectedIndex = 1
+                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "A0"
+                                                          Ctl(Of Control)(d, "payTXT").Text = Ctl(Of Control)(d, "AmountTXT").Text
+                                                          DialogsTests.Click(d, "SavePayBTN")
+                                                      End Sub), MsgOk)
+            DialogsTests.Click(f, "CreatePaynoteBTN")
+            Assert.Equal("Pagado", row(f).Cells("paynote_status").Value)
+            Ctl(Of Control)(f, "SearchTXT").Text = tag & "A"
             DialogsTests.Click(f, "SearchBTN")
             Assert.Equal("P / NP 1200.00 1392.00", row(f).Cells("paynote_id").Value & " " & CDec(row(f).Cells("total_invoice_amount").Value).ToString("0.00") & " " & CDec(row(f).Cells("total_invoice").Value).ToString("0.00"))
             row(f).Cells("chk").Value = True
@@ -444,7 +484,8 @@ Public Class MenuScreensTests
             note.Close()
             Assert.Equal("Pagado", row(f).Cells("paynote_status").Value)
         End Sub)
-        Assert.Equal(108D, CDec(DialogsTests.Db("SELECT advance_supplier_amount FROM mu_v_advance_supplier_concat WHERE advance_supplier_id = @p0", advance)))
+        Assert.Equal(50D, CDec(DialogsTests.Db("SELECT advance_supplier_amount FROM mu_v_advance_supplier_concat WHERE advance_supplier_id = @p0", advance)))
+        Assert.Equal("100 100", CStr(DialogsTests.Db("SELECT GROUP_CONCAT(payment_method_id SEPARATOR ' ') FROM paynote_payment WHERE supplier_id = @p0 AND reference IN ('A0', 'A1')", supplier)))
     End Sub
 
     <Fact>
