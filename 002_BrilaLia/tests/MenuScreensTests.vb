@@ -266,6 +266,23 @@ Public Class MenuScreensTests
         Return so
     End Function
 
+    ''' <summary>In Nuevo Reembolso: searches the order, clicks Crear and picks the refund type.</summary>
+    Private Shared Sub NewRefund(f As Form, order As Integer, type As String)
+        f.Controls.Find("SearchTxt", True)(0).Text = order.ToString()
+        DialogsTests.Click(f, "Btnbuscar")
+        DialogsTests.Click(f, "BtnCrear")
+        Pick(f, "CmbDevolucion", type)
+    End Sub
+
+    ''' <summary>Saves the refund open in Nuevo Reembolso to Nequi, under the order's name, and answers its message.</summary>
+    Private Shared Sub SaveToNequi(f As Form)
+        Pick(f, "CmbReembolso", "02-NEQUI")
+        Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+        f.Controls.Find("TxtCelular", True)(0).Text = "3001234567"
+        DialogsTests.Answer(MsgOk)
+        DialogsTests.Click(f, "BtnGuardar")
+    End Sub
+
     <Fact>
     Public Sub A_refund_saved_from_Nuevo_Reembolso_shows_in_the_refund_list()
         Dim so = RefundableOrder()
@@ -276,15 +293,8 @@ Public Class MenuScreensTests
                                                               DialogsTests.Click(f, "Btnbuscar")
                                                               DialogsTests.Click(f, "BtnCrear")
                                                               Assert.False(f.Controls.Find("GroupReembolso", True)(0).Enabled)
-                                                              f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
-                                                              DialogsTests.Click(f, "Btnbuscar")
-                                                              DialogsTests.Click(f, "BtnCrear")
-                                                              Pick(f, "CmbDevolucion", "T-TOTAL")
-                                                              Pick(f, "CmbReembolso", "02-NEQUI")
-                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
-                                                              f.Controls.Find("TxtCelular", True)(0).Text = "3001234567"
-                                                              DialogsTests.Answer(MsgOk)
-                                                              DialogsTests.Click(f, "BtnGuardar")
+                                                              NewRefund(f, so, "T-TOTAL")
+                                                              SaveToNequi(f)
                                                           End Sub)
         Assert.Equal("2 T 100.0000 3001234567 6", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', payment_id, TipoDevolucion, Total, CLABE, refund_status_id) FROM sale_order_refunds WHERE sale_order_id = @p0", so)))
         FromMenu("mnuListadoReembolsos_Click", "Listado", Sub(f)
@@ -306,17 +316,10 @@ Public Class MenuScreensTests
         Dim three = RefundableOrder(3), two = RefundableOrder(2)
         FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
                                                               For Each o In {(three, 2), (two, 1)}
-                                                                  f.Controls.Find("SearchTxt", True)(0).Text = o.Item1.ToString()
-                                                                  DialogsTests.Click(f, "Btnbuscar")
-                                                                  DialogsTests.Click(f, "BtnCrear")
-                                                                  Pick(f, "CmbDevolucion", "P-PARCIAL")
+                                                                  NewRefund(f, o.Item1, "P-PARCIAL")
                                                                   ' the pieces picked: the last of the first order, past the second one's count
                                                                   Ctl(Of DomainUpDown)(f, "DwCantidadDevolver").SelectedIndex = o.Item2
-                                                                  Pick(f, "CmbReembolso", "02-NEQUI")
-                                                                  Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
-                                                                  f.Controls.Find("TxtCelular", True)(0).Text = "3001234567"
-                                                                  DialogsTests.Answer(MsgOk)
-                                                                  DialogsTests.Click(f, "BtnGuardar")
+                                                                  SaveToNequi(f)
                                                               Next
                                                           End Sub)
         Assert.Equal("P 3 300.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, CantidadDevolver, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", three)))
@@ -327,10 +330,7 @@ Public Class MenuScreensTests
     Public Sub A_refund_by_bank_transfer_prints_its_method_and_bank()
         Dim so = RefundableOrder()
         FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
-                                                              f.Controls.Find("SearchTxt", True)(0).Text = so.ToString()
-                                                              DialogsTests.Click(f, "Btnbuscar")
-                                                              DialogsTests.Click(f, "BtnCrear")
-                                                              Pick(f, "CmbDevolucion", "T-TOTAL")
+                                                              NewRefund(f, so, "T-TOTAL")
                                                               Pick(f, "CmbReembolso", "04-Tranferencia")
                                                               Pick(f, "CmbBanco", " 007-Bancolombia")
                                                               Pick(f, "CmbTipoCuenta", "CH-Cuenta Ahorros")
