@@ -435,20 +435,22 @@ Public Class MenuScreensTests
         Exec("INSERT INTO purchase_order_detail (purchase_order_id, quantity, quantity_rec, invoice_nbr, invoice_amount, reception_date) VALUES (@p0, 1, 1, @p1, 50, NOW())", po, tag & "B")
         Dim advance = Exec("INSERT INTO advance_supplier (supplier_id, amount) VALUES (@p0, 500)", supplier)
         Dim row As Func(Of Form, DataGridViewRow) = Function(f) Grid(f).Rows(0)
+        ' the payment box's answer: the whole amount from the supplier's first advance
+        Dim fromAdvance As Func(Of String, (String, Action(Of Form))) = Function(reference) ("AccountingPayment", Sub(d)
+                                                                                                                      Pick(d, "BankNameCBX", "BBVA")
+                                                                                                                      Pick(d, "PaymentMethodCBX", "Anticipo")
+                                                                                                                      Ctl(Of RadDropDownList)(d, "AdvanceSupplierNameCBX").SelectedIndex = 1
+                                                                                                                      Ctl(Of Control)(d, "ReferenceTXT").Text = reference
+                                                                                                                      Ctl(Of Control)(d, "payTXT").Text = Ctl(Of Control)(d, "AmountTXT").Text
+                                                                                                                      DialogsTests.Click(d, "SavePayBTN")
+                                                                                                                  End Sub)
         Dim amount As String = Nothing
         FromMenu("FacturasProveedorToolStripMenuItem_Click", "AccountingInvoiceList", Sub(f)
             ' invoice B (58.00) is paid from the list with the supplier's advance, before any pay note was opened
             Ctl(Of Control)(f, "SearchTXT").Text = tag & "B"
             DialogsTests.Click(f, "SearchBTN")
             row(f).Cells("chk").Value = True
-            DialogsTests.Answer(("AccountingPayment", Sub(d)
-                                                          Pick(d, "BankNameCBX", "BBVA")
-                                                          Pick(d, "PaymentMethodCBX", "Anticipo")
-                                                          Ctl(Of RadDropDownList)(d, "AdvanceSupplierNameCBX").SelectedIndex = 1
-                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "A0"
-                                                          Ctl(Of Control)(d, "payTXT").Text = Ctl(Of Control)(d, "AmountTXT").Text
-                                                          DialogsTests.Click(d, "SavePayBTN")
-                                                      End Sub), MsgOk)
+            DialogsTests.Answer(fromAdvance("A0"), MsgOk)
             DialogsTests.Click(f, "CreatePaynoteBTN")
             Assert.Equal("Pagado", row(f).Cells("paynote_status").Value)
             Ctl(Of Control)(f, "SearchTXT").Text = tag & "A"
@@ -471,14 +473,7 @@ Public Class MenuScreensTests
             Grid(f).CurrentCell = row(f).Cells(4)
             DialogsTests.DoubleClick(Grid(f), 4, 0)
             Dim note = Application.OpenForms.Cast(Of Form)().Last(Function(x) x.Name = "AccountingPaynoteForm")
-            DialogsTests.Answer(("AccountingPayment", Sub(d)
-                                                          Pick(d, "BankNameCBX", "BBVA")
-                                                          Pick(d, "PaymentMethodCBX", "Anticipo")
-                                                          Ctl(Of RadDropDownList)(d, "AdvanceSupplierNameCBX").SelectedIndex = 1
-                                                          Ctl(Of Control)(d, "ReferenceTXT").Text = "A1"
-                                                          Ctl(Of Control)(d, "payTXT").Text = Ctl(Of Control)(d, "AmountTXT").Text
-                                                          DialogsTests.Click(d, "SavePayBTN")
-                                                      End Sub))
+            DialogsTests.Answer(fromAdvance("A1"))
             Ctl(Of TabControl)(note, "TabControl1").SelectedIndex = 1 ' Pago
             DialogsTests.Click(note, "NewPayBTN")
             note.Close()
