@@ -39,9 +39,9 @@ namespace MerchantBLLWinForm.Devoluciones.Marketplace.Meli
 
         public void Login()
         {
-            // Rows are used by position: 0 for orders, 1 for shipment, 2 for return. All three
-            // must be present and come back in that order.
-            Url = _cn.TraeDataTable("SELECT url FROM m_configuration_apis WHERE nombreEndpoint IN ('ENDPOINT_GETORDERS_MELI','ENDPOINT_GETSHIPMENT_MELI','ENDPOINT_GETRETURN_MELI')"
+            // Rows are used by position: 0 for orders, 1 for shipment, 2 for return, the order the
+            // query sorts them in. All three must be present.
+            Url = _cn.TraeDataTable("SELECT url FROM m_configuration_apis WHERE nombreEndpoint IN ('ENDPOINT_GETORDERS_MELI','ENDPOINT_GETSHIPMENT_MELI','ENDPOINT_GETRETURN_MELI') ORDER BY FIELD(nombreEndpoint,'ENDPOINT_GETORDERS_MELI','ENDPOINT_GETSHIPMENT_MELI','ENDPOINT_GETRETURN_MELI')"
                 , new MySqlParameter[] { }, CommandType.Text);
             // Only the first row's value is used as the bearer token.
             Toke = _cn.TraeDataTable("SELECT value FROM m_configuration WHERE name = 'MCO_ACCESS_TOKEN_COML'" ,new MySqlParameter[] { }, CommandType.Text);
@@ -81,6 +81,10 @@ namespace MerchantBLLWinForm.Devoluciones.Marketplace.Meli
                     {
                         throw new Exception("No se encontro Guia");
                     }
+                }
+                else
+                {
+                    throw new Exception("No se encontro Guia");
                 }
             }
             catch (Exception)
