@@ -79,9 +79,9 @@ namespace MerchantBLLWinForm
             this.gridDevoluciones.MasterTemplate.AllowEditRow = false;
             this.gridDevoluciones.MasterTemplate.AutoGenerateColumns = false;
             this.gridDevoluciones.MasterTemplate.AutoSizeColumnsMode = Telerik.WinControls.UI.GridViewAutoSizeColumnsMode.Fill;
-            gridViewTextBoxColumn1.FieldName = "carrier_name";
+            gridViewTextBoxColumn1.FieldName = "tracking_number";
             gridViewTextBoxColumn1.HeaderText = "Tracking Number";
-            gridViewTextBoxColumn1.Name = "carrier_name";
+            gridViewTextBoxColumn1.Name = "tracking_number";
             gridViewTextBoxColumn1.ReadOnly = true;
             gridViewTextBoxColumn1.Width = 263;
             gridViewTextBoxColumn2.FieldName = "return";
