@@ -103,8 +103,6 @@ namespace MerchantBLLWinForm.Devoluciones.Paquetera.Deprisa.Model
                 }
 
                 IRestResponse response = Tools.Global_tools.ApiManager(urlapi, Method.GET, dictionary,null,null);
-                // Any status other than 200 ends the method without writing anything or raising an
-                // error.
                 if(response.StatusCode == System.Net.HttpStatusCode.OK)
                 {
                     responseDP _responseDP = JsonConvert.DeserializeObject<responseDP>(response.Content, new JsonSerializerSettings
@@ -148,6 +146,10 @@ namespace MerchantBLLWinForm.Devoluciones.Paquetera.Deprisa.Model
                         }
 
                     }
+                }
+                else
+                {
+                    throw new Exception("No se encontro Guia");
                 }
             }
             catch (Exception)
