@@ -64,6 +64,14 @@ namespace MerchantBLLWinForm.Tests
                     typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(C("TrackingNumberTXT"), new object[] { new KeyPressEventArgs('\r') });
                     Assert.Equal("", C("ErrorLbl").Text);
                 }
+                // A guide that the marketplace or Deprisa does not know is refused, not shown as received.
+                foreach (var (carrier, scan) in new[] { (40, "DEPRISA00016" + tracking.Substring(1) + "FIN"), (4, "5" + back.Substring(1)) })
+                {
+                    ((Telerik.WinControls.UI.RadDropDownList)C("CarrierListCB")).SelectedValue = carrier;
+                    C("TrackingNumberTXT").Text = scan;
+                    typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(C("TrackingNumberTXT"), new object[] { new KeyPressEventArgs('\r') });
+                    Assert.Equal("No se encontro Guia", C("ErrorLbl").Text);
+                }
                 var grid = (DataGridView)C("gridDevoluciones");
                 Assert.Equal(new[] { tracking, back }, grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells[1].Value.ToString()));
                 var answer = new Timer { Interval = 150 };
