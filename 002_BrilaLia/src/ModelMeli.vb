@@ -352,9 +352,8 @@ Module ModelMeli
             ' in as the pack id.
             inputs.Add("packId", If(String.IsNullOrEmpty(dataTable.Rows(0)("pack_id").ToString()), reference_order_number, dataTable.Rows(0)("pack_id").ToString()))
 
-            ' There is no ORDER BY, so which stored text lands in "message" and which in
-            ' "message2" follows the order the database returns the rows.
-            dataTable = _GetDataTable(New MySqlCommand("SELECT value FROM m_configuration WHERE name IN ('ML_MSG_ASSIGNED_PAID_1', 'ML_MSG_ASSIGNED_PAID_2');"))
+            ' ML_MSG_ASSIGNED_PAID_1 lands in "message" and ML_MSG_ASSIGNED_PAID_2 in "message2".
+            dataTable = _GetDataTable(New MySqlCommand("SELECT value FROM m_configuration WHERE name IN ('ML_MSG_ASSIGNED_PAID_1', 'ML_MSG_ASSIGNED_PAID_2') ORDER BY name;"))
             inputs.Add("message", dataTable.Rows(0)("value").ToString())
             inputs.Add("message2", dataTable.Rows(1)("value").ToString())
 
