@@ -1,4 +1,4 @@
-' Jobs of issue 10 run through the program: the user logs in as MDIParent1 starts, the screen opens through its menu
+' Marketplace and catalogue jobs run through the program: the user logs in as MDIParent1 starts, the screen opens through its menu
 ' handler (the menu items are hidden), and the marketplaces and Pegaso are the stand-in services.
 Imports System.Net
 

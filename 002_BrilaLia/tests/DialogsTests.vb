@@ -1,4 +1,4 @@
-' Tests of the dialogs that existing screens open (issue 8): the supervisor check, a picker, a transfer.
+' Tests of the dialogs that existing screens open: the supervisor check, a picker, a transfer.
 ' Modal dialogs are answered from a Timer that finds them in Application.OpenForms.
 Imports System.Reflection
 

@@ -1,4 +1,4 @@
-' Tests of e-invoicing (issue 9) as staff use it: Contabilidad › Bitacora Facturación Listo (search, an action, "Aplicar")
+' Tests of e-invoicing as staff use it: Contabilidad › Bitacora Facturación Listo (search, an action, "Aplicar")
 ' and Servicio a Clientes › Bitacora Ventas SC (search, tick, a button). They need MariaDB and the stand-in services (stubs/Services).
 ' Modal boxes and dialogs (customer, credit-note reason, amount, file pickers, InputBox) are answered from a Timer, and the
 ' message texts are kept for the assertions.

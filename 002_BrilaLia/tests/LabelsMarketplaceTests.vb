@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports ClosedXML.Excel
 
 ''' <summary>
-''' Outbound warehouse jobs (issue 10) through Almacen › Salidas: Salidas x Almacen's actions on Mercado Libre orders
+''' Outbound warehouse jobs through Almacen › Salidas: Salidas x Almacen's actions on Mercado Libre orders
 ''' (labels downloaded from the stand-in, cut and printed on the CUPS PDF printer), Salidas' pick ticket and label, the
 ''' Picking List's print and export; and the multiguia merge.
 ''' </summary>

@@ -1,4 +1,4 @@
-' The login as MDIParent1_Load shows it when the main window opens (issue 12).
+' The login as MDIParent1_Load shows it when the main window opens.
 Imports System.Reflection
 
 Public Class LoginTests

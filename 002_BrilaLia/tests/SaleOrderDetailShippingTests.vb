@@ -1,4 +1,4 @@
-' Tests of an order line's detail (issue 7): opened from Bitacora Ventas, its payment/carrier dialogs, and the shipping
+' Tests of an order line's detail: opened from Bitacora Ventas, its payment/carrier dialogs, and the shipping
 ' screen that quotes through Envíame and creates the label. They need MariaDB and the stand-in services on 127.0.0.1:8765.
 ' Modal screens are answered with DialogsTests.Answer (a Timer that acts on the named open form).
 Imports BrilaLia.MerchantUltimate.Carriers
