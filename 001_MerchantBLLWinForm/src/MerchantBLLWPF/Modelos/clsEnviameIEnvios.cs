@@ -14,10 +14,10 @@ namespace MerchantBLLWPF.Modelos
             {
                 from_place = state_from, to_place = city_to, weight = weight.ToString(CultureInfo.InvariantCulture), length, width, height, imported_id = saleOrder
             });
-            var (status, reply) = MkpHttp.Send("POST", MkpHttp.Setting("ENDPOINT_ENVIAME_QUOTE-COLOMBIA"),
-                new Dictionary<string, string> { ["api-key"] = MkpHttp.Setting("ENPOINT _ENVIAME_APIKEY-COLOMBIA") }, body);
-            if (status >= 400) throw MkpHttp.Error("Enviame", status, reply);
-            return JsonConvert.DeserializeObject<clsRespuestaEnviame>(MkpHttp.Text(reply));
+            var (status, reply) = WebServiceHttp.Send("POST", WebServiceHttp.Setting("ENDPOINT_ENVIAME_QUOTE-COLOMBIA"),
+                new Dictionary<string, string> { ["api-key"] = WebServiceHttp.Setting("ENPOINT _ENVIAME_APIKEY-COLOMBIA") }, body);
+            if (status >= 400) throw WebServiceHttp.Error("Enviame", status, reply);
+            return JsonConvert.DeserializeObject<clsRespuestaEnviame>(WebServiceHttp.Text(reply));
         }
     }
 
@@ -46,9 +46,9 @@ namespace MerchantBLLWPF.Modelos
     {
         public clsRespuestaIEnvios Cotiza(clsIEnvios cotizarEnvio)
         {
-            var (status, reply) = MkpHttp.Send("POST", MkpHttp.Setting("ENDPOINT_iENVIOSQUOTE"), null, JsonConvert.SerializeObject(cotizarEnvio));
-            if (status >= 400) throw MkpHttp.Error("iEnvios", status, reply);
-            return JsonConvert.DeserializeObject<clsRespuestaIEnvios>(MkpHttp.Text(reply));
+            var (status, reply) = WebServiceHttp.Send("POST", WebServiceHttp.Setting("ENDPOINT_iENVIOSQUOTE"), null, JsonConvert.SerializeObject(cotizarEnvio));
+            if (status >= 400) throw WebServiceHttp.Error("iEnvios", status, reply);
+            return JsonConvert.DeserializeObject<clsRespuestaIEnvios>(WebServiceHttp.Text(reply));
         }
     }
 

@@ -25,9 +25,9 @@ namespace MerchantBLLWPF.Modelos
 
         static JObject Post(string setting, object body)
         {
-            var (status, reply) = MkpHttp.Send("POST", MkpHttp.Setting(setting), null, JsonConvert.SerializeObject(body));
-            try { return JObject.Parse(MkpHttp.Text(reply)); }
-            catch (JsonException) { throw MkpHttp.Error("FedEx", status, reply); }
+            var (status, reply) = WebServiceHttp.Send("POST", WebServiceHttp.Setting(setting), null, JsonConvert.SerializeObject(body));
+            try { return JObject.Parse(WebServiceHttp.Text(reply)); }
+            catch (JsonException) { throw WebServiceHttp.Error("FedEx", status, reply); }
         }
 
         static object Package(DataRow product) =>

@@ -20,8 +20,8 @@ namespace MerchantBLLWPF.Modelos
 
         protected (int Status, byte[] Body) Call(string method, string path, string body = null)
         {
-            if (Api == null) { Api = MkpHttp.Setting("ENDPOINT_" + _name + "_API"); Key = MkpHttp.Setting(_name + "_API_KEY"); }
-            return MkpHttp.Send(method, Api + path, Headers(), body);
+            if (Api == null) { Api = WebServiceHttp.Setting("ENDPOINT_" + _name + "_API"); Key = WebServiceHttp.Setting(_name + "_API_KEY"); }
+            return WebServiceHttp.Send(method, Api + path, Headers(), body);
         }
 
         /// <summary>The JSON reply; Nothing for an order the marketplace does not know (404); other errors are thrown.</summary>
@@ -29,8 +29,8 @@ namespace MerchantBLLWPF.Modelos
         {
             var r = Call(method, path, body);
             if (r.Status == 404 && method == "GET") return null;
-            if (r.Status != 200) throw MkpHttp.Error(_title, r.Status, r.Body);
-            return JToken.Parse(MkpHttp.Text(r.Body));
+            if (r.Status != 200) throw WebServiceHttp.Error(_title, r.Status, r.Body);
+            return JToken.Parse(WebServiceHttp.Text(r.Body));
         }
 
         /// <summary>The order's label PDF as base64, "0" when the marketplace gives none (its answer goes to pcg_request).</summary>
@@ -38,7 +38,7 @@ namespace MerchantBLLWPF.Modelos
         {
             var r = Call("GET", "orders/" + Uri.EscapeDataString(reference_order_number) + "/label" + query);
             if (r.Status == 200 && r.Body.Length > 4 && r.Body[0] == '%') return Convert.ToBase64String(r.Body);
-            MkpHttp.Log(sale_order_id, "GET label " + reference_order_number, MkpHttp.Text(r.Body), _name + "_LABEL");
+            WebServiceHttp.Log(sale_order_id, "GET label " + reference_order_number, WebServiceHttp.Text(r.Body), _name + "_LABEL");
             return "0";
         }
 
@@ -75,7 +75,7 @@ namespace MerchantBLLWPF.Modelos
             (Order(reference_order_number, shipping_id_number) as JObject)?.ToObject<clsPedidoLinio>();
 
         public void ActualizaEstatus(clsPedidoLinio PedidosLinio, string reference_order_number) =>
-            MkpHttp.UpdateOrder(reference_order_number, Need(PedidosLinio, reference_order_number).Status, null, PedidosLinio.TrackingCode, PedidosLinio.ShipmentProvider, PedidosLinio.PackageId);
+            WebServiceHttp.UpdateOrder(reference_order_number, Need(PedidosLinio, reference_order_number).Status, null, PedidosLinio.TrackingCode, PedidosLinio.ShipmentProvider, PedidosLinio.PackageId);
     }
 
     /// <summary>Linio orders that came in packages: the package with the order's shipping id (or the first) gives the status.</summary>
@@ -95,7 +95,7 @@ namespace MerchantBLLWPF.Modelos
         {
             var packages = Need(PedidosLinio2, reference_order_number).Order;
             var p = packages.FirstOrDefault(x => x.PackageId == _shipping) ?? Need(packages.FirstOrDefault(), reference_order_number);
-            MkpHttp.UpdateOrder(reference_order_number, p.Status, null, p.TrackingCode, p.ShipmentProvider, null);
+            WebServiceHttp.UpdateOrder(reference_order_number, p.Status, null, p.TrackingCode, p.ShipmentProvider, null);
         }
     }
 
@@ -113,7 +113,7 @@ namespace MerchantBLLWPF.Modelos
         public mdlClaro() : base("CLARO", "Claro Shop") { }
         public clsPedidoClaro GetOrder(string reference_order_number) => Json("GET", "orders/" + Uri.EscapeDataString(reference_order_number))?.ToObject<clsPedidoClaro>();
         public void ActualizaEstatus(clsPedidoClaro PedidosClaro, string reference_order_number) =>
-            MkpHttp.UpdateOrder(reference_order_number, Need(PedidosClaro, reference_order_number).estatus, null, PedidosClaro.guia, PedidosClaro.paqueteria, null);
+            WebServiceHttp.UpdateOrder(reference_order_number, Need(PedidosClaro, reference_order_number).estatus, null, PedidosClaro.guia, PedidosClaro.paqueteria, null);
     }
 
     public class clsPedidoWalmart
@@ -129,10 +129,10 @@ namespace MerchantBLLWPF.Modelos
     {
         public mdlWalmart() : base("WALMART", "Walmart") { }
         protected override Dictionary<string, string> Headers() => Token == null ? base.Headers() : new Dictionary<string, string> { { "Authorization", "Bearer " + Token } };
-        public void Login() => Token = (string)Json("POST", "token", JsonConvert.SerializeObject(new { grant_type = "client_credentials", api_key = Key ?? MkpHttp.Setting("WALMART_API_KEY") }))["access_token"];
+        public void Login() => Token = (string)Json("POST", "token", JsonConvert.SerializeObject(new { grant_type = "client_credentials", api_key = Key ?? WebServiceHttp.Setting("WALMART_API_KEY") }))["access_token"];
         public clsPedidoWalmart GetOrder(string reference_order_number) => Json("GET", "orders/" + Uri.EscapeDataString(reference_order_number))?.ToObject<clsPedidoWalmart>();
         public void ActualizaEstatus(clsPedidoWalmart PedidosWalMart, string reference_order_number) =>
-            MkpHttp.UpdateOrder(reference_order_number, Need(PedidosWalMart, reference_order_number).status, null, PedidosWalMart.trackingNumber, PedidosWalMart.carrier, null);
+            WebServiceHttp.UpdateOrder(reference_order_number, Need(PedidosWalMart, reference_order_number).status, null, PedidosWalMart.trackingNumber, PedidosWalMart.carrier, null);
     }
 
     public class clsPedidoElektra
@@ -148,10 +148,10 @@ namespace MerchantBLLWPF.Modelos
     {
         public mdlElektra() : base("ELEKTRA", "Elektra") { }
         protected override Dictionary<string, string> Headers() => Token == null ? base.Headers() : new Dictionary<string, string> { { "token", Token } };
-        public string Login() => Token = (string)Json("POST", "login", JsonConvert.SerializeObject(new { api_key = Key ?? MkpHttp.Setting("ELEKTRA_API_KEY") }))["token"];
+        public string Login() => Token = (string)Json("POST", "login", JsonConvert.SerializeObject(new { api_key = Key ?? WebServiceHttp.Setting("ELEKTRA_API_KEY") }))["token"];
         public clsPedidoElektra GetOrder(string reference_order_number) => Json("GET", "orders/" + Uri.EscapeDataString(reference_order_number))?.ToObject<clsPedidoElektra>();
         public void ActualizaEstatus(clsPedidoElektra PedidosElektra) =>
-            MkpHttp.UpdateOrder(Need(PedidosElektra, "").order_id, PedidosElektra.status, null, PedidosElektra.tracking_number, PedidosElektra.carrier, null);
+            WebServiceHttp.UpdateOrder(Need(PedidosElektra, "").order_id, PedidosElektra.status, null, PedidosElektra.tracking_number, PedidosElektra.carrier, null);
     }
 
     /// <summary>Liverpool (customers 100/102): the screens only create it; no call is made.</summary>

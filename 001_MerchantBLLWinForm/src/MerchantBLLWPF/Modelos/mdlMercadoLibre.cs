@@ -44,8 +44,8 @@ namespace MerchantBLLWPF.Modelos
 
         public void Login()
         {
-            _api = MkpHttp.Setting("ENDPOINT_MELI_API");
-            _token = MkpHttp.Setting("MCO_ACCESS_TOKEN_COML");
+            _api = WebServiceHttp.Setting("ENDPOINT_MELI_API");
+            _token = WebServiceHttp.Setting("MCO_ACCESS_TOKEN_COML");
         }
 
         private (int Status, byte[] Body) Call(string method, string path, string body = null, Dictionary<string, string> extra = null)
@@ -53,14 +53,14 @@ namespace MerchantBLLWPF.Modelos
             if (_api == null) Login();
             var headers = new Dictionary<string, string> { { "Authorization", "Bearer " + _token } };
             if (extra != null) foreach (var h in extra) headers[h.Key] = h.Value;
-            return MkpHttp.Send(method, _api + path, headers, body);
+            return WebServiceHttp.Send(method, _api + path, headers, body);
         }
 
         private T Get<T>(string path)
         {
             var r = Call("GET", path);
-            if (r.Status != 200) throw MkpHttp.Error("Mercado Libre", r.Status, r.Body);
-            return JsonConvert.DeserializeObject<T>(MkpHttp.Text(r.Body));
+            if (r.Status != 200) throw WebServiceHttp.Error("Mercado Libre", r.Status, r.Body);
+            return JsonConvert.DeserializeObject<T>(WebServiceHttp.Text(r.Body));
         }
 
         /// <summary>The order by its id; Nothing when Mercado Libre knows no order with that id (the reference may be a pack).</summary>
@@ -68,8 +68,8 @@ namespace MerchantBLLWPF.Modelos
         {
             var r = Call("GET", "orders/" + Uri.EscapeDataString(reference_order_number));
             if (r.Status == 404) return null;
-            if (r.Status != 200) throw MkpHttp.Error("Mercado Libre", r.Status, r.Body);
-            return JsonConvert.DeserializeObject<clsPedidoMercadoLibre>(MkpHttp.Text(r.Body));
+            if (r.Status != 200) throw WebServiceHttp.Error("Mercado Libre", r.Status, r.Body);
+            return JsonConvert.DeserializeObject<clsPedidoMercadoLibre>(WebServiceHttp.Text(r.Body));
         }
 
         /// <summary>The order found by the orders search for the reference (a pack id).</summary>
@@ -94,7 +94,7 @@ namespace MerchantBLLWPF.Modelos
             // the program keeps a pack's orders under the pack id
             if (pack != null && new clsConexion().TraeDataTable("SELECT 1 FROM sale_order_header WHERE reference_order_number = @r", new[] { new MySqlParameter("@r", reference) }, CommandType.Text).Rows.Count == 0)
                 reference = pack;
-            MkpHttp.UpdateOrder(reference, s.status, s.substatus, s.tracking_number, s.tracking_method, s.id.ToString());
+            WebServiceHttp.UpdateOrder(reference, s.status, s.substatus, s.tracking_number, s.tracking_method, s.id.ToString());
             new clsConexion().EjecutaConsulta("INSERT INTO m_meliorder (meli_oid, buyer_id, pack_id, status) VALUES (@id, @buyer, @pack, @st) " +
                 "ON DUPLICATE KEY UPDATE buyer_id = VALUES(buyer_id), pack_id = VALUES(pack_id), status = VALUES(status)",
                 new[] { new MySqlParameter("@id", p.id.ToString()), new MySqlParameter("@buyer", (object)p.buyer?.id ?? DBNull.Value), new MySqlParameter("@pack", pack ?? p.id.ToString()), new MySqlParameter("@st", p.status) }, CommandType.Text);
@@ -105,7 +105,7 @@ namespace MerchantBLLWPF.Modelos
         {
             var r = Call("GET", "shipment_labels?shipment_ids=" + Uri.EscapeDataString(varTrackingNumber) + "&response_type=pdf");
             if (r.Status == 200 && r.Body.Length > 4 && r.Body[0] == '%') return Convert.ToBase64String(r.Body);
-            MkpHttp.Log(orderNumber, "GET shipment_labels?shipment_ids=" + varTrackingNumber, MkpHttp.Text(r.Body), "MELI_LABEL");
+            WebServiceHttp.Log(orderNumber, "GET shipment_labels?shipment_ids=" + varTrackingNumber, WebServiceHttp.Text(r.Body), "MELI_LABEL");
             return "0";
         }
 
@@ -142,9 +142,9 @@ namespace MerchantBLLWPF.Modelos
         private string UpdTracking(int saleOrderId, string shipmentId, string body, Dictionary<string, string> extra)
         {
             var r = Call("PUT", "shipments/" + shipmentId, body, extra);
-            var text = MkpHttp.Text(r.Body);
-            MkpHttp.Log(saleOrderId, body, text, "MELI_TRACKING");
-            if (r.Status != 200) throw MkpHttp.Error("Mercado Libre", r.Status, r.Body);
+            var text = WebServiceHttp.Text(r.Body);
+            WebServiceHttp.Log(saleOrderId, body, text, "MELI_TRACKING");
+            if (r.Status != 200) throw WebServiceHttp.Error("Mercado Libre", r.Status, r.Body);
             return text;
         }
     }

@@ -18,9 +18,9 @@ namespace MerchantBLLWPF.Pegaso_Original
             var body = "<?xml version=\"1.0\" encoding=\"utf-8\"?><soapenv:Envelope xmlns:soapenv=\"http://schemas.xmlsoap.org/soap/envelope/\" xmlns:ser=\"urn:SERVERParametros\">" +
                 "<soapenv:Body><ser:PRODUCTOS>" + P("id", id) + P("nombre", nombre) + P("categoria", categoria) + P("unidad", unidad) + P("sku", sku) +
                 P("claveUnidad", claveUnidad) + P("empresa", empresa) + P("descripcion", descripcion) + P("codigo", codigo) + "</ser:PRODUCTOS></soapenv:Body></soapenv:Envelope>";
-            var r = MkpHttp.Send("POST", MkpHttp.Setting("ENDPOINT_PEGASO"), new System.Collections.Generic.Dictionary<string, string>
+            var r = WebServiceHttp.Send("POST", WebServiceHttp.Setting("ENDPOINT_PEGASO"), new System.Collections.Generic.Dictionary<string, string>
                 { { "Content-Type", "text/xml; charset=utf-8" }, { "SOAPAction", "urn:SERVERParametros#PRODUCTOS" } }, body);
-            var text = MkpHttp.Text(r.Body);
+            var text = WebServiceHttp.Text(r.Body);
             XElement estatus = null;
             try { foreach (var e in XDocument.Parse(text).Descendants()) if (e.Name.LocalName == "Estatus") estatus = e; } catch { }
             if (estatus == null) throw new Exception("Pegaso respondio " + r.Status + ": " + text);

@@ -10,10 +10,10 @@ using Newtonsoft.Json.Linq;
 namespace MerchantBLLWPF.Modelos
 {
     /// <summary>
-    /// What the marketplace clients share: settings from m_configuration, one HTTP call, the marketplace's
+    /// What the marketplace and carrier clients share: settings from m_configuration, one HTTP call, the marketplace's
     /// error text, and the request log (pcg_request).
     /// </summary>
-    internal static class MkpHttp
+    internal static class WebServiceHttp
     {
         internal static string Setting(string name)
         {
