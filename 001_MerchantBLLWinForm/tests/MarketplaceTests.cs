@@ -57,20 +57,14 @@ namespace MerchantBLLWinForm.Tests
                 Control C(string name) => f.Controls.Find(name, true)[0];
                 var batch = C("BatchTxt").Text;
                 ((Telerik.WinControls.UI.RadDropDownList)C("WarehouseIdCB")).SelectedValue = 1;
-                foreach (var (carrier, scan) in new[] { (40, "DEPRISA0001" + tracking + "FIN"), (4, back) })
+                // The last two guides are unknown to Deprisa and the marketplace: refused, not shown as received.
+                foreach (var (carrier, scan, error) in new[] { (40, "DEPRISA0001" + tracking + "FIN", ""), (4, back, ""),
+                    (40, "DEPRISA00016" + tracking.Substring(1) + "FIN", "No se encontro Guia"), (4, "5" + back.Substring(1), "No se encontro Guia") })
                 {
                     ((Telerik.WinControls.UI.RadDropDownList)C("CarrierListCB")).SelectedValue = carrier;
                     C("TrackingNumberTXT").Text = scan;   // the scanner types the guide and Enter
                     typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(C("TrackingNumberTXT"), new object[] { new KeyPressEventArgs('\r') });
-                    Assert.Equal("", C("ErrorLbl").Text);
-                }
-                // A guide that the marketplace or Deprisa does not know is refused, not shown as received.
-                foreach (var (carrier, scan) in new[] { (40, "DEPRISA00016" + tracking.Substring(1) + "FIN"), (4, "5" + back.Substring(1)) })
-                {
-                    ((Telerik.WinControls.UI.RadDropDownList)C("CarrierListCB")).SelectedValue = carrier;
-                    C("TrackingNumberTXT").Text = scan;
-                    typeof(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(C("TrackingNumberTXT"), new object[] { new KeyPressEventArgs('\r') });
-                    Assert.Equal("No se encontro Guia", C("ErrorLbl").Text);
+                    Assert.Equal(error, C("ErrorLbl").Text);
                 }
                 var grid = (DataGridView)C("gridDevoluciones");
                 Assert.Equal(new[] { tracking, back }, grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells[1].Value.ToString()));
