@@ -10,7 +10,7 @@ using Newtonsoft.Json.Linq;
 namespace MerchantBLLWPF.Modelos
 {
     /// <summary>
-    /// What the marketplace and carrier clients share: settings from m_configuration, one HTTP call, the marketplace's
+    /// What the marketplace and carrier clients share: settings from m_configuration, one HTTP call, the service's
     /// error text, and the request log (pcg_request).
     /// </summary>
     internal static class WebServiceHttp
