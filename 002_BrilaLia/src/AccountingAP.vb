@@ -96,7 +96,7 @@ Public Class AccountingAP
             If _dtmValue1 = _dtmValue2 Then
                 cmd.CommandText += " AND (a.date_created like '%" & _dtmValue1 & "%')"
             Else
-                cmd.CommandText += " AND (a.date_created between '" & _dtmValue1 & "' AND '" & _dtmValue2 & "')"
+                cmd.CommandText += " AND (a.date_created between '" & _dtmValue1 & "' AND '" & _dtmValue2 & " 23:59:59')"
             End If
         End If
 
@@ -107,6 +107,7 @@ Public Class AccountingAP
         _RowsCount = ds_data.Tables(0).Rows.Count
         If _RowsCount <= 0 Then
             GroupBox2.Text = "Resultado: 0"
+            _getTotals()
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
         Else
             GroupBox2.Text = "Resultado: " & _RowsCount & " registros"
@@ -218,7 +219,7 @@ Public Class AccountingAP
         If e.ColumnIndex = 2 Then
             Dim _apid As Integer = DataGridView1.CurrentRow.Cells("ap_id").Value
             AccountingPoPayments.InvoiceNbrTXT.Text = DataGridView1.CurrentRow.Cells("invoice_nbr").Value
-            AccountingPoPayments.PayNoteiDLBL.Text = DataGridView1.CurrentRow.Cells("paynote_id").Value
+            AccountingPoPayments.PayNoteiDLBL.Text = Convert.ToString(DataGridView1.CurrentRow.Cells("paynote_id").Value)
             AccountingPoPayments.Ap_IdTxt.Text = _apid
             ' AccountingPoPayments is the VB default instance, so each double-click refills and
             ' shows the same payment form.
