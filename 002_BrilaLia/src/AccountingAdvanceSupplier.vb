@@ -23,12 +23,13 @@ Public Class AccountingAdvanceSupplier
 
     Private Sub SaveAdvanceBTN_Click(sender As Object, e As EventArgs) Handles SaveAdvanceBTN.Click
         Dim amount As Decimal
-        ' Empty text becomes 0 so it reaches the zero-amount check instead of CDec, which raises
-        ' on empty or non-numeric text.
+        ' Empty text becomes 0 so it reaches the zero-amount check; non-numeric text is rejected
+        ' before saving.
         If AmountTXT.Text.Length < 1 Then
             amount = 0
-        Else
-            amount = CDec(AmountTXT.Text)
+        ElseIf Not Decimal.TryParse(AmountTXT.Text, amount) Then
+            MsgBox("El monto no es un numero valido", vbCritical, "Aviso")
+            Exit Sub
         End If
         If SupplierIdCBX.SelectedValue.ToString = "0" Then
             MsgBox("Debes de seleccionar un proveedor", vbCritical, "Aviso")
@@ -45,7 +46,7 @@ Public Class AccountingAdvanceSupplier
                              VALUES
                              (@supplier_id, @amount, NOW(), @date_payed, @user_id)"
         cmd.Parameters.AddWithValue("@supplier_id", SupplierIdCBX.SelectedValue.ToString)
-        cmd.Parameters.AddWithValue("@amount", AmountTXT.Text)
+        cmd.Parameters.AddWithValue("@amount", amount)
         ' Only the date is sent; the picker's time of day is dropped.
         cmd.Parameters.AddWithValue("@date_payed", DaypayDPR.Value.ToString("yyyy/MM/dd"))
         cmd.Parameters.AddWithValue("@user_id", MDIParent1.UserID_lbl.Text)
