@@ -67,7 +67,7 @@ Public Class AccountingCreditNote
                 .DataSource = ds1.Tables(0)
                 .DisplayMember = "supplier_name"
                 .ValueMember = "supplier_id"
-                .SelectedIndex = 69
+                .SelectedValue = ds.Tables(0).Rows(0)("supplier_id")
             End With
 
             mycmd.CommandText = "SELECT 0 as 'credit_note_type_id', '--Elija un opcion--' as 'description' UNION SELECT credit_note_type_id, description FROM credit_note_type"
@@ -76,7 +76,7 @@ Public Class AccountingCreditNote
                 .DataSource = ds2.Tables(0)
                 .DisplayMember = "description"
                 .ValueMember = "credit_note_type_id"
-                .SelectedIndex = 2
+                .SelectedValue = ds.Tables(0).Rows(0)("credit_note_type_id")
             End With
         End If
     End Sub
@@ -131,17 +131,21 @@ Public Class AccountingCreditNote
                 Else
                     mycmd.CommandText = "UPDATE credit_note SET invoice_credit_note = @invoice_credit_note WHERE id = '" & InvoiceCreditNoteId & "'"
                     mycmd.Parameters.AddWithValue("@invoice_credit_note", InvoiceCreditNoteTXT.Text)
-                    Dim myStream1 As New FileStream(pdfPath, FileMode.Open)
-                    Dim myStream2 As New FileStream(xmlpath, FileMode.Open)
+                    Dim byPdf() As Byte
+                    Dim byXML() As Byte
+                    Using myStream1 As New FileStream(pdfPath, FileMode.Open)
+                    Using myStream2 As New FileStream(xmlpath, FileMode.Open)
                     ' VB array bounds give the upper index, so Length - 1 makes an array exactly
                     ' the file's size.
-                    Dim byPdf(myStream1.Length - 1) As Byte
-                    Dim byXML(myStream2.Length - 1) As Byte
+                    ReDim byPdf(myStream1.Length - 1)
+                    ReDim byXML(myStream2.Length - 1)
 
                     myStream1.Read(byPdf, 0, myStream1.Length)
                     myStream1.Close()
                     myStream2.Read(byXML, 0, myStream2.Length)
                     myStream2.Close()
+                    End Using
+                    End Using
 
 
                     Dim pdfbase64 as String
