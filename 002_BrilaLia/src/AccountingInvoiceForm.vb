@@ -70,6 +70,11 @@ Public Class AccountingInvoiceForm
                             WHERE
 	                        a.invoice_nbr LIKE @invoice_nbr"
         ds = _GetDataSet(query, "ds_supplier_list")
+        If ds.Tables(0).Rows.Count = 0 OrElse IsDBNull(ds.Tables(0).Rows(0).Item("supplier_id")) Then
+            GroupBox3.Text = "Resultado: 0"
+            MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
+            Return
+        End If
         SupplierNameTxt.Text = ds.Tables(0).Rows(0).Item("supplier_name")
         SupplierIdTxt.Text = ds.Tables(0).Rows(0).Item("supplier_id")
         InvoiceStatusTXT.Text = ds.Tables(0).Rows(0).Item("invoice_status")
@@ -253,9 +258,12 @@ Public Class AccountingInvoiceForm
         invoice_id = _execScalar(query)
 
         If invoice_id = 0 Then
+            query.Parameters.AddWithValue("@invoice_amount", total_amount)
+            query.Parameters.AddWithValue("@date_limit", Convert.ToDateTime(InvoiceDateLimitTxt.Value))
+            query.Parameters.AddWithValue("@date_reception", Convert.ToDateTime(InvoiceDateTxt.Value))
             query.CommandText = "INSERT INTO invoice (invoice_nbr, invoice_amount, supplier_id, invoice_status_id, date_limit, date_reception, date_created, discount_dpp)
                                 VALUES 
-                                (@invoice_nbr, '" & total_amount & "', '" & id_sup & "', '1', '" & InvoiceDateLimitTxt.Value.ToString & "', '" & InvoiceDateTxt.Value.ToString & "', NOW(), '0')"
+                                (@invoice_nbr, @invoice_amount, '" & id_sup & "', '1', @date_limit, @date_reception, NOW(), '0')"
             _InsertUpdateData(query)
 
             query.CommandText = "SELECT invoice_id FROM invoice WHERE invoice_nbr = @invoice_nbr"
@@ -353,8 +361,9 @@ Skip2:
                                  WHERE a.invoice_nbr = @invoice_nbr AND ext_type = 1 AND document_type = 1;"
 
 
-            Dim Base64Binary As String = _execScalar(query)
-            If IsDBNull(Base64Binary) Then
+            Dim scalarPDF As Object = _execScalar(query)
+            Dim Base64Binary As String = If(scalarPDF Is Nothing OrElse IsDBNull(scalarPDF), "", CStr(scalarPDF))
+            If String.IsNullOrEmpty(Base64Binary) Then
                 MsgBox("No fue encontrado ese archivo")
                 Exit Sub
             Else
@@ -391,9 +400,10 @@ Skip2:
                                  LEFT JOIN document_base64 AS b ON b.source_id = a.invoice_id 
                                  WHERE a.invoice_nbr = @invoice_nbr AND ext_type = 2 AND document_type = 1;"
 
-            Dim Base64Binary As String = _execScalar(query)
+            Dim scalarXML As Object = _execScalar(query)
+            Dim Base64Binary As String = If(scalarXML Is Nothing OrElse IsDBNull(scalarXML), "", CStr(scalarXML))
 
-            If IsDBNull(Base64Binary) Then
+            If String.IsNullOrEmpty(Base64Binary) Then
                 MsgBox("No fue encontrado ese archivo", MsgBoxStyle.Critical, "Aviso")
                 Exit Sub
             Else
@@ -420,6 +430,9 @@ Skip2:
         Dim Base64Binary As String
         query.Parameters.AddWithValue("@invoice_nbr", invoice_nbr)
 
+        query.Parameters.AddWithValue("@invoice_amount", total_amount)
+        query.Parameters.AddWithValue("@date_limit", Convert.ToDateTime(InvoiceDateLimitTxt.Value))
+        query.Parameters.AddWithValue("@date_reception", Convert.ToDateTime(InvoiceDateTxt.Value))
         If invoice_nbr = "" Or total_amount = 0 Then
             MsgBox("Existen campos vacíos", MsgBoxStyle.Information, "Aviso")
             Return
@@ -439,16 +452,20 @@ Skip2:
                                 VALUES
                                 (
                                 @invoice_nbr,
-                                '" & totalAmount.Text & "',
+                                @invoice_amount,
                                 '" & SupplierIdTxt.Text & "',
                                 '1',
-                                '" & Convert.ToDateTime(InvoiceDateLimitTxt.Value) & "',
-                                '" & Convert.ToDateTime(InvoiceDateTxt.Value) & "',
+                                @date_limit,
+                                @date_reception,
                                 NOW(),
                                 '0'
                                 )"
             _InsertUpdateData(query)
-        Else
+            query.CommandText = "SELECT invoice_id FROM invoice WHERE invoice_nbr = @invoice_nbr"
+            invo_id = _execScalar(query)
+        End If
+        If invo_id <> 0 Then
+            query.Parameters.AddWithValue("@invo_id", invo_id)
             If lastInvoice <> invoice_nbr Then
                 query.CommandText = "UPDATE invoice SET invoice_nbr = @invoice_nbr WHERE invoice_id = '" & invo_id & "'"
                 _InsertUpdateData(query)
@@ -458,7 +475,7 @@ Skip2:
                 Next
             End If
             If lastCost <> total_amount Then
-                query.CommandText = "UPDATE invoice SET invoice_amount = '" & total_amount & "' WHERE invoice_id = '" & invo_id & "'"
+                query.CommandText = "UPDATE invoice SET invoice_amount = @invoice_amount WHERE invoice_id = '" & invo_id & "'"
                 _InsertUpdateData(query)
             End If
             If pathPDF = "Cargado" Then
@@ -471,7 +488,13 @@ Skip2:
                 P.Read(B, 0, P.Length)
                 P.Close()
                 Base64Binary = Convert.ToBase64String(B)
-                query.CommandText = "UPDATE document_base64 SET document_base64 = '" & Base64Binary & "' WHERE source_id = '" & invo_id & "' AND ext_type = '1' AND document_type = '1'"
+                query.Parameters.AddWithValue("@pdf_base64", Base64Binary)
+                query.CommandText = "SELECT COUNT(*) FROM document_base64 WHERE source_id = @invo_id AND ext_type = '1' AND document_type = '1'"
+                If CInt(_execScalar(query)) = 0 Then
+                    query.CommandText = "INSERT INTO document_base64(document_base64, ext_type, document_type, source_id) VALUES (@pdf_base64, '1', '1', @invo_id)"
+                Else
+                    query.CommandText = "UPDATE document_base64 SET document_base64 = '" & Base64Binary & "' WHERE source_id = '" & invo_id & "' AND ext_type = '1' AND document_type = '1'"
+                End If
                 _InsertUpdateData(query)
             End If
 skipPDF:
@@ -487,7 +510,13 @@ skipPDF:
                 P.Read(B, 0, P.Length)
                 P.Close()
                 Base64Binary = Convert.ToBase64String(B)
-                query.CommandText = "UPDATE document_base64 SET document_base64 = '" & Base64Binary & "' WHERE source_id = '" & invo_id & "' AND ext_type = '2' AND document_type = '1'"
+                query.Parameters.AddWithValue("@xml_base64", Base64Binary)
+                query.CommandText = "SELECT COUNT(*) FROM document_base64 WHERE source_id = @invo_id AND ext_type = '2' AND document_type = '1'"
+                If CInt(_execScalar(query)) = 0 Then
+                    query.CommandText = "INSERT INTO document_base64(document_base64, ext_type, document_type, source_id) VALUES (@xml_base64, '2', '1', @invo_id)"
+                Else
+                    query.CommandText = "UPDATE document_base64 SET document_base64 = '" & Base64Binary & "' WHERE source_id = '" & invo_id & "' AND ext_type = '2' AND document_type = '1'"
+                End If
                 _InsertUpdateData(query)
             End If
 skipXML:
@@ -535,6 +564,10 @@ skipXML:
                 _getTotals()
             End If
         End If
+    End Sub
+
+    Private Sub DataGridView1_UserDeletedRow(sender As Object, e As DataGridViewRowEventArgs) Handles DataGridView1.UserDeletedRow
+        _getTotals()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
