@@ -296,8 +296,8 @@ Public Class AccountingInvoiceList
             GroupBox6.Text = "Resultado: " & countPay & " registros"
         End If
         DataGridView2.AutoGenerateColumns = False
-        ' This grid has no checkbox column. Its ten columns are bound straight to the query
-        ' fields.
+        ' Ten columns are bound straight to the query fields. A checkbox column is inserted at 0
+        ' once they are set up.
         DataGridView2.ColumnCount = 10
 
         DataGridView2.Columns(0).Name = "invoice_credit_note"
@@ -370,6 +370,12 @@ Public Class AccountingInvoiceList
         DataGridView2.Columns(9).Visible = False
         DataGridView2.Columns(9).Width = 70
         DataGridView2.Columns(9).ReadOnly = True
+
+        Dim chkCol = New DataGridViewCheckBoxColumn()
+        chkCol.HeaderText = ""
+        chkCol.Width = 25
+        chkCol.Name = "chk"
+        DataGridView2.Columns.Insert(0, chkCol)
 
         DataGridView2.DataSource = myDataset.Tables(0)
         MDIParent1.MDIMessage_lbl.Text = "..."
@@ -561,10 +567,10 @@ Public Class AccountingInvoiceList
         Dim dateExport = DateTime.Now()
         Dim path As String = "C:\MerchantExportCOL"
         If Not System.IO.Directory.Exists(path) Then System.IO.Directory.CreateDirectory(path)
-        ' The name uses month, day and minute, with no padding and no hour. For example, 5 March
-        ' at minute 7 gives "SOlisting_357.txt". File.CreateText overwrites an existing file of
-        ' that name, and the credit-note export writes to the same pattern.
-        Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(path & "\SOlisting_" & dateExport.Month & dateExport.Day & dateExport.Minute & ".txt")
+        ' The name uses the zero-padded date and time to the second. For example, 5 March 2024
+        ' at 14:07:12 gives "SOlisting_20240305140712.txt". File.CreateText overwrites an existing
+        ' file of that name, and the credit-note export uses its own prefix.
+        Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(path & "\SOlisting_" & dateExport.ToString("yyyyMMddHHmmss") & ".txt")
         Dim sep = ";" : Dim colCount = DataGridView1.Columns.Count - 1 : Dim colHead, colData As String
         If True Then ' export the column headers first 
             colHead = ""
@@ -611,7 +617,7 @@ Public Class AccountingInvoiceList
         Dim dateExport = DateTime.Now()
         Dim path As String = "C:\MerchantExportCOL"
         If Not System.IO.Directory.Exists(path) Then System.IO.Directory.CreateDirectory(path)
-        Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(path & "\SOlisting_" & dateExport.Month & dateExport.Day & dateExport.Minute & ".txt")
+        Using sw As System.IO.StreamWriter = System.IO.File.CreateText(path & "\NClisting_" & dateExport.ToString("yyyyMMddHHmmss") & ".txt")
         Dim sep = ";" : Dim colCount = DataGridView2.Columns.Count - 1 : Dim colHead, colData As String
         If True Then ' export the column headers first 
             colHead = ""
@@ -629,7 +635,7 @@ Public Class AccountingInvoiceList
                 sw.WriteLine(colData)
             End If
         Next
-        sw.Close()
+        End Using
         MsgBox("Se exporto correctamente")
         Process.Start("C:\MerchantExportCOL") ' this part optional opens folder 
     End Sub
