@@ -304,7 +304,7 @@ Public Class AccountingPayNotesForm
 
                 ' The grid is rebuilt from the database after the delete, so the displayed lines
                 ' and totals follow what remains stored.
-                _loadPayNoteDetail(rows)
+                Me.BeginInvoke(New MethodInvoker(Sub() _loadPayNoteDetail(rows)))
 
             End If
 
@@ -468,8 +468,8 @@ Public Class AccountingPayNotesForm
 
             ' The files are opened only now, from the paths picked earlier. They must still exist
             ' at those paths when Guardar is pressed.
-            Dim PDFstream As New System.IO.FileStream(invoice_pdf_path, IO.FileMode.Open)
-            Dim XMLstream As New System.IO.FileStream(invoice_XML_path, IO.FileMode.Open)
+            Using PDFstream As New System.IO.FileStream(invoice_pdf_path, IO.FileMode.Open)
+            Using XMLstream As New System.IO.FileStream(invoice_XML_path, IO.FileMode.Open)
 
             ' A VB array bound is the upper index, so the array holds exactly Length bytes. An
             ' empty file gives a bound of -1, which is a zero-length array.
@@ -496,6 +496,8 @@ Public Class AccountingPayNotesForm
             ' The status changes to invoiced last, after the invoice, the header and the account
             ' payable have been written.
             ModelPayNotes._updPayNoteStatus(paynote_id, status_id)
+            End Using
+            End Using
         Else
             ''actualiza las notas y el total de la nota de pago.
             ModelPayNotes._updPayNoteHeader(paynote_id, comment)
