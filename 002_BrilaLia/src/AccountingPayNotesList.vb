@@ -87,13 +87,18 @@ Public Class AccountingPayNotesList
             cmd_request.CommandText += " AND (a.supplier_id = " & supplier_id & ")"
         End If
 
+        If CInt(StatusIdCB.SelectedValue.ToString) <> 0 Then
+            cmd_request.CommandText += " AND (a.status_name = @status_name)"
+            cmd_request.Parameters.AddWithValue("@status_name", StatusIdCB.Text)
+        End If
+
         If d1 <> "0" And d2 <> "0" Then
-            ' A single day uses LIKE on that date; two different days use BETWEEN on the two date
-            ' strings.
+            ' A single day uses LIKE on that date; two different days take everything from the
+            ' first day up to the end of the last day.
             If d1 = d2 Then
                 cmd_request.CommandText += " AND (a.date_created like '%" & d1 & "%')"
             Else
-                cmd_request.CommandText += " AND (a.date_created between '" & d1 & "' AND '" & d2 & "')"
+                cmd_request.CommandText += " AND (a.date_created >= '" & d1 & "' AND a.date_created < DATE_ADD('" & d2 & "', INTERVAL 1 DAY))"
             End If
         End If
 
