@@ -17,13 +17,17 @@ Public Class AccountingPaymentForm
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        ' These conversions from text throw if a field is empty or not numeric, before any check
-        ' runs.
-        Dim apId As Integer = ApIdTXT.Text
-        Dim amount As Decimal = AmountTXT.Text
+        ' The entry id and amount must be numeric; otherwise a message is shown and nothing is
+        ' saved.
+        Dim apId As Integer
+        Dim amount As Decimal
+        If Not Integer.TryParse(ApIdTXT.Text, apId) OrElse Not Decimal.TryParse(AmountTXT.Text, amount) Then
+            MsgBox("Ingrese un numero valido", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         Dim formId As Integer = PaymentFormCB.SelectedValue.ToString
         Dim invNbr As String = InvoiceNbrTXT.Text
-        Dim bankName As String = BankNameCB.SelectedItem.ToString
+        Dim bankName As String = Convert.ToString(BankNameCB.SelectedItem)
         Dim ref As String = ReferenceTXT.Text
         Dim comm As String = CommentsTXT.Text
 
