@@ -22,7 +22,7 @@ Public Class AccountingPaynoteForm
 	                        f.total_amount 
                             FROM
 	                        paynote AS a
-	                        LEFT JOIN paynote_invoice AS b ON b.paynote_id = a.paynote_id
+	                        LEFT JOIN paynote_invoice AS b ON b.paynote_id = a.paynote_id AND b.document_type = 1
 	                        LEFT JOIN invoice AS c ON c.invoice_id = b.invoice_id
 	                        LEFT JOIN supplier AS d ON d.supplier_id = c.supplier_id
 	                        LEFT JOIN paynote_status AS e ON e.status_id = a.paynote_status_id
@@ -35,9 +35,9 @@ Public Class AccountingPaynoteForm
         PaynotePayTXT.Text = PaynoteInfoTXT.Text
         ' Assumes the query returns a row; with none, Rows(0) throws. With LIMIT 1, supplier and
         ' DPP come from the first linked invoice only.
-        supplierId = ds.Tables(0).Rows(0).Item("supplier_id")
-        SupplierNameInfoTXT.Text = ds.Tables(0).Rows(0).Item("supplier_name")
-        SupplierNamePayTXT.Text = ds.Tables(0).Rows(0).Item("supplier_name")
+        supplierId = If(IsDBNull(ds.Tables(0).Rows(0).Item("supplier_id")), 0, ds.Tables(0).Rows(0).Item("supplier_id"))
+        SupplierNameInfoTXT.Text = If(IsDBNull(ds.Tables(0).Rows(0).Item("supplier_name")), "", ds.Tables(0).Rows(0).Item("supplier_name"))
+        SupplierNamePayTXT.Text = If(IsDBNull(ds.Tables(0).Rows(0).Item("supplier_name")), "", ds.Tables(0).Rows(0).Item("supplier_name"))
         PaynoteStatusInfoTXT.Text = ds.Tables(0).Rows(0).Item("status_name")
         PaynoteStatusPayTxt.Text = ds.Tables(0).Rows(0).Item("status_name")
         ' These stored totals stay on screen only when the note has no linked documents; otherwise
@@ -46,7 +46,7 @@ Public Class AccountingPaynoteForm
         TotalAmountTXT.Text = ds.Tables(0).Rows(0).Item("total_amount")
         ' discount_dpp has to be filled before datagrid_Load, since _getTotals reads the
         ' percentage from this box.
-        discount_dpp.Text = ds.Tables(0).Rows(0).Item("discount_dpp")
+        discount_dpp.Text = If(IsDBNull(ds.Tables(0).Rows(0).Item("discount_dpp")), "0", ds.Tables(0).Rows(0).Item("discount_dpp"))
         ' datagrid_Load must run before datagrid2_Load, because _getTotals1 subtracts payments
         ' from TotalAmountPayCTXT, which only _getTotals fills.
         datagrid_Load()
@@ -197,11 +197,12 @@ Public Class AccountingPaynoteForm
 	                            a.paynote_id = '" & _paynote & "'"
         Dim ds_supplier As DataSet = _GetDataSet(_com, "ds_supplier_list1")
         _numrecords = ds_supplier.Tables(0).Rows.Count
-        ' With no payments, _getTotals1 is never called, so the remaining balance is not computed
-        ' here.
+        ' With no payments, _getTotals1 is never called, so the remaining balance is the full net
+        ' total with tax.
         If _numrecords <= 0 Then
             GroupBox4.Text = "Resultado: 0 Pagos"
             TotalAmountPay.Text = "0,0.00"
+            RemainingTXT.Text = TotalAmountPayCTXT.Text
             Exit Sub
         End If
         GroupBox4.Text = "Resultado: " & _numrecords & " Pagos"
