@@ -93,7 +93,7 @@ Public Class AccountingPaynoteList
             If desde = hasta Then
                 da.CommandText = da.CommandText + " AND (a.date_created like '%" + desde + "%')"
             Else
-                da.CommandText = da.CommandText + " AND (a.date_created between '" + desde + "' AND '" + hasta + "')"
+                da.CommandText = da.CommandText + " AND (a.date_created >= '" + desde + "' AND a.date_created < '" + tmpdate2.AddDays(1).ToString("yyyy-MM-dd") + "')"
             End If
         End If
         da.CommandText = da.CommandText + " ORDER BY a.paynote_id DESC"
