@@ -70,8 +70,8 @@ Public Class BitacoraBaseMensual
             .SelectedValue = "--Todos--"
         End With
 
-        ' Hasta defaults to tomorrow, so the default range differs from Desde and is filtered with
-        ' BETWEEN.
+        ' Hasta defaults to tomorrow, so the default range differs from Desde and is filtered as a
+        ' date range.
         DateTimePicker1.Value = DateTime.Now.AddDays(0)
         DateTimePicker2.Value = DateTime.Now.AddDays(1)
 
@@ -104,14 +104,14 @@ Public Class BitacoraBaseMensual
         Dim SupplierIdListStr As String
 
         ' Joins the selected status names with "','" for use inside IN ('...'). Example: statuses
-        ' A and B give "A','B','", which the trim below cuts by two characters to "A','B'".
+        ' A and B give "A','B','", which the trim below cuts by three characters to "A','B".
         Dim ChannelListStr As String =
             ChannelStatusLB.SelectedItems.Aggregate("",
                                             Function(current, SelectItems) current + (SelectItems("status_name") &
                                                 "','"))
 
         If ChannelListStr.Length > 0 Then
-            ChannelListStr = ChannelListStr.Substring(0, ChannelListStr.Length - 2)
+            ChannelListStr = ChannelListStr.Substring(0, ChannelListStr.Length - 3)
         End If
 
         Dim MediationStatusListStr As String =
@@ -120,7 +120,7 @@ Public Class BitacoraBaseMensual
                                                 "','"))
 
         If MediationStatusListStr.Length > 0 Then
-            MediationStatusListStr = MediationStatusListStr.Substring(0, MediationStatusListStr.Length - 2)
+            MediationStatusListStr = MediationStatusListStr.Substring(0, MediationStatusListStr.Length - 3)
         End If
         Dim SaleOrderId As String
         Dim ReferenceOrderNumber As String
@@ -285,14 +285,14 @@ WHERE 1=1 "
         End If
 
         If Len(ChannelListStr) > 0 And ChannelListStr <> "0" Then
-            If ChannelListStr <> "--Todos--'" Then
+            If ChannelListStr <> "--Todos--" Then
                 Search_query.CommandText +=
                            " AND (soh.shipping_substatus IN ('" & ChannelListStr & "') OR soh.shipping_status IN ('" & ChannelListStr & "')) "
             End If
         End If
 
         If Len(MediationStatusListStr) > 0 And MediationStatusListStr <> "0" Then
-            If MediationStatusListStr <> "--Todos--'" Then
+            If MediationStatusListStr <> "--Todos--" Then
                 Search_query.CommandText +=
                            " AND soh.mediation_status IN ('" & MediationStatusListStr & "')"
             End If
@@ -318,10 +318,10 @@ WHERE 1=1 "
                 Search_query.CommandText +=
                                     " AND " & DateQueryField & " like '%" & fechaInicio & "%'"
             Else
-                ' BETWEEN includes both bounds. With the defaults set at load, Desde is today and
-                ' Hasta is tomorrow, so the strings differ and this branch runs.
+                ' The range runs from the start of Desde to the end of Hasta. With the defaults set at
+                ' load, Desde is today and Hasta is tomorrow, so the strings differ and this branch runs.
                 Search_query.CommandText +=
-                                     " AND " & DateQueryField & " between '" & fechaInicio & "' AND '" & fechaFin & "'"
+                                     " AND " & DateQueryField & " >= '" & fechaInicio & "' AND " & DateQueryField & " < DATE_ADD('" & fechaFin & "', INTERVAL 1 DAY)"
             End If
         Else
             'Valor default,(Mes actual, mas nuevos)
@@ -1243,18 +1243,19 @@ WHERE 1=1 "
                                 Dim shipping_two As String
                                 Dim discount_two As String
 
-                                item_two = "items[1][stock_id]=78102205"
-                                prod_two = "items[1][description]=envio"
-                                shipping_two = "items[1][price]=" & Costo_Envio / 1.16
-                                discount_two = "items[1][discount]=0"
-                                qty_two = "items[1][qty]=1"
+                                item_two = "items[" & (i + 1) & "][stock_id]=78102205"
+                                prod_two = "items[" & (i + 1) & "][description]=envio"
+                                shipping_two = "items[" & (i + 1) & "][price]=" & Costo_Envio / 1.16
+                                discount_two = "items[" & (i + 1) & "][discount]=0"
+                                qty_two = "items[" & (i + 1) & "][qty]=1"
 
                                 Items_array = Items_array & item_one & "&" & prod_one & "&" & shipping_one & "&" & lpdiscount & "&" & qty_one & "&" & item_two & "&" & prod_two & "&" & shipping_two & "&" & discount_two & "&" & qty_two & "&"
+                                i = i + 1
                             Else
                                 Items_array = Items_array & item_one & "&" & prod_one & "&" & shipping_one & "&" & lpdiscount & "&" & qty_one & "&"
                             End If
-                            ' i counts only checked rows, so item indices run 0, 1, 2 without gaps
-                            ' in the order the grid lists them.
+                            ' i advances per checked row and per shipping line, so item indices run
+                            ' 0, 1, 2 without gaps in the order the grid lists them.
                             i = i + 1
 
                         End If
@@ -1407,11 +1408,16 @@ WHERE 1=1 "
 
             ' The body is the UTF-8 bytes of the text, and the length passed is the byte count.
             ' For accented characters this differs from the character count.
-            xml_request.GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(xml_Request_Str), 0, System.Text.Encoding.UTF8.GetBytes(xml_Request_Str).Count)
+            Using reqStream As Stream = xml_request.GetRequestStream()
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(xml_Request_Str), 0, System.Text.Encoding.UTF8.GetBytes(xml_Request_Str).Count)
+            End Using
 
             xml_response = xml_request.GetResponse()
-            Dim sr As New StreamReader(xml_response.GetResponseStream())
-            xml_Response_Str = sr.ReadToEnd()
+            Using xml_response
+                Using sr As New StreamReader(xml_response.GetResponseStream())
+                    xml_Response_Str = sr.ReadToEnd()
+                End Using
+            End Using
 
             Dim xml_response_str_doc As String = xml_Response_Str
             ' A body of 100 characters or fewer is treated as an error reply. The Throw falls to
@@ -1426,6 +1432,7 @@ WHERE 1=1 "
             'aqui sería donde se marca el error
 
             xml_Response_Str = wex.Message
+            If wex.Response IsNot Nothing Then wex.Response.Close()
             Dim xml_request_desc As String = xml_request.ToString()
 
             MsgBox("Ocurrio generar el XML: " & Environment.NewLine & wex.Message, MsgBoxStyle.Critical, "Error")
