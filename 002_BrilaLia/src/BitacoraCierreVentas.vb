@@ -586,7 +586,7 @@ Public Class BitacoraCierreVentas
 
             If DataGridView1.Columns("mediation_status") Is Nothing Then
             Else
-                Dim tt As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                Dim tt As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
                 If ((tt = "claim_opened" Or tt = "dispute_opened")) Then
 
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed
@@ -669,7 +669,7 @@ Public Class BitacoraCierreVentas
         End If
 
         Dim UserFile As IO.StreamWriter
-        UserFile = IO.File.CreateText(fpath & "\bitacora_ventas_" & nowdate.Month & nowdate.Day & nowdate.Minute & ".txt")
+        UserFile = IO.File.CreateText(fpath & "\bitacora_ventas_" & nowdate.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim strcell As String
         Dim delimiter As String = ";"
