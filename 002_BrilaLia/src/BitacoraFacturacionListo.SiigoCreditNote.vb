@@ -85,9 +85,8 @@ Partial Public Class BitacoraFacturacionListo
                         cmd.Parameters.AddWithValue("@_Payments_value", System.DBNull.Value)
                     End If
 
-                    ' The note's header, first item and first payment are written once per grid
-                    ' row that has both a sale_order_id and a reference. The grid rows, not the
-                    ' note's items, decide how many rows are saved.
+                    ' The note's header, each item and first payment are written for every grid
+                    ' row that has both a sale_order_id and a reference, one row per note item.
                     For Each dgvRow As DataGridViewRow In DataGridView1.Rows
                         If dgvRow.IsNewRow Then Continue For
                         Dim saleOrderObj = dgvRow.Cells("sale_order_id").Value
@@ -119,7 +118,19 @@ Partial Public Class BitacoraFacturacionListo
                         cmd.Parameters("@_sale_order_id").Value = Convert.ToInt32(saleOrderObj)
                         cmd.Parameters("@_reference_order_number").Value = ref
 
-                        cmd.ExecuteNonQuery()
+                        If jsonResponse.Items IsNot Nothing AndAlso jsonResponse.Items.Count > 0 Then
+                            For Each noteItem In jsonResponse.Items
+                                cmd.Parameters("@_item_document_id").Value = noteItem.Id
+                                cmd.Parameters("@_item_code").Value = noteItem.Code
+                                cmd.Parameters("@_item_quantity").Value = noteItem.Quantity
+                                cmd.Parameters("@_item_price").Value = noteItem.Price
+                                cmd.Parameters("@_item_description").Value = noteItem.Description
+                                cmd.Parameters("@_item_total").Value = noteItem.Total
+                                cmd.ExecuteNonQuery()
+                            Next
+                        Else
+                            cmd.ExecuteNonQuery()
+                        End If
                     Next
 
                     transaction.Commit()
@@ -174,7 +185,6 @@ Partial Public Class BitacoraFacturacionListo
                              $"ORDER_ID: {facturaConDatos.MeliOrderOid}" & Environment.NewLine &
                              $"ID Producto: {codigoProducto}" & Environment.NewLine &
                              $"ERROR: {mensajeError}"
-        System.Windows.Forms.MessageBox.Show(MensajeDeError)
         MessageBox.Show(MensajeDeError, "Error en Factura", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     End Sub
@@ -350,8 +360,15 @@ Partial Public Class BitacoraFacturacionListo
         Dim s As String = Convert.ToString(value)
         Dim dblValue As Double
 
-        ' The invariant culture is tried first, so "1,234.5" gives 1234.5. Because
-        ' NumberStyles.Any accepts thousands separators, "12,5" also succeeds here as 125, and the
+        ' Under a comma-decimal culture, text with a comma and no period is read in the current
+        ' culture first, so "12,5" gives 12.5.
+        If s.Contains(",") AndAlso Not s.Contains(".") AndAlso
+           Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," AndAlso
+           Double.TryParse(s, Globalization.NumberStyles.Any, Globalization.CultureInfo.CurrentCulture, dblValue) Then
+            Return dblValue
+        End If
+
+        ' Otherwise the invariant culture is tried first, so "1,234.5" gives 1234.5, and the
         ' current-culture attempt is reached only when the invariant parse fails.
         If Double.TryParse(s, Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, dblValue) Then
             Return dblValue
