@@ -24,7 +24,7 @@ Partial Public Class BitacoraFacturacionListo
                 Continue For
             End If
 
-            If fila.Cells("chk").Value IsNot Nothing AndAlso CBool(fila.Cells("chk").Value) Then
+            If fila.Cells("chk").Value IsNot Nothing AndAlso fila.Cells("chk").Value IsNot DBNull.Value AndAlso CBool(fila.Cells("chk").Value) Then
                 saleOrderId = Convert.ToString(fila.Cells("sale_order_id").Value)
                 ' A checked row with a blank sale order is skipped and the scan moves on to
                 ' the next checked row.
@@ -49,7 +49,7 @@ Partial Public Class BitacoraFacturacionListo
                 Continue For
             End If
 
-            If fila.Cells("chk").Value IsNot Nothing AndAlso CBool(fila.Cells("chk").Value) Then
+            If fila.Cells("chk").Value IsNot Nothing AndAlso fila.Cells("chk").Value IsNot DBNull.Value AndAlso CBool(fila.Cells("chk").Value) Then
                 ' Only checked rows whose sale order matches the first one, ignoring case,
                 ' belong to this partial note. Other checked orders are left out.
                 If String.Equals(Convert.ToString(fila.Cells("sale_order_id").Value), saleOrderId, StringComparison.OrdinalIgnoreCase) Then
@@ -313,14 +313,15 @@ Partial Public Class BitacoraFacturacionListo
 
     ''' <summary>
     ''' The first row with a matching sale order wins. If the reference column exists, its value
-    ''' is returned even when empty, and Descripcion is not tried.
+    ''' is returned even when empty, and Description is not tried.
     ''' </summary>
     Private Function ObtenerReferencePorSaleOrderId(saleOrderId As Integer) As String
         ' 1st: try to read it from the grid if it exists there
         For Each row As DataGridViewRow In DataGridView1.Rows
             If row.IsNewRow Then Continue For
 
-            Dim rowSaleOrderId As Integer = Convert.ToInt32(row.Cells("sale_order_id").Value)
+            Dim rowSaleOrderId As Integer
+            If Not Integer.TryParse(Convert.ToString(row.Cells("sale_order_id").Value), rowSaleOrderId) Then Continue For
             If rowSaleOrderId <> saleOrderId Then Continue For
 
             If DataGridView1.Columns.Contains("reference_order_number") Then
@@ -328,7 +329,7 @@ Partial Public Class BitacoraFacturacionListo
             End If
 
             ' fallback si todavía no tienes columna: intentar derivar de Descripcion
-            Dim descripcion As String = Convert.ToString(row.Cells("Descripcion").Value)
+            Dim descripcion As String = Convert.ToString(row.Cells("Description").Value)
             If Not String.IsNullOrEmpty(descripcion) Then
                 ' The segment after the first underscore is taken, so "A_B_C" gives "B".
                 Dim partes = descripcion.Split("_"c)
@@ -355,12 +356,13 @@ Partial Public Class BitacoraFacturacionListo
         Dim numero_factura As String = ""
         Dim saleOrderId As String = ""
 
-        ' The loop leaves the id of the last data row, so only that one is checked against the
-        ' database.
+        ' The loop stops at the first checked row, or else leaves the id of the last data row,
+        ' so only that one is checked against the database.
         For Each row As DataGridViewRow In DataGridView1.Rows
             If row.IsNewRow Then Continue For
             saleOrderId = CStr(row.Cells("sale_order_id").Value)
             numero_factura = saleOrderId.ToString
+            If row.Cells("chk").Value IsNot Nothing AndAlso row.Cells("chk").Value IsNot DBNull.Value AndAlso CBool(row.Cells("chk").Value) Then Exit For
         Next
 
         Try
@@ -464,14 +466,14 @@ Partial Public Class BitacoraFacturacionListo
             .mail = New Modelos.Cls_NotaCredito.Mail_nota With {.send = True}
         }
 
-            ' The grid price is used as it stands, with no VAT removed and no tax list. The
-            ' payment value equals the unit price, independent of item_quantity.
+            ' The grid "Price" is the invoice total (SR.total), with no VAT removed and no tax
+            ' list. It is spread over item_quantity, so the item and the payment both come to it.
             factura.items = New List(Of Modelos.Cls_NotaCredito.Item_Nota) From {
             New Modelos.Cls_NotaCredito.Item_Nota With {
                 .code = Convert.ToString(row.Cells("CODE_item").Value),
                 .description = Convert.ToString(row.Cells("Description").Value),
                 .quantity = Convert.ToInt32(row.Cells("item_quantity").Value),
-                .price = Convert.ToDouble(row.Cells("Price").Value),
+                .price = Convert.ToDouble(row.Cells("Price").Value) / Convert.ToInt32(row.Cells("item_quantity").Value),
                 .discount = 0,
                 .transport = Nothing
             }
