@@ -60,10 +60,10 @@ Partial Public Class BitacoraFacturacionListo
                         Continue For
                     End If
 
-                    ' Duplicates are not removed in this branch, so an order checked on several
-                    ' grid lines is processed once per line.
+                    ' Duplicates are removed on the trimmed id, so an order checked on several
+                    ' grid lines is processed once.
                     Dim saleOrderId As String = CStr(fila.Cells("sale_order_id").Value)
-                    If Not String.IsNullOrWhiteSpace(saleOrderId) Then
+                    If Not String.IsNullOrWhiteSpace(saleOrderId) AndAlso Not pedidosSeleccionados.Contains(saleOrderId.Trim()) Then
                         pedidosSeleccionados.Add(saleOrderId.Trim())
                     End If
                 Next
@@ -92,11 +92,8 @@ Partial Public Class BitacoraFacturacionListo
                     Try
                         If num >= 1 AndAlso faco = 0 Then
                             alta_cliente_res = False
-                            ' Dispose then ShowDialog on the default form instance makes VB create
-                            ' a fresh AltaClienteListo, so no field values from the previous order
-                            ' carry over into this one.
-                            AltaClienteListo.Dispose()
-                            AltaClienteListo.ShowDialog()
+                            ' A fresh AltaClienteListo is created below for each order, so no field
+                            ' values from the previous order carry over into this one.
                             ' The lock is taken only in this branch, but the Finally below
                             ' releases it after every order, whichever branch ran.
                             BloquearUI(True)
@@ -114,8 +111,6 @@ Partial Public Class BitacoraFacturacionListo
                             End Using
                         ElseIf num >= 1 AndAlso faco >= 1 Then
                             alta_cliente_res = False
-                            AltaClienteListo.Dispose()
-                            AltaClienteListo.ShowDialog()
                             Using f As New AltaClienteListo()
                                 If f.ShowDialog() = DialogResult.OK AndAlso f.ClienteCreado Then
                                     Await Main(WOID, f)
@@ -123,8 +118,6 @@ Partial Public Class BitacoraFacturacionListo
                             End Using
                         Else
                             alta_cliente_res = False
-                            AltaClienteListo.Dispose()
-                            AltaClienteListo.ShowDialog()
                             Using f As New AltaClienteListo()
                                 If f.ShowDialog() = DialogResult.OK AndAlso f.ClienteCreado Then
                                     Await Main(WOID, f)
@@ -242,10 +235,9 @@ Partial Public Class BitacoraFacturacionListo
                                     End If
 
                                     Using p As New AltaClienteListo()
-                                        ' The same dialog f is shown a second time here, and Main
-                                        ' runs only if this second showing also returns OK with
-                                        ' ClienteCreado set.
-                                        If f.ShowDialog() = DialogResult.OK AndAlso f.ClienteCreado Then
+                                        ' Main runs with the dialog f already confirmed above,
+                                        ' without showing it a second time.
+                                        If f.DialogResult = DialogResult.OK AndAlso f.ClienteCreado Then
 
                                             Await Main(WOID, f)
 
@@ -303,15 +295,15 @@ Partial Public Class BitacoraFacturacionListo
                 If resNota = DialogResult.No Then Exit Sub
                 Try
 
-                    BloquearUI(True)
-                    ' In this branch the lock is taken before the dialog, and it is released only
-                    ' in the inner Finally.
+                    ' In this branch the lock is taken once the dialog is confirmed, and it is
+                    ' released in the inner Finally.
                     cat_nota_credito = False
                     NotaCredito.Dispose()
                     NotaCredito.ShowDialog()
                     If cat_nota_credito Then
                         Try
 
+                            BloquearUI(True)
                             Await MainNota_masiva()
 
                         Catch ex As Exception
@@ -336,7 +328,6 @@ Partial Public Class BitacoraFacturacionListo
                 If res1NotaMasiva = DialogResult.No Then Exit Sub
 
                 Try
-                    BloquearUI(True)
                     cat_nota_credito = False
                     NC_XMONTO.Dispose()
                     ' The partial-amount credit notes use NC_XMONTO instead of NotaCredito,
@@ -345,6 +336,7 @@ Partial Public Class BitacoraFacturacionListo
                     If cat_nota_credito Then
                         Try
 
+                            BloquearUI(True)
                             Await MainNota_PARCIALES()
 
                         Catch ex As Exception
