@@ -130,7 +130,7 @@ Partial Public Class BitacoraFacturacionListo
             AUTHORIZATION_TOKEN = credenciales.Item3
 
         Catch ex As Exception
-            ' Unlike the other entry points, a failure to read credentials stops this one here:
+            ' As in the other entry points, a failure to read credentials stops this one here:
             ' the user sees the message and EnviarFacturaAsync is never called.
             MessageBox.Show("Error al obtener las credenciales API: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
@@ -153,8 +153,8 @@ Partial Public Class BitacoraFacturacionListo
             ' Obtener las credenciales de la API
             Dim dalLocal As New clsConexion.DataAccessLayer
             Dim apiLocal As New cls_Api(dalLocal)
-            ' If this throws, the empty Catch leaves all three values as empty strings, no message
-            ' is shown, and ConvertirFacturaAJson below still runs with them.
+            ' If this throws, the Catch shows a message and ConvertirFacturaAJson below is not
+            ' called.
             Dim credenciales = apiLocal.ObtenerApiNotaCredito()
 
             ' Asignar valores de la tupla a las variables
@@ -163,6 +163,8 @@ Partial Public Class BitacoraFacturacionListo
             AUTHORIZATION_TOKEN = credenciales.Item3
 
         Catch ex As Exception
+            MessageBox.Show("Error al obtener las credenciales API: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
 
         Await ConvertirFacturaAJson(API_BASE_URL, API_Ruta, AUTHORIZATION_TOKEN)
@@ -190,6 +192,8 @@ Partial Public Class BitacoraFacturacionListo
             AUTHORIZATION_TOKEN = credenciales.Item3
 
         Catch ex As Exception
+            MessageBox.Show("Error al obtener las credenciales API: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
 
         ' An exception from this call is not caught here, as in MainNota.
@@ -249,6 +253,8 @@ Partial Public Class BitacoraFacturacionListo
             AUTHORIZATION_TOKEN = credenciales.Item3
 
         Catch ex As Exception
+            MessageBox.Show("Error al obtener las credenciales API: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
 
         Await ExportarPDF(API_BASE_URL, API_Ruta, AUTHORIZATION_TOKEN)
