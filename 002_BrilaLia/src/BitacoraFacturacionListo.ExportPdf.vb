@@ -65,7 +65,7 @@ Partial Public Class BitacoraFacturacionListo
 
                     Dim id = seleccionadas(0).Item1
                     Dim refNum = seleccionadas(0).Item2
-                    Dim reference_id = seleccionadas(0).Item3
+                    Dim reference_id = seleccionadas(0).Item4
                     Dim referenceOrderNumber = seleccionadas(0).Item4
                     ' Every occurrence of "id" in the URL is replaced, so the template should
                     ' contain it only where the invoice ID goes.
@@ -264,8 +264,6 @@ Partial Public Class BitacoraFacturacionListo
 
 
 
-                            WarehouseDeliveryOrderListLog._contadores()
-                            WarehouseDeliveryOrderListLog.Show()
 
                         Finally
 
