@@ -207,10 +207,10 @@ Partial Public Class BitacoraFacturacionListo
                 End Using
             End Using
         Catch ex As Exception
-            ' Any failure lands here, and the rows already read stay in the list that is returned
-            ' below. A caller cannot tell a failed read from an empty result, or from a list cut
-            ' short.
+            ' Any failure lands here. The error is shown and then passed on to the caller, so a
+            ' failed read is never returned as an empty result or as a list cut short.
             MessageBox.Show($"Error: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
 
         Return listadoFacturas
