@@ -27,11 +27,11 @@ Partial Public Class BitacoraFacturacionListo
         ' ********** Customer 
         cmd = New MySqlConnector.MySqlCommand
         ' Only customers with orders of type 1 or 3 added in the last month are listed. GROUP BY
-        ' customer_name keeps one row per name, and UNION drops any row identical to the
+        ' customer_id, customer_name keeps one row per customer, and UNION drops any row identical to the
         ' placeholder.
         cmd.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' " &
             "UNION " &
-            "SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+            "SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id,customer_name ORDER BY 2;"
         Dim ds_customer_list As DataSet = ModelMain._GetDataSet(cmd, "ds_channel_list")
         With Me.CustomerIdLB
             .DataSource = ds_customer_list.Tables(0)
@@ -117,7 +117,7 @@ Partial Public Class BitacoraFacturacionListo
             .DataSource = dtMerchantActions
             .DisplayMember = "action_name"
             .ValueMember = "action_name"
-            .SelectedIndex = 0
+            If dtMerchantActions.Rows.Count > 0 Then .SelectedIndex = 0
         End With
 
     End Sub
