@@ -58,13 +58,13 @@ Partial Public Class BitacoraFacturacionListo
                 If Date.TryParseExact(fecha_creacion_FILA, formatoEntrada, CultureInfo.InvariantCulture, DateTimeStyles.None, date_formatFILA) Then
                     fecha_FILA_format = date_formatFILA.ToString("yyyy-MM-dd")
                 Else
-                    ' Nothing on a Date gives its default value, not null, so FechaInicio still
-                    ' carries a value when parsing fails.
+                    ' Nothing on a Date gives its default value, not null, so FechaInicio is set
+                    ' to null below when parsing fails.
                     date_formatFILA = Nothing
                 End If
 
                 ' Agregar a la lista
-                pedidosSeleccionados.Add((sale_order_id, date_formatFILA, fechaHoy_Validacion, nombre))
+                pedidosSeleccionados.Add((sale_order_id, If(fecha_FILA_format IsNot Nothing, date_formatFILA, CType(Nothing, Date?)), fechaHoy_Validacion, nombre))
             End If
         Next
 
