@@ -20,19 +20,17 @@ Partial Public Class BitacoraFacturacionListo
 
         Dim CustomerCollection As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = CustomerIdLB.SelectedItems
         Dim CustomerIds = CustomerCollection.Aggregate("", Function(current, SelectItems) current & SelectItems.Item("customer_id") & ",")
-        ' The trailing comma is removed by keeping Length - 1 characters, so "5,9," becomes "5,9".
-        ' With nothing selected the string is empty and Substring(0, -1) throws. Every list
-        ' therefore needs at least one selected item, even when ChkFacturable makes the status
-        ' list irrelevant.
-        CustomerIds = CustomerIds.Substring(0, CustomerIds.Length - 1)
+        ' The trailing comma is trimmed, so "5,9," becomes "5,9".
+        ' With nothing selected the string stays empty and that filter is skipped below.
+        CustomerIds = CustomerIds.TrimEnd(","c)
 
         Dim SupplierCollection As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = SupplierIdLB.SelectedItems
         Dim SupplierIds = SupplierCollection.Aggregate("", Function(current, SelectItems) current & SelectItems.Item("supplier_id") & ",")
-        SupplierIds = SupplierIds.Substring(0, SupplierIds.Length - 1)
+        SupplierIds = SupplierIds.TrimEnd(","c)
 
         Dim StatusCollection As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = StatusIdLB.SelectedItems
         Dim StatusIds = StatusCollection.Aggregate("", Function(current, SelectItems) current & SelectItems.Item("sale_order_status_id") & ",")
-        StatusIds = StatusIds.Substring(0, StatusIds.Length - 1)
+        StatusIds = StatusIds.TrimEnd(","c)
 
         Dim ChannelStatusCollection As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = ChannelStatusLB.SelectedItems
         Dim ChannelStatus = ChannelStatusCollection.Aggregate("", Function(current, SelectItems) current & SelectItems.Item("status_name") & "','")
@@ -320,12 +318,12 @@ concat(`LR`.`serie`, '-', `LR`.`folio`) as `SERIE_FOLIO`,
         If FromDate <> "0" And ToDate <> "0" Then
             ' If the column holds times, BETWEEN with two equal date-only bounds only matches
             ' midnight of that day. LIKE on the "yyyy-MM-dd" text matches any time within the day.
-            ' For a range, the upper bound is also read as midnight, so a row with a time on the
-            ' last day falls outside.
+            ' For a range, the upper bound is the start of the day after the last day, so rows
+            ' with a time on the last day are kept.
             If (FromDate = ToDate) Then
                 MyCmd.CommandText = MyCmd.CommandText & " AND " & TIPO_FECHA & " like '%" & FromDate & "%'"
             Else
-                MyCmd.CommandText = MyCmd.CommandText & " AND " & TIPO_FECHA & " between '" & FromDate & "' AND '" & ToDate & "'"
+                MyCmd.CommandText = MyCmd.CommandText & " AND " & TIPO_FECHA & " >= '" & FromDate & "' AND " & TIPO_FECHA & " < DATE_ADD('" & ToDate & "', INTERVAL 1 DAY)"
             End If
         Else
             MyCmd.CommandText = MyCmd.CommandText & " AND " & TIPO_FECHA & " >= (DATE_SUB(CURDATE(), INTERVAL 2 MONTH))"
