@@ -25,10 +25,11 @@ Partial Public Class BitacoraFacturacionListo
         Dim ruta As String = "C:\MerchantExportCOL"
         If Not Directory.Exists(ruta) Then Directory.CreateDirectory(ruta)
 
-        ' File.CreateText replaces any file of the same name. The name joins month, day and minute
-        ' with no padding or separator, so 5 March at 14:07 gives "cs_bitacora_ventas_357.txt",
-        ' and a second export in the same minute overwrites the first.
-        Dim sw As StreamWriter = File.CreateText(ruta & "\" & "cs_bitacora_ventas_" & dtAct.Month & dtAct.Day & dtAct.Minute & ".txt")
+        ' File.CreateText replaces any file of the same name. The name carries the full date and
+        ' time to the second, so 5 March 2024 at 14:07:09 gives
+        ' "cs_bitacora_ventas_20240305_140709.txt", and only a second export in the same second
+        ' overwrites the first.
+        Dim sw As StreamWriter = File.CreateText(ruta & "\" & "cs_bitacora_ventas_" & dtAct.ToString("yyyyMMdd_HHmmss") & ".txt")
 
         Dim sDelimitador As String = ";"
         Dim sTexto As String
@@ -98,7 +99,7 @@ Partial Public Class BitacoraFacturacionListo
             If DataGridView1.Columns.Item("mediation_status") Is Nothing Then
 
             Else
-                Dim mediationStatus As String = CStr(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
+                Dim mediationStatus As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
                 ' Any other mediation status leaves the order id cell's colour as it already was.
                 If mediationStatus = "claim_opened" Or mediationStatus = "dispute_opened" Then
                     DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed
@@ -142,7 +143,7 @@ Partial Public Class BitacoraFacturacionListo
             SaleOrderDetailForm.ProductNameTxt.Text = DataGridView1.CurrentRow.Cells("product_name").Value
             SaleOrderDetailForm.SaleOrderStatusIdTxt.Text = DataGridView1.CurrentRow.Cells("sale_order_status_id").Value
             SaleOrderDetailForm.SaleOrderStatusNameTxt.Text = DataGridView1.CurrentRow.Cells("status_name").Value
-            If IsDBNull(DataGridView1.CurrentRow.Cells("shipping_recipient").Value) Then
+            If IsDBNull(DataGridView1.CurrentRow.Cells("shipping_recipient").Value) Or IsDBNull(DataGridView1.CurrentRow.Cells("payment_name").Value) Then
                 SaleOrderDetailForm.PaymentNameTxt.Text = "NA"
             Else
                 SaleOrderDetailForm.PaymentNameTxt.Text = DataGridView1.CurrentRow.Cells("payment_name").Value
