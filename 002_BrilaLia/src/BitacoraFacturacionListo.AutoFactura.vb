@@ -62,7 +62,7 @@ Partial Public Class BitacoraFacturacionListo
                                 Exit Sub
                         End Select
                     End If
-                    ' The item index starts at 0 and increases only for checked rows, so the items
+                    ' The item index starts at 0 and increases for each item added, so the items
                     ' stay contiguous.
                     Dim linea As Integer = 0
                     For Each row As DataGridViewRow In DataGridView1.Rows
@@ -111,11 +111,12 @@ Partial Public Class BitacoraFacturacionListo
                                 ' chose to include shipping, and the row's shipping amount is
                                 ' above zero. Its price is divided by 1.16 like the product price,
                                 ' so 58 becomes 50, and its quantity is 1.
-                                Dim invoice_id_ref_envio As String = "items[1][stock_id]=78102205"
-                                Dim invoice_desc_ref_envio As String = "items[1][description]=envio"
-                                Dim invoice_price_ref_envio As String = "items[1][price]=" & original_order_shipping_amount / 1.16
-                                Dim invoice_disc_ref_envio As String = "items[1][discount]=0"
-                                Dim invoice_qty_ref_envio As String = "items[1][qty]=1"
+                                linea = linea + 1
+                                Dim invoice_id_ref_envio As String = "items[" & linea & "][stock_id]=78102205"
+                                Dim invoice_desc_ref_envio As String = "items[" & linea & "][description]=envio"
+                                Dim invoice_price_ref_envio As String = "items[" & linea & "][price]=" & original_order_shipping_amount / 1.16
+                                Dim invoice_disc_ref_envio As String = "items[" & linea & "][discount]=0"
+                                Dim invoice_qty_ref_envio As String = "items[" & linea & "][qty]=1"
 
                                 ' Each item block ends with "&", and the final one is trimmed
                                 ' after the loop.
@@ -128,9 +129,11 @@ Partial Public Class BitacoraFacturacionListo
                         End If
                     Next
 
-                    ' Requires at least one checked row. With none, the Substring length is -1 and
-                    ' throws ArgumentOutOfRangeException, which is outside the Try. The trailing
-                    ' "_" left by the loop is removed here, so ids 10 and 11 give "10_11".
+                    ' Requires at least one checked row. With none, the handler returns here. The
+                    ' trailing "_" left by the loop is removed here, so ids 10 and 11 give "10_11".
+                    If invoice_response_ref.Length = 0 Then
+                        Exit Sub
+                    End If
                     invoice_response_ref = invoice_response_ref.Substring(0, invoice_response_ref.Length - 1)
 
                     Dim final_url As String
