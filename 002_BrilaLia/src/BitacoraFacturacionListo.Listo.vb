@@ -152,20 +152,21 @@ Partial Public Class BitacoraFacturacionListo
                             If customer_id = 27 And incluirEnvio And ShippingAmount > 0 Then
 
 
-                                ' Shipping lines always use item index 1, whatever cnt is for the
-                                ' current order line.
-                                Dim CategoriaEnvio As String = "items[1][stock_id]=78102205"
-                                Dim productoEnvio As String = "items[1][description]=envio"
+                                ' Shipping lines use the item index that follows the current
+                                ' order line.
+                                Dim CategoriaEnvio As String = "items[" & (cnt + 1) & "][stock_id]=78102205"
+                                Dim productoEnvio As String = "items[" & (cnt + 1) & "][description]=envio"
                                 ' The shipping amount is also stored tax-included. Example: 58
                                 ' becomes 50.
-                                Dim PrecioEnvio As String = "items[1][price]=" & (ShippingAmount / 1.16)
-                                Dim RfcEnvio As String = "items[1][discount]=0"
-                                Dim ClienteEnvio As String = "items[1][qty]=1"
+                                Dim PrecioEnvio As String = "items[" & (cnt + 1) & "][price]=" & (ShippingAmount / 1.16)
+                                Dim RfcEnvio As String = "items[" & (cnt + 1) & "][discount]=0"
+                                Dim ClienteEnvio As String = "items[" & (cnt + 1) & "][qty]=1"
 
 
                                 ' Each item's fields are joined with "&", and items are chained
                                 ' with a trailing "&" that is trimmed after the loop.
                                 _ValuesConsolidadoQry7 += _ValuesConsolidadoQry1 & "&" & _ValuesConsolidadoQry2 & "&" & _ValuesConsolidadoQry3 & "&" & _ValuesConsolidadoQry4 & "&" & _ValuesConsolidadoQry5 & "&" & CategoriaEnvio & "&" & productoEnvio & "&" & PrecioEnvio & "&" & RfcEnvio & "&" & ClienteEnvio & "&"
+                                cnt += 1
 
                             Else
                                 _ValuesConsolidadoQry7 += _ValuesConsolidadoQry1 & "&" & _ValuesConsolidadoQry2 & "&" & _ValuesConsolidadoQry3 & "&" & _ValuesConsolidadoQry4 & "&" & _ValuesConsolidadoQry5 & "&"
@@ -175,7 +176,8 @@ Partial Public Class BitacoraFacturacionListo
                         End If
                     Next
                     ' This drops the trailing "_" added after each order id. If no row is checked,
-                    ' _ref is empty and Substring(0, -1) throws outside any Try.
+                    ' _ref is empty and nothing is built or recorded.
+                    If _ref.Length = 0 Then Exit Sub
                     _ref = _ref.Substring(0, _ref.Length - 1)
 
                     ' The index is appended only when the user typed something other than "0". A
@@ -311,10 +313,14 @@ Partial Public Class BitacoraFacturacionListo
             httpWebRequest.ContentType = "application/json"
             request = json_request
             ' The body is sent as UTF-8, matching the JSON content type.
-            httpWebRequest.GetRequestStream().Write(Encoding.UTF8.GetBytes(request), 0, Encoding.UTF8.GetBytes(request).Count)
+            Using reqStream = httpWebRequest.GetRequestStream()
+                reqStream.Write(Encoding.UTF8.GetBytes(request), 0, Encoding.UTF8.GetBytes(request).Count)
+            End Using
             httpResponse = CType(httpWebRequest.GetResponse(), HttpWebResponse)
-            Dim respStream = New StreamReader(httpResponse.GetResponseStream())
-            respuesta = respStream.ReadToEnd()
+            Using respStream = New StreamReader(httpResponse.GetResponseStream())
+                respuesta = respStream.ReadToEnd()
+            End Using
+            httpResponse.Close()
             Dim Response As String = respuesta
             ' A body of 100 characters or fewer is treated as an error message rather than XML and
             ' is raised to the general Catch.
