@@ -46,6 +46,8 @@ Partial Public Class BitacoraFacturacionListo
                         ' match it. If that first customer_id is 0, the next checked row becomes
                         ' the reference instead.
                         If cveEcommerce = 0 Then
+                            idEmp = objDataGriewRow.Cells("sale_order_id").Value.ToString
+                            Replacem = objDataGriewRow.Cells("reference_order_number").Value.ToString
                             cve = CInt(objDataGriewRow.Cells("customer_id").Value)
                             cveEcommerce = cve
                         Else
@@ -67,7 +69,7 @@ Partial Public Class BitacoraFacturacionListo
                 ' leaves serie and Folio unset.
                 mysqlCon.CommandText = "Select serie, folio FROM sale_order_folio_listo WHERE invoice_type_id=7 And id_customer=" & cveEcommerce & " And estatus=1 order by folio limit 1;"
                 dtSerieFolio = _GetDataTable(mysqlCon)
-                If Not IsNothing(dtSerieFolio) Then
+                If Not IsNothing(dtSerieFolio) AndAlso dtSerieFolio.Rows.Count > 0 Then
 
                     If dtSerieFolio.Rows.Count > 0 Then
                         serie = dtSerieFolio.Rows(0).Item("serie").ToString
@@ -75,11 +77,11 @@ Partial Public Class BitacoraFacturacionListo
                     End If
 
                 Else
-                    ' This fallback runs only when no table came back, and it ignores estatus, so
+                    ' This fallback runs when no open folio came back, and it ignores estatus, so
                     ' it supplies only a series.
                     mysqlCon.CommandText = "Select serie FROM sale_order_folio_listo WHERE invoice_type_id=7 And id_customer=" & cveEcommerce & " order by folio limit 1;"
                     dtSerieFolio = _GetDataTable(mysqlCon)
-                    If dtSerieFolio.Rows.Count > 0 Then
+                    If Not IsNothing(dtSerieFolio) AndAlso dtSerieFolio.Rows.Count > 0 Then
                         serie = dtSerieFolio.Rows(0).Item("serie").ToString()
                     End If
                 End If
@@ -217,7 +219,7 @@ Partial Public Class BitacoraFacturacionListo
                 Json = Json.Replace("[{}]", "[]")
                 Dim respText As String
 
-                ' idEmp has not been assigned yet on this path.
+                ' idEmp holds the reference checked order.
                 respText = GenerateXML(Json, idEmp) 'Mandamos a generar el XML
 
                 Dim RespuestaJson As AtributosResponseCertify
@@ -282,12 +284,14 @@ Partial Public Class BitacoraFacturacionListo
                         End If
                     Else
                         RadMessageBox.Show("No se pudo obtener la Firma.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                        Return
                     End If
                 Else
                     RadMessageBox.Show("No se pudo generar el XML.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                    Return
                 End If
-                ' This is also reached after the XML or signature failure messages, so the folio
-                ' is closed even when nothing was certified.
+                ' This is reached only after certification, so the folio is closed once it is
+                ' used.
                 Dim mySQLCon1 As New MySqlCommand
                 mySQLCon1.CommandText = "UPDATE sale_order_folio_listo SET estatus = 0 WHERE serie=@serie and folio = @folio;"
                 mySQLCon1.Parameters.AddWithValue("@serie", If(serie, ""))
@@ -354,13 +358,10 @@ Partial Public Class BitacoraFacturacionListo
                     mySQLConAuto.Parameters.AddWithValue("@reference_order_number", If(Replacem, ""))
                     _InsertUpdateData(mySQLConAuto)
                     Dim rows As String() = New String() {idEmp, "OK", Replacem}
+                    WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(rows)
                 End If
 
             Next
-            ' After the loop, idEmp and Replacem hold the last checked row, or Nothing if none was
-            ' checked, so only one log line is added.
-            Dim rows2 As String() = New String() {idEmp, "OK", Replacem}
-            WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(rows2)
         Catch ex As Exception
             ' Every failure ends up here, and database writes already made are not undone.
             RadMessageBox.Show(ex.Message, "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
