@@ -20,24 +20,23 @@ Partial Public Class BitacoraFacturacionListo
         Dim dt2_ As DateTime = DateTimePicker2.Value
         Dim ed As String = String.Format("{0:yyyy-MM-dd}", dt2_)
         ' Each list box builds text such as "5,9," from ids 5 and 9, and the last comma is then
-        ' cut off. With nothing selected, Aggregate returns an empty string and Substring with
-        ' length -1 throws. Every list box therefore needs at least one selected item before a
-        ' search.
+        ' cut off. With nothing selected, Aggregate returns an empty string, which stays empty
+        ' and adds no filter for that list box.
         Dim CustomerId As String = CustomerIdLB.SelectedItems.Aggregate("", Function(ByVal current, ByVal SelectItems) current + (SelectItems("customer_id") & ","))
-        CustomerId = CustomerId.Substring(0, CustomerId.Length - 1)
+        CustomerId = CustomerId.Substring(0, Math.Max(0, CustomerId.Length - 1))
         Dim SupplierId As String = SupplierIdLB.SelectedItems.Aggregate("", Function(ByVal current, ByVal SelectItems) current + (SelectItems("supplier_id") & ","))
-        SupplierId = SupplierId.Substring(0, SupplierId.Length - 1)
+        SupplierId = SupplierId.Substring(0, Math.Max(0, SupplierId.Length - 1))
         Dim StatusId As String = StatusIdLB.SelectedItems.Aggregate("", Function(ByVal current, ByVal SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-        StatusId = StatusId.Substring(0, StatusId.Length - 1)
+        StatusId = StatusId.Substring(0, Math.Max(0, StatusId.Length - 1))
         Dim Channel_Status As String = ChannelStatusLB.SelectedItems.Aggregate("", Function(ByVal current, ByVal SelectItems) current + (SelectItems("status_name") & "','"))
         ' The names are joined with "','", which leaves a trailing "','". Cutting only two
         ' characters keeps the closing quote. For "a" and "b" the text is "a','b','", which is
         ' trimmed to "a','b'". The channel filter below then wraps it as ('a','b').
-        Channel_Status = Channel_Status.Substring(0, Channel_Status.Length - 2)
+        Channel_Status = Channel_Status.Substring(0, Math.Max(0, Channel_Status.Length - 2))
         Dim MeliMediation As String = MediationStatusLB.SelectedItems.Aggregate("", Function(ByVal current, ByVal SelectItems) current + (SelectItems("mediaton_status") & "','"))
         ' The trimming works the same as for the channel status list. The closing quote stays, and
         ' the mediation filter below adds the opening quote and the parenthesis.
-        MeliMediation = MeliMediation.Substring(0, MeliMediation.Length - 2)
+        MeliMediation = MeliMediation.Substring(0, Math.Max(0, MeliMediation.Length - 2))
 
         ' The selected value goes through text and is converted to Integer implicitly, so it must
         ' be numeric. A value of 0 adds no order type condition.
@@ -285,7 +284,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
             If sd = ed Then
                 cmd.CommandText = cmd.CommandText & " AND sod.date_add like '%" & sd & "%'"
             Else
-                cmd.CommandText = cmd.CommandText & " AND sod.date_add between '" & sd & "' AND '" & ed & "'"
+                cmd.CommandText = cmd.CommandText & " AND sod.date_add >= '" & sd & "' AND sod.date_add < DATE_ADD('" & ed & "', INTERVAL 1 DAY)"
             End If
         Else
             ' Without a date filter, only lines added in the two months before the server's
