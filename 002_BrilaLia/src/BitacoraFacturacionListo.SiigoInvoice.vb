@@ -415,7 +415,7 @@ Partial Public Class BitacoraFacturacionListo
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
