@@ -76,25 +76,24 @@ Public Class BitacoraFinanzas
 
         Dim arrSup_customer_id As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = CustomerIdLB.SelectedItems()
         Dim sup_customer_id As String = arrSup_customer_id.Aggregate(Of String)("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
-        ' At least one item must be selected. With none the string is empty, Length - 1 is -1, and
-        ' Substring throws.
-        sup_customer_id = sup_customer_id.Substring(0, sup_customer_id.Length - 1)
+        ' With no item selected the string stays empty and no filter is added for that list.
+        sup_customer_id = sup_customer_id.Substring(0, Math.Max(0, sup_customer_id.Length - 1))
 
         Dim arrSup_status_id As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = StatusMerchIdLB.SelectedItems()
         Dim sup_status_id As String = arrSup_status_id.Aggregate(Of String)("", Function(current, SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-        sup_status_id = sup_status_id.Substring(0, sup_status_id.Length - 1)
+        sup_status_id = sup_status_id.Substring(0, Math.Max(0, sup_status_id.Length - 1))
 
         Dim arrChannelStatus_id As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = ChannelStatusLB.SelectedItems()
         Dim ChannelStatus_id As String = arrChannelStatus_id.Aggregate(Of String)("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-        ChannelStatus_id = ChannelStatus_id.Substring(0, ChannelStatus_id.Length - 2)
+        ChannelStatus_id = ChannelStatus_id.Substring(0, Math.Max(0, ChannelStatus_id.Length - 2))
 
         Dim arrFinazaid As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = FinanzasStatdLB.SelectedItems()
         Dim Finazaid As String = arrFinazaid.Aggregate(Of String)("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-        Finazaid = Finazaid.Substring(0, Finazaid.Length - 2)
+        Finazaid = Finazaid.Substring(0, Math.Max(0, Finazaid.Length - 2))
 
         Dim arrSupplierReturnId As Telerik.WinControls.Data.IReadOnlyCollection(Of Telerik.WinControls.UI.RadListDataItem) = SupplierReturnIdLB.SelectedItems()
         Dim SupplierReturnId As String = arrSupplierReturnId.Aggregate(Of String)("", Function(current, SelectItems) current + (SelectItems("id") & ","))
-        SupplierReturnId = SupplierReturnId.Substring(0, SupplierReturnId.Length - 1)
+        SupplierReturnId = SupplierReturnId.Substring(0, Math.Max(0, SupplierReturnId.Length - 1))
 
         Dim SearchingStr = SearchTxt.Text
         Dim ds_orders As DataSet
@@ -248,9 +247,9 @@ Public Class BitacoraFinanzas
                 ' its text.
                 command.CommandText += "	AND (SELECT sot.date_created FROM sale_order_tracking as sot WHERE sod.sale_order_id = sot.sale_order_id AND	sot.sale_order_status_id IN (6) ORDER BY sot.date_created DESC LIMIT 1) like '%" + FromDate + "%'"
             Else
-                ' The bounds are date-only strings, so the upper bound compares as midnight at the
-                ' start of ToDate.
-                command.CommandText += " AND (SELECT sot.date_created FROM sale_order_tracking as sot WHERE sod.sale_order_id = sot.sale_order_id AND	sot.sale_order_status_id IN (6) ORDER BY sot.date_created DESC LIMIT 1) BETWEEN '" + FromDate + "' AND '" + ToDate + "'"
+                ' The tracking timestamp is reduced to its date, so both bounds include the whole
+                ' day.
+                command.CommandText += " AND DATE((SELECT sot.date_created FROM sale_order_tracking as sot WHERE sod.sale_order_id = sot.sale_order_id AND	sot.sale_order_status_id IN (6) ORDER BY sot.date_created DESC LIMIT 1)) BETWEEN '" + FromDate + "' AND '" + ToDate + "'"
             End If
         Else
             ' Without a date filter, only lines whose latest status-6 tracking date is within the
@@ -258,9 +257,9 @@ Public Class BitacoraFinanzas
             command.CommandText += " AND (SELECT sot.date_created FROM sale_order_tracking as sot WHERE sod.sale_order_id = sot.sale_order_id AND	sot.sale_order_status_id IN (6) ORDER BY sot.date_created DESC LIMIT 1) >=(DATE_SUB(CURDATE(), INTERVAL 2 MONTH))"
         End If
 
-        ' One row per distinct date_assigned. This relies on MySQL accepting non-aggregated
+        ' One row per order detail line. This relies on MySQL accepting non-aggregated
         ' columns in the select list; with ONLY_FULL_GROUP_BY enabled the query fails.
-        command.CommandText += " GROUP BY date_assigned
+        command.CommandText += " GROUP BY sod.sale_order_detail_id
                                                    order by date_assigned desc"
         ds_orders = _GetDataSet(command, "ds_orderlist")
         Dim ordercount As Integer
@@ -432,10 +431,9 @@ Public Class BitacoraFinanzas
         If Not Directory.Exists(mypath) Then
             Dim di = Directory.CreateDirectory(mypath)
         End If
-        ' Month, day and minute are not padded. For example, 3/5 at hh:07 gives "357", and Jan 21
-        ' at :05 and Dec 1 at :05 both give "1215". CreateText overwrites an existing file of the
-        ' same name.
-        Dim pathString As String = mypath & "\BitacoraFinanzas_" & oDate.Month & oDate.Day & oDate.Minute & ".txt"
+        ' The name carries the zero-padded date and time down to the second. CreateText overwrites
+        ' an existing file of the same name.
+        Dim pathString As String = mypath & "\BitacoraFinanzas_" & oDate.ToString("yyyyMMddHHmmss") & ".txt"
         Dim objWriter As StreamWriter = File.CreateText(pathString)
 
 
