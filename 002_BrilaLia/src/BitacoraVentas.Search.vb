@@ -238,7 +238,7 @@ Partial Public Class BitacoraVentas
             If dateFirst = dateLast Then
                 cmd.CommandText = cmd.CommandText & " AND sod.date_add like '%" & dateFirst & "%'"
             Else
-                cmd.CommandText = cmd.CommandText & " AND sod.date_add between '" & dateFirst & "' AND '" & dateLast & "'"
+                cmd.CommandText = cmd.CommandText & " AND sod.date_add >= '" & dateFirst & "' AND sod.date_add < DATE_ADD('" & dateLast & "', INTERVAL 1 DAY)"
             End If
         Else
             ' With date filtering unchecked, results are still limited to lines added from two
