@@ -167,6 +167,7 @@ Partial Public Class BitacoraVentas
                 DateTimePicker1.Value = Today
                 DateTimePicker2.Value = Today
                 RadMessageBox.Show("La fecha final debe ser posterior a la inicial.", "Fecha incorrecta", MessageBoxButtons.OK, RadMessageIcon.Error)
+                MDIParent1.MDIMessage_lbl.Text = "..."
                 Return
             End If
         Else
@@ -207,7 +208,7 @@ Partial Public Class BitacoraVentas
                 ' A BETWEEN with the same date-only string at both ends would only match midnight.
                 _MySqlCommand.CommandText += " AND (SELECT xt.date_created FROM sale_order_tracking as xt WHERE xt.sale_order_id = soh.sale_order_id AND xt.sale_order_status_id in (6,8,10,7,2,11,12) and xt.date_created is not null ORDER BY xt.date_created ASC LIMIT 1) like '%" & inifecha & "%'"
             Else
-                _MySqlCommand.CommandText += " AND (SELECT xt.date_created FROM sale_order_tracking as xt WHERE xt.sale_order_id = soh.sale_order_id AND xt.sale_order_status_id in (6,8,10,7,2,11,12) and xt.date_created is not null ORDER BY xt.date_created ASC LIMIT 1) between '" & inifecha & "' AND '" & endfecha & "'"
+                _MySqlCommand.CommandText += " AND DATE((SELECT xt.date_created FROM sale_order_tracking as xt WHERE xt.sale_order_id = soh.sale_order_id AND xt.sale_order_status_id in (6,8,10,7,2,11,12) and xt.date_created is not null ORDER BY xt.date_created ASC LIMIT 1)) between '" & inifecha & "' AND '" & endfecha & "'"
             End If
         Else
             ' With the date filter off, the search is limited to orders first assigned within the
@@ -227,6 +228,7 @@ Partial Public Class BitacoraVentas
         ' With no rows, the grid stays empty and no columns are added.
         If vendidosInt <= 0 Then
             Me.GroupBox2.Text = "Resultado: 0"
+            MDIParent1.MDIMessage_lbl.Text = "..."
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
         Else
             Me.GroupBox2.Text = "Resultado: " & vendidosInt & " registros"
