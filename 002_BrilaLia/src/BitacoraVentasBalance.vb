@@ -148,7 +148,7 @@ Public Class BitacoraVentasBalance
                             ELSE
 	                            '0'
                             END AS 'id_return',
-                            (SELECT GROUP_CONCAT(c.comments SEPARATOR ' | ') FROM sale_order_comments AS c WHERE c.sale_order_id = a.sale_order_id ORDER BY date_created DESC) as last_comment
+                            (SELECT c.comments FROM sale_order_comments AS c WHERE c.sale_order_id = a.sale_order_id ORDER BY c.date_created DESC LIMIT 1) as last_comment
                             FROM mu_v_bitacoraventas_light AS a 
                             LEFT JOIN sale_order_statement AS b ON b.sale_order_id = a.sale_order_id  WHERE 1=1"
 
@@ -740,7 +740,7 @@ Public Class BitacoraVentasBalance
 
         If DataGridView1.Columns("mediation_status") Is Nothing Then
         Else
-            current_value1 = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+            current_value1 = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
 
             ' Claims and disputes that are open go red, and closed ones go yellow; open or closed
             ' returns go blue. The explicit white in the last branch resets a colour set earlier
@@ -827,8 +827,8 @@ Public Class BitacoraVentasBalance
                         Else
                             tracking_number = row.Cells("tracking_number").Value
                         End If
-                        carrier_name = row.Cells("carrier_name").Value
-                        shipping_id_number = row.Cells("shipping_id_number").Value
+                        carrier_name = Convert.ToString(row.Cells("carrier_name").Value)
+                        shipping_id_number = Convert.ToString(row.Cells("shipping_id_number").Value)
 
 
                         ' The marketplace client is chosen by customer_id; rows whose id is not
