@@ -35,29 +35,29 @@ Partial Public Class BitacoraVentasCS
         Dim DateEndStr As String = String.Format("{0:yyyy-MM-dd}", DateEnd)
 
         ' Joins the selected ids with a trailing comma, which the next line cuts off. For example,
-        ' ids 5 and 9 give "5,9," and then "5,9". There must be at least one selected item; with
-        ' none the string is empty and Substring gets a length of -1.
+        ' ids 5 and 9 give "5,9," and then "5,9". With no selected item the string stays empty
+        ' and is not trimmed.
         Dim CustomerId As String = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("customer_id") & ","))
-        CustomerId = CustomerId.Substring(0, CustomerId.Length - 1)
+        If CustomerId.Length > 0 Then CustomerId = CustomerId.Substring(0, CustomerId.Length - 1)
 
         ' Same join-and-trim pattern as the customer ids, giving a plain comma list such as "3,7".
         Dim SupplierId As String = SupplierIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("supplier_id") & ","))
-        SupplierId = SupplierId.Substring(0, SupplierId.Length - 1)
+        If SupplierId.Length > 0 Then SupplierId = SupplierId.Substring(0, SupplierId.Length - 1)
 
         ' Same join-and-trim pattern, giving a plain comma list of status ids.
         Dim StatusId As String = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("sale_order_status_id") & ","))
-        StatusId = StatusId.Substring(0, StatusId.Length - 1)
+        If StatusId.Length > 0 Then StatusId = StatusId.Substring(0, StatusId.Length - 1)
 
         ' Text values are joined with "','" and only two characters are cut, so one closing quote
         ' is kept. For example, A and B give "A','B','" and then "A','B'". The clause below adds
         ' the opening "('" to make "('A','B')".
         Dim ChannelStatus As String = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("status_name") & "','"))
-        ChannelStatus = ChannelStatus.Substring(0, ChannelStatus.Length - 2)
+        If ChannelStatus.Length > 0 Then ChannelStatus = ChannelStatus.Substring(0, ChannelStatus.Length - 2)
 
         ' Same quoting pattern as the channel status. The item field is read under the name
         ' "mediaton_status" as written.
         Dim MediationStatus As String = MediationStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current + (SelectItems("mediaton_status") & "','"))
-        MediationStatus = MediationStatus.Substring(0, MediationStatus.Length - 2)
+        If MediationStatus.Length > 0 Then MediationStatus = MediationStatus.Substring(0, MediationStatus.Length - 2)
 
         ' A value of 0 adds no order type clause. CInt makes the value a number, so only digits
         ' reach the SQL text.
@@ -295,7 +295,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
             If DateStartStr = DateEndStr Then
                 Query.CommandText += " AND sod.date_add like '%" & DateStartStr & "%'"
             Else
-                Query.CommandText += " AND sod.date_add between '" & DateStartStr & "' AND '" & DateEndStr & "'"
+                Query.CommandText += " AND sod.date_add >= '" & DateStartStr & "' AND sod.date_add < DATE_ADD('" & DateEndStr & "', INTERVAL 1 DAY)"
             End If
         Else
             ' With the date filter off, results are still limited to lines added in the last two
