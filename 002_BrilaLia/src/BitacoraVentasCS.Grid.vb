@@ -30,10 +30,10 @@ Partial Public Class BitacoraVentasCS
             System.IO.Directory.CreateDirectory(miCarpeta3)
         End If
 
-        ' The name joins month, day and minute without padding. For example, 5 March at 09:07
-        ' gives "cs_bitacora_ventas_357.txt". CreateText replaces an existing file of that name,
+        ' The name joins month, day, hour and minute, each zero-padded. For example, 5 March at 09:07
+        ' gives "cs_bitacora_ventas_03050907.txt". CreateText replaces an existing file of that name,
         ' so two exports in the same minute of the same day keep only the last.
-        Dim hs As IO.StreamWriter = IO.File.CreateText(miCarpeta3 + "\cs_bitacora_ventas_" & dtn.Month & dtn.Day & dtn.Minute & ".txt")
+        Dim hs As IO.StreamWriter = IO.File.CreateText(miCarpeta3 + "\cs_bitacora_ventas_" & dtn.ToString("MMddHHmm") & ".txt")
 
         Dim DELIMITER As String = ";"
         Dim datos As String
@@ -108,7 +108,7 @@ Partial Public Class BitacoraVentasCS
             If DataGridView1.Columns("mediation_status") Is Nothing Then
 
             Else
-                Dim status As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                Dim status As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
 
                 If status = "claim_opened" Or status = "dispute_opened" Then
                     ' Only the order id cell is coloured, and statuses other than these six leave
@@ -174,7 +174,7 @@ Partial Public Class BitacoraVentasCS
             SaleOrderDetailForm.SaleOrderStatusIdTxt.Text = DataGridView1.CurrentRow.Cells("sale_order_status_id").Value
             SaleOrderDetailForm.SaleOrderStatusNameTxt.Text = DataGridView1.CurrentRow.Cells("status_name").Value
 
-            If IsDBNull(DataGridView1.CurrentRow.Cells("shipping_recipient").Value) Then
+            If IsDBNull(DataGridView1.CurrentRow.Cells("payment_name").Value) Then
                 SaleOrderDetailForm.PaymentNameTxt.Text = "NA"
             Else
                 SaleOrderDetailForm.PaymentNameTxt.Text = DataGridView1.CurrentRow.Cells("payment_name").Value
