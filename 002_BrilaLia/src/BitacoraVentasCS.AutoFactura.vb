@@ -92,7 +92,7 @@ Partial Public Class BitacoraVentasCS
                         sale_ids = sale_ids & sale_id & "_"
                         stockspray = "items[" & indice & "][stock_id]=" & Category
                         If user("sales_reinvoicing") = 1 Then
-                            desc = "items[" & indice & "][description]=" & order_ref & "_" & sale_id & "_" & product_name
+                            desc = "items[" & indice & "][description]=" & WebUtility.UrlEncode(order_ref & "_" & sale_id & "_" & product_name)
                         Else
                             desc = "items[" & indice & "][description]=" & order_ref & "_" & product_name
                         End If
@@ -104,12 +104,13 @@ Partial Public Class BitacoraVentasCS
                         ' answered Yes, and a positive amount. All three operands are evaluated
                         ' because And does not short-circuit. Example: 58 / 1.16 = 50.
                         If cliente_id = 27 And incluir_envio And cantenvio > 0 Then
-                            Dim stock_ = "items[1][stock_id]=" & "78102205"
-                            Dim desc_ = "items[1][description]=" & "envio"
-                            Dim price = "items[1][price]=" & cantenvio / 1.16
-                            Dim discount = "items[1][discount]=0"
-                            Dim qty_ = "items[1][qty]=" & "1"
+                            Dim stock_ = "items[" & (indice + 1) & "][stock_id]=" & "78102205"
+                            Dim desc_ = "items[" & (indice + 1) & "][description]=" & "envio"
+                            Dim price = "items[" & (indice + 1) & "][price]=" & cantenvio / 1.16
+                            Dim discount = "items[" & (indice + 1) & "][discount]=0"
+                            Dim qty_ = "items[" & (indice + 1) & "][qty]=" & "1"
                             authObject = authObject & stockspray & "&" & desc & "&" & aprice & "&" & adisc & "&" & acant & "&" & stock_ & "&" & desc_ & "&" & price & "&" & discount & "&" & qty_ & "&"
+                            indice += 1
                         Else
                             authObject = authObject & stockspray & "&" & desc & "&" & aprice & "&" & adisc & "&" & acant & "&"
                         End If
@@ -118,8 +119,10 @@ Partial Public Class BitacoraVentasCS
                 Next
 
                 ' Every checked id was appended with a trailing "_", which is cut here. If no row
-                ' is checked, sale_ids is empty and Substring throws ArgumentOutOfRangeException.
-                ' That happens outside the Try, so nothing is sent or recorded.
+                ' is checked, sale_ids is empty and the handler leaves, so nothing is sent or recorded.
+                If sale_ids.Length = 0 Then
+                    Exit Sub
+                End If
                 sale_ids = sale_ids.Substring(0, sale_ids.Length - 1)
                 Dim id_num As String
                 ' InputBox returns "" when cancelled, and "" or "0" both leave the index off the
@@ -130,8 +133,8 @@ Partial Public Class BitacoraVentasCS
                     id_num = "ref=" & order_ref & "_" & sale_ids
                 End If
 
-                ' Each appended item ends in "&", and only the final one is cut here. With no
-                ' checked rows this throws like the sale_ids trim above.
+                ' Each appended item ends in "&", and only the final one is cut here. At least one
+                ' row is checked by now, so authObject is never empty.
                 authObject = authObject.Substring(0, authObject.Length - 1)
                 ' The ref pair must come first. With checked ids 12 and 13, order ref R1 and index
                 ' 2 the body starts "ref=R1_12_13_2&items[0][stock_id]=". order_ref is whatever
@@ -372,12 +375,12 @@ Partial Public Class BitacoraVentasCS
                     If ds_userinfo.Tables(0).Rows(0)("sales_reinvoicing") = 1 Then
                         Dim query2 As New MySqlCommand
                         order_ref = lrow.Cells("reference_order_number").Value
-                        ' On an exception the request text is stored as an empty string, not the
-                        ' body that was built.
+                        ' On an exception the body that was built is stored as the request text.
                         query2.CommandText = "INSERT INTO autofactura_request (sale_order_id,reference_order_number,source,response_id,request_str,response_str,date_created) 
-                                                        VALUES (@sale_order_id,@reference_order_number,'OT','0','',@response_str, NOW())"
+                                                        VALUES (@sale_order_id,@reference_order_number,'OT','0',@request_str,@response_str, NOW())"
                         query2.Parameters.AddWithValue("@sale_order_id", sale_id)
                         query2.Parameters.AddWithValue("@reference_order_number", order_ref)
+                        query2.Parameters.AddWithValue("@request_str", authObject)
                         query2.Parameters.AddWithValue("@response_str", ex.Message)
                         _InsertUpdateData(query2)
                     End If
