@@ -250,7 +250,7 @@ Partial Public Class BitacoraVentasCS
                             xml = xml.Replace("00000000000000000000", "30001000000400002434") 'cambiar el numero de certificado
                             Dim atributosresponsegeneratesignuse As AtributosResponseGenerateSignUsingPrivateKey
                             atributosresponsegeneratesignuse = Me.Generate_sign_using_private_key(xml)
-                            If atributosresponsegeneratesignuse.Signature <> "" Then
+                            If atributosresponsegeneratesignuse IsNot Nothing AndAlso atributosresponsegeneratesignuse.Signature <> "" Then
                                 ' This drops the first 9 and last 2 characters of the generate
                                 ' response, then keeps the text before the first comma as the id
                                 ' passed to certify. For a 200-character response, characters 9
@@ -265,6 +265,9 @@ Partial Public Class BitacoraVentasCS
                                 Dim sign_generatedcertify As String = atributosresponsegeneratesignuse.Signature
 
                                 Certify_response = Me.GenerateCertify(certificateid, data_generatecertify, sign_generatedcertify)
+                                If Certify_response Is Nothing Then
+                                    Exit Sub
+                                End If
 
                                 status_invoice = Certify_response.Status
                                 id_invoice = Certify_response.Invoice.Id
@@ -288,9 +291,11 @@ Partial Public Class BitacoraVentasCS
 
                             Else
                                 RadMessageBox.Show("No se pudo obtener la Firma.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                                Exit Sub
                             End If
                         Else
                             RadMessageBox.Show("No se pudo generar el XML.", "Aviso", MessageBoxButtons.OK, RadMessageIcon.Error)
+                            Exit Sub
                         End If
 
                         ' Setting estatus to 0 keeps this serie/folio pair out of the folio query,
@@ -413,11 +418,16 @@ Partial Public Class BitacoraVentasCS
             jsonrequest = json_request
             ' The body is sent as UTF-8 bytes, and the byte count is taken from the same encoding
             ' so that multi-byte characters are not cut off.
-            request.GetRequestStream().Write(Encoding.UTF8.GetBytes(jsonrequest), 0, Encoding.UTF8.GetBytes(jsonrequest).Count)
+            Using requestStream As Stream = request.GetRequestStream()
+                requestStream.Write(Encoding.UTF8.GetBytes(jsonrequest), 0, Encoding.UTF8.GetBytes(jsonrequest).Count)
+            End Using
 
-            Dim response As HttpWebResponse = request.GetResponse()
-            Dim responseStream As StreamReader = New StreamReader(response.GetResponseStream())
-            Dim jsonResponse As String = responseStream.ReadToEnd()
+            Dim jsonResponse As String
+            Using response As HttpWebResponse = request.GetResponse()
+                Using responseStream As StreamReader = New StreamReader(response.GetResponseStream())
+                    jsonResponse = responseStream.ReadToEnd()
+                End Using
+            End Using
 
             ' A response of 100 characters or fewer counts as an error text. It is thrown so that
             ' it takes the same message-and-track path as a network failure.
