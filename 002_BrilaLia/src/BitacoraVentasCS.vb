@@ -20,8 +20,8 @@ Partial Public Class BitacoraVentasCS
 
         sql = New MySqlCommand()
         ' Customers come only from order types 1 and 3 added within the last month. Grouping by
-        ' name gives one entry per customer name.
-        sql.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in(1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+        ' id and name gives one entry per customer.
+        sql.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in(1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id, customer_name ORDER BY 2;"
         Dim ds_channel_list As DataSet = _GetDataSet(sql, "ds_channel_list")
         With CustomerIdLB
             .DataSource = ds_channel_list.Tables(0)
