@@ -143,8 +143,9 @@ Public Class CaptureInventoriesForm
                 Exit Sub
             End If
         Else
-            MessageBox.Show("Debe seleccionar un equipo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            cbEquipos.Select()
+            MessageBox.Show("Debe seleccionar un almacen", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cbAlmacenes.Select()
+            Exit Sub
         End If
 
         '2.- Inventario Seleccionado Diferrente de 0 
@@ -173,7 +174,7 @@ Public Class CaptureInventoriesForm
         If Not IsNothing(cbPasillos.SelectedValue) And OpcionNuevo.Checked Then
             Dim varpasillo As String
             varpasillo = cbPasillos.SelectedValue.ToString
-            If varpasillo = "" Or varpasillo = "--Elija una opcion--" Then
+            If varpasillo = "" Or varpasillo = "0" Or varpasillo = "--Elija una opcion--" Then
                 MessageBox.Show("Debe seleccionar un pasillo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 cbPasillos.Select()
                 Exit Sub
@@ -621,10 +622,9 @@ Public Class CaptureInventoriesForm
 
     Private Sub dgvCaptura_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvCaptura.KeyDown
         If e.KeyCode = Keys.Delete Then
+            e.Handled = True
             Dim result As DialogResult = MessageBox.Show("Desea eliminar el registro?", "Cancelar", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            If result = DialogResult.Yes Then
-
-                e.Handled = True
+            If result = DialogResult.Yes AndAlso DirectCast(sender, DataGridView).CurrentRow IsNot Nothing Then
                 ' Only the current row is removed, even when several rows are selected.
                 Dim rowIndex As Integer = DirectCast(sender, DataGridView).CurrentRow.Index
                 dgvCaptura.Rows.RemoveAt(rowIndex)
