@@ -306,7 +306,7 @@ Public Class CatPublicacionesML
             Return
         End If
 
-        Dim AccionMerchant As String = Me.ActionMerchantCB.SelectedItem.Text
+        Dim AccionMerchant As String = If(Me.ActionMerchantCB.SelectedItem Is Nothing, "", Me.ActionMerchantCB.SelectedItem.Text)
         Dim ItemId As String
         Dim ProductId As Integer
         Dim StockToUpdate As Integer
@@ -325,8 +325,8 @@ Public Class CatPublicacionesML
                 ItemId = CStr(DataGridView1.Rows(i).Cells("item_id").Value)
                 ' The stock sent to the marketplace is the qty_available sum shown in InvAsignado,
                 ' not the listing's own quantity.
-                StockToUpdate = CInt(DataGridView1.Rows(i).Cells("qty_available").Value)
-                ProductId = CInt(DataGridView1.Rows(i).Cells("product_id").Value)
+                StockToUpdate = If(IsDBNull(DataGridView1.Rows(i).Cells("qty_available").Value), 0, CInt(DataGridView1.Rows(i).Cells("qty_available").Value))
+                ProductId = If(IsDBNull(DataGridView1.Rows(i).Cells("product_id").Value), 0, CInt(DataGridView1.Rows(i).Cells("product_id").Value))
 
                 ' Listings without a variation are sent with variation id "0".
                 If IsDBNull(DataGridView1.Rows(i).Cells("variation_id").Value) Then
@@ -412,10 +412,9 @@ Public Class CatPublicacionesML
             Directory.CreateDirectory(sPath)
         End If
 
-        ' The name joins month, day and minute with no separators or hour. For example, January 12
-        ' at minute 3 and November 2 at minute 3 both give "1123". CreateText overwrites an
-        ' existing file of that name.
-        Dim objWriter As StreamWriter = File.CreateText(sPath & "\lista_publicaciones_ml_" & dt.Month & dt.Day & dt.Minute & ".txt")
+        ' The name carries the full date and time down to the second, for example
+        ' "20240112_140305". CreateText overwrites an existing file of that name.
+        Dim objWriter As StreamWriter = File.CreateText(sPath & "\lista_publicaciones_ml_" & dt.ToString("yyyyMMdd_HHmmss") & ".txt")
 
         Dim porguitar As String = ";"
         ' The last column index, used so separators go between fields and none trails the line.
