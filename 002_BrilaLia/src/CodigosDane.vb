@@ -23,6 +23,8 @@ Public Class CodigosDane
         Dim dsRecord = ModelMain._GetDataSet(cmd, "ds_codigos_list")
 
         dgvCodigos.DataSource = dsRecord.Tables(0)
+
+        GroupBox1.Text = "Total de registros encontrados : " & dgvCodigos.Rows.Count
     End Sub
     Sub llena_listado(text As String)
         Try
@@ -48,10 +50,10 @@ Public Class CodigosDane
             GroupBox1.Text = "Total de registros encontrados : " & dgvCodigos.Rows.Count
 
         Catch ex As Exception
-            ' When the query fails, the grid keeps its previous rows, so this count reflects those
-            ' rows.
+            ' When the query fails, the grid is cleared and the label shows the error.
             Try
-                GroupBox1.Text = "Total de registros encontrados : " & dgvCodigos.Rows.Count
+                dgvCodigos.DataSource = Nothing
+                GroupBox1.Text = "Error en la búsqueda: " & ex.Message
             Catch ex2 As Exception
                 GroupBox1.Text = "Error al contar los registros !!"
             End Try
