@@ -35,10 +35,10 @@ Public Class InventoryPrintLocation
         Else
             System.IO.Directory.CreateDirectory(ROUTER)
         End If
-        ' Month, day, minute and second are joined without padding or hour: month 1, day 12,
-        ' minute 5, second 7 give "11257". FileMode.Create overwrites a file that already has that
+        ' Year, month, day, hour, minute and second are joined with padding: 12 Jan 2024 at
+        ' 09:05:07 gives "20240112090507". FileMode.Create overwrites a file that already has that
         ' name.
-        PDF_File = ROUTER & "\IMPRESION_UBICACIONES_PASILLO_ " & CmbPasillo.Text & "_" & DT.Month & DT.Day & DT.Minute & DT.Second & ".pdf"
+        PDF_File = ROUTER & "\IMPRESION_UBICACIONES_PASILLO_ " & CmbPasillo.Text & "_" & DT.ToString("yyyyMMddHHmmss") & ".pdf"
 
         Try
             ' FileShare.None makes this fail if the file is open elsewhere, which is the case the
@@ -172,6 +172,8 @@ Public Class InventoryPrintLocation
             ' Only a Nothing result stops here; a table with zero rows goes on, skipping the loop.
             If IsNothing(dtUbicaciones) Then
                 MsgBox("Sin registros encontrados", vbInformation)
+                cb.EndText()
+                miDoc.Close()
                 Exit Sub
             End If
 
