@@ -32,9 +32,9 @@ Public Class InventoryReportConciliation_vb
         End If
 
         Dim p_exporta As New Exporta_dt_to_excel
-        ' Month, day and minute are joined without padding or year; for example, 12 January at
-        ' minute 5 gives Concilizacion_CTI_1125.xlsx.
-        Dim filename As String = ruta + "\Concilizacion_" + "CTI_" & dia.Month & dia.Day & dia.Minute & ".xlsx"
+        ' Year, month, day, hour, minute and second are joined with padding; for example, 12 January
+        ' 2024 at 09:05:30 gives Concilizacion_CTI_20240112_090530.xlsx.
+        Dim filename As String = ruta + "\Concilizacion_" + "CTI_" & dia.ToString("yyyyMMdd_HHmmss") & ".xlsx"
         Dim result As Boolean = p_exporta.GeneraExcel(dt, filename)
         If result = False Then
             MsgBox(" Error al generar el archivo, consulta a tu area de IT")
