@@ -203,7 +203,7 @@ WHERE 1 = 1 "
                 ' that day.
                 _Command.CommandText = _Command.CommandText & " AND R.FechaSolicitudDevolucion like '%" & FechaInicialString & "%'"
             Else
-                _Command.CommandText = _Command.CommandText & " AND R.FechaSolicitudDevolucion between '" & FechaInicialString & "' AND '" & FechaFinalString & "'"
+                _Command.CommandText = _Command.CommandText & " AND R.FechaSolicitudDevolucion >= '" & FechaInicialString & "' AND R.FechaSolicitudDevolucion < DATE_ADD('" & FechaFinalString & "', INTERVAL 1 DAY)"
             End If
         Else
             ' Without a date filter, the list is limited to refunds requested in the last two
@@ -468,7 +468,7 @@ WHERE 1 = 1 "
                         Return
                     End If
                 Catch ex As Exception
-
+                    System.Windows.Forms.MessageBox.Show("Ocurrio un error, contacte a soprte técnico", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             ElseIf optionSelected = "Adjuntar comprobante/Masivo" Then
                 Dim imagen As String = ""
@@ -480,6 +480,8 @@ WHERE 1 = 1 "
                     If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         Dim folderName As String = dialog.SelectedPath
                         selectedPath = folderName
+                    Else
+                        Return
                     End If
                 End Using
                 Dim _sqlCmd As New MySqlCommand
@@ -662,6 +664,7 @@ WHERE 1 = 1 "
     Private Sub GenerarPDF1(sale_order_id, id_reembolso, FechaSolictud, FechaVenta, Plataforma, NomCliente, CantPedido, PrecioPedido, FormaReembolso, TipoDevolucion, ProductName, CantDevolver, PrecioDevolver, Observaciones, Clabe, BankName, StatusReembolsado, PrecioUnitario)
         Dim oDoc As Document = New Document(PageSize.A4, 15, 15, 10, 10)
         Dim myWriter As PdfWriter
+        Dim fs As FileStream = Nothing
         Dim cb As PdfContentByte
         Dim bf As BaseFont = Nothing
         Dim FechaArchivo As Date = DateTime.Now
@@ -691,7 +694,8 @@ WHERE 1 = 1 "
             ' FileShare.None with FileMode.Create fails if a file with this name is open in
             ' another program. Every failure in the block shows the message about an open
             ' document.
-            myWriter = PdfWriter.GetInstance(oDoc, New FileStream(nombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            fs = New FileStream(nombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None)
+            myWriter = PdfWriter.GetInstance(oDoc, fs)
 
             oDoc.Open()
 
@@ -871,7 +875,7 @@ WHERE 1 = 1 "
             oCell.HorizontalAlignment = 0
             oTable2.AddCell(oCell)
 
-            oCell = New PdfPCell(New Phrase(Clabe, FontFactory.GetFont("Arial", 10, True, 10, Font.BOLD, BaseColor.BLACK)))
+            oCell = New PdfPCell(New Phrase(If(IsDBNull(Clabe), "", Clabe), FontFactory.GetFont("Arial", 10, True, 10, Font.BOLD, BaseColor.BLACK)))
             oCell.HorizontalAlignment = 1
             oTable2.AddCell(oCell)
 
@@ -879,7 +883,7 @@ WHERE 1 = 1 "
             oCell.HorizontalAlignment = 0
             oTable2.AddCell(oCell)
 
-            oCell = New PdfPCell(New Phrase(BankName, FontFactory.GetFont("Arial", 10, True, 10, Font.BOLD, BaseColor.BLACK)))
+            oCell = New PdfPCell(New Phrase(If(IsDBNull(BankName), "", BankName), FontFactory.GetFont("Arial", 10, True, 10, Font.BOLD, BaseColor.BLACK)))
             oCell.HorizontalAlignment = 1
             oTable2.AddCell(oCell)
 
@@ -887,7 +891,7 @@ WHERE 1 = 1 "
             oCell.HorizontalAlignment = 0
             oTable2.AddCell(oCell)
 
-            oCell = New PdfPCell(New Phrase(Observaciones, FontFactory.GetFont("Arial", 10, True, 10, Font.BOLD, BaseColor.BLACK)))
+            oCell = New PdfPCell(New Phrase(If(IsDBNull(Observaciones), "", Observaciones), FontFactory.GetFont("Arial", 10, True, 10, Font.BOLD, BaseColor.BLACK)))
             oCell.HorizontalAlignment = 1
             oTable2.AddCell(oCell)
 
@@ -911,6 +915,7 @@ WHERE 1 = 1 "
         Catch ex As Exception
             MsgBox("Error al crear el PDF, verifique que el Documento no se encuentre abierto", vbCritical)
         Finally
+            If fs IsNot Nothing Then fs.Dispose()
             cb = Nothing
             myWriter = Nothing
             oDoc = Nothing
