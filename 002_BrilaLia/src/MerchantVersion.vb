@@ -14,10 +14,11 @@ Public Class MerchantVersion
     End Sub
 
     Private Sub cmdActualizar_Click(sender As Object, e As EventArgs) Handles cmdActualizar.Click
-        Dim updaterProcess As New Process
+        Using updaterProcess As New Process
         ' Resolved from the program folder and started without waiting. A missing file throws
         ' here.
         updaterProcess.StartInfo = New ProcessStartInfo(Path.Combine(Application.StartupPath, "updater.exe"))
         updaterProcess.Start()
+        End Using
     End Sub
 End Class
