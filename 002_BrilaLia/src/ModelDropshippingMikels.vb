@@ -5,6 +5,10 @@ Module ModelDropshippingMikels
     Private Function ValidateServerCertificate(ByVal sender As Object, ByVal certification As System.Security.Cryptography.X509Certificates.X509Certificate, ByVal chain As System.Security.Cryptography.X509Certificates.X509Chain, ByVal sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
         Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
     End Function
+    Private Function _jsonText(ByVal value As Object) As String
+        Dim quoted As String = JsonConvert.ToString(Convert.ToString(value))
+        Return quoted.Substring(1, quoted.Length - 2)
+    End Function
     ''' <summary>
     ''' Posts one Create_Delivery order as JSON and returns a Boolean. On any exception it records
     ''' the request in pcg_request, adds a grid row and returns False. Successful calls are not
@@ -16,10 +20,10 @@ Module ModelDropshippingMikels
         Dim jsonString As String = ""
         Dim respuestaTexto As String
         Dim TransactionCode As String
-        Dim fechaGeneracion As Date = Date.Now
-        ' Assigning the formatted text back to a Date drops the time of day. The JSON later
-        ' receives that Date through the current culture's date-to-string conversion.
-        fechaGeneracion = fechaGeneracion.ToString("dd/MM/yyyy")
+        Dim fechaGeneracion As String = ""
+        ' The date is kept as dd/MM/yyyy text without the time of day, independent of the
+        ' current culture, and the JSON later receives that text.
+        fechaGeneracion = Date.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         Dim sql As New MySqlConnector.MySqlCommand
         ' Both configuration reads sit outside the Try, so a database failure here is neither
         ' tracked nor shown in the grid.
@@ -46,8 +50,8 @@ Module ModelDropshippingMikels
             jsonString = "{
                       ""Create_Delivery"": [
                         {
-                          ""Delivery_Id"": ""MKZ" & doctoReferencia & """,
-                          ""Numero_Referencia"": """ & doctoReferencia & """,
+                          ""Delivery_Id"": ""MKZ" & _jsonText(doctoReferencia) & """,
+                          ""Numero_Referencia"": """ & _jsonText(doctoReferencia) & """,
                           ""Fecha_Generacion"": """ & fechaGeneracion & """,
                           ""Fecha_Vencimiento"":  """ & fechaGeneracion & """,
                           ""Fecha_Entrega"":  """ & fechaGeneracion & """,
@@ -62,7 +66,7 @@ Module ModelDropshippingMikels
                           ""Cp_Destino"": ""01000"",
                           ""Estado_Federativo_Destino"": ""Ciudad de México"",
                           ""Pais_Destino"": ""Méxixo"",
-                          ""Referencia_Destino"":""MKZ " & doctoReferencia & """,
+                          ""Referencia_Destino"":""MKZ " & _jsonText(doctoReferencia) & """,
                           ""Contacto_Destino"": ""Tiendamax"",
                           ""Telefono1_Destino"": ""55555555"",
                           ""Telefono2_Destino"": ""55555555"",
@@ -71,7 +75,7 @@ Module ModelDropshippingMikels
                           ""Docto_Anexo"":  """",
                           ""Docto_Anexo1"": """",
                           ""Docto_Anexo2"": """",
-                          ""Docto_Anexo3"": """ & tracking_number & """,
+                          ""Docto_Anexo3"": """ & _jsonText(tracking_number) & """,
                           ""Docto_Anexo4"": """",
                           ""Docto_Anexo5"": ""C01180"",
                           ""Docto_Anexo6"": """",
@@ -80,11 +84,11 @@ Module ModelDropshippingMikels
                           ""Docto_Anexo9"": """",
                           ""Docto_Anexo10"": """",
                           ""Docto_Anexo11"": """",
-                          ""Docto_Anexo12"": """ & PDF & """,
+                          ""Docto_Anexo12"": """ & _jsonText(PDF) & """,
                           ""Detalle_Delivery"": [
                             {
                               ""Partida_Id"": ""1"",
-                              ""Item_Id"": """ & codebar & """,
+                              ""Item_Id"": """ & _jsonText(codebar) & """,
                               ""Cantidad"": """ & quantity & """,
                               ""Estado_Calidad"": ""A"",
                               ""Lote"": """",
@@ -110,7 +114,9 @@ Module ModelDropshippingMikels
                     }"
             ' The written length is the UTF-8 byte count, not the string length, so accented text
             ' such as Ciudad de México is counted in full.
-            Request.GetRequestStream.Write(System.Text.Encoding.UTF8.GetBytes(jsonString), 0, System.Text.Encoding.UTF8.GetBytes(jsonString).Count)
+            Using requestStream As System.IO.Stream = Request.GetRequestStream
+                requestStream.Write(System.Text.Encoding.UTF8.GetBytes(jsonString), 0, System.Text.Encoding.UTF8.GetBytes(jsonString).Count)
+            End Using
             ' GetResponse throws WebException for HTTP error statuses, so those reach the handler
             ' below as well.
             Response = CType(Request.GetResponse, HttpWebResponse)
@@ -119,6 +125,8 @@ Module ModelDropshippingMikels
                     System.IO.StreamReader =
                     New System.IO.StreamReader(Response.GetResponseStream)
             respuestaTexto = responseStream.ReadToEnd
+            responseStream.Close()
+            Response.Close()
             Dim jsonRespuesta As String = respuestaTexto
             Dim respuestaObj As MerchantBLLWPF.Modelos.clsRespuestaMikels = JsonConvert.DeserializeObject(Of MerchantBLLWPF.Modelos.clsRespuestaMikels)(jsonRespuesta)
             TransactionCode = respuestaObj.TransactionCode
@@ -159,11 +167,11 @@ Module ModelDropshippingMikels
         xmlRaw += "<destinoCodigoPostal>01000</destinoCodigoPostal>"
         xmlRaw += "<destinoColonia>Colonia Norte</destinoColonia>"
         xmlRaw += "<destinoDireccion>Calle Uno 100</destinoDireccion>"
-        xmlRaw = xmlRaw & "<anexo2>" & tracking_number & "</anexo2>" '**** Tracking FEDEX para mikels
+        xmlRaw = xmlRaw & "<anexo2>" & System.Security.SecurityElement.Escape(Convert.ToString(tracking_number)) & "</anexo2>" '**** Tracking FEDEX para mikels
         xmlRaw += "<doctoFecha>20/03/2018</doctoFecha>"
         xmlRaw += "<doctoFechaVigencia>20/03/2018</doctoFechaVigencia>"
         ' The reference gets the MKZ prefix here and again on the detail line. Both must match.
-        xmlRaw = xmlRaw & "<doctoReferencia>MKZ" & doctoReferencia & "</doctoReferencia>" '*** No de PO
+        xmlRaw = xmlRaw & "<doctoReferencia>MKZ" & System.Security.SecurityElement.Escape(Convert.ToString(doctoReferencia)) & "</doctoReferencia>" '*** No de PO
         xmlRaw += "<destinoNombre>Tiendamax</destinoNombre>"
         xmlRaw += "<destinoContacto>Tiendamax</destinoContacto>"
         xmlRaw += "<destinoEstado>Mexico DF</destinoEstado>"
@@ -176,10 +184,10 @@ Module ModelDropshippingMikels
         xmlRaw += "<detallesPedido>"
         xmlRaw = xmlRaw & "<cantidadSolicitada>" & quantity & "</cantidadSolicitada>"
         xmlRaw += "<claveLinea>1</claveLinea>"
-        xmlRaw = xmlRaw & "<claveProducto>" & codebar & "</claveProducto>"
-        xmlRaw = xmlRaw & "<doctoReferencia>MKZ" & doctoReferencia & "</doctoReferencia>"
+        xmlRaw = xmlRaw & "<claveProducto>" & System.Security.SecurityElement.Escape(Convert.ToString(codebar)) & "</claveProducto>"
+        xmlRaw = xmlRaw & "<doctoReferencia>MKZ" & System.Security.SecurityElement.Escape(Convert.ToString(doctoReferencia)) & "</doctoReferencia>"
         xmlRaw += "<unidadMedida>2</unidadMedida>"
-        xmlRaw = xmlRaw & "<anexo6>" & seller_sku & "</anexo6>"
+        xmlRaw = xmlRaw & "<anexo6>" & System.Security.SecurityElement.Escape(Convert.ToString(seller_sku)) & "</anexo6>"
         xmlRaw += "<anexo7>1</anexo7>"
         xmlRaw += "<anexo3></anexo3>"
         xmlRaw += "<claveCaja>1</claveCaja>"
@@ -223,6 +231,8 @@ Module ModelDropshippingMikels
             oReader = oResponse.GetResponseStream
             oreader2 = New System.IO.StreamReader(oReader)
             output = oreader2.ReadToEnd
+            oreader2.Close()
+            oResponse.Close()
             ' The response is tracked before parsing, so the raw text is kept even when it is not
             ' valid XML or reports an error.
             _addRequestTrack(xmlRaw, output, doctoReferencia, sale_order_id, "Mikels")
@@ -239,6 +249,11 @@ Module ModelDropshippingMikels
             End If
             Return True
         Catch ex As System.Net.WebException
+            _addRequestTrack(xmlRaw, ex.ToString(), doctoReferencia, sale_order_id, "Mikels")
+            row = New String() {sale_order_id, "ERROR", ex.ToString()}
+            WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row)
+            Return False
+        Catch ex As Exception
             _addRequestTrack(xmlRaw, ex.ToString(), doctoReferencia, sale_order_id, "Mikels")
             row = New String() {sale_order_id, "ERROR", ex.ToString()}
             WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row)
