@@ -173,6 +173,11 @@ Module ModelLogysto
             requestStream2 = response2.GetResponseStream()
             Dim readerxx As IO.StreamReader = New IO.StreamReader(requestStream2)
             Dim datastring2 As String = readerxx.ReadToEnd()
+            ' requestStream2 now points at the response stream, not the request stream closed
+            ' earlier.
+            requestStream2.Close()
+            readerxx.Close()
+            response2.Close()
 
             ' The raw response is tracked before parsing, so it is kept even when deserialization
             ' or the check below fails.
@@ -192,15 +197,10 @@ Module ModelLogysto
             Else
                 retornoApi = True
             End If
-            ' requestStream2 now points at the response stream, not the request stream closed
-            ' earlier.
-            requestStream2.Close()
-            readerxx.Close()
-            response2.Close()
-
             Return retornoApi
         Catch ex As Net.WebException
             ' For a WebException the exception text is stored in place of a response body.
+            If ex.Response IsNot Nothing Then ex.Response.Close()
             _addRequestTrack(jsonSolicitud, ex.ToString, "0", sale_order_id, "LOGYSTO OV")
             Dim row_log As String() = New String() {sale_order_id, "ERROR", ex.ToString}
             WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row_log)
