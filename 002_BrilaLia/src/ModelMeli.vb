@@ -52,9 +52,12 @@ Module ModelMeli
             Dim bytes As Byte() = Encoding.UTF8.GetBytes(data)
             Dim newStream As Stream = httpReq.GetRequestStream()
             newStream.Write(bytes, 0, Encoding.UTF8.GetByteCount(data))
+            newStream.Close()
             httpResp = CType(httpReq.GetResponse(), HttpWebResponse)
             Dim reponseData As New StreamReader(httpResp.GetResponseStream())
             json_back_received = reponseData.ReadToEnd()
+            reponseData.Close()
+            httpResp.Close()
             ' Log
             Call _ProductChangeLog(product_id, data, json_back_received, 1, MDIParent1.UserID_lbl.Text)
         Catch ex As Exception
@@ -87,9 +90,12 @@ Module ModelMeli
             Dim bytes As Byte() = Encoding.UTF8.GetBytes(data)
             Dim newStream As Stream = httpReq.GetRequestStream()
             newStream.Write(bytes, 0, Encoding.UTF8.GetBytes(data).Count)
+            newStream.Close()
             httpResp = CType(httpReq.GetResponse(), HttpWebResponse)
             Dim reponseData As New StreamReader(httpResp.GetResponseStream())
             json_back_received = reponseData.ReadToEnd()
+            reponseData.Close()
+            httpResp.Close()
             ' Log
             Call _ProductChangeLog(product_id, data, json_back_received, 1, MDIParent1.UserID_lbl.Text)
         Catch ex As Exception
@@ -231,7 +237,7 @@ Module ModelMeli
 	                    ""rating"": ""neutral"",
 	                    ""message"": ""Operation not completed"",
 	                    ""reason"": """ & cause & """,
-	                    ""restock_item"": false,
+	                    ""restock_item"": false
                      }"
 
         Try
@@ -286,9 +292,12 @@ Module ModelMeli
             Dim bytes As Byte() = Encoding.UTF8.GetBytes(data)
             Dim newStream As Stream = httpReq.GetRequestStream()
             newStream.Write(bytes, 0, Encoding.UTF8.GetBytes(data).Count)
+            newStream.Close()
             httpResp = CType(httpReq.GetResponse(), HttpWebResponse)
             Dim reponseData As New StreamReader(httpResp.GetResponseStream())
             json_back_received = reponseData.ReadToEnd()
+            reponseData.Close()
+            httpResp.Close()
 
             '------------------------------------
             Dim jsonResult As JSON_result = JsonConvert.DeserializeObject(Of JSON_result)(json_back_received)
@@ -329,6 +338,7 @@ Module ModelMeli
         _SQL.CommandText = "SELECT * FROM m_meliorderitem WHERE meli_oid = @meli_oid;"
         _SQL.Parameters.AddWithValue("@meli_oid", meli_oid)
         _tablaInfo = _GetDataSet(_SQL, "info_meli_order_item")
+        Return _tablaInfo
 
     End Function
     ' ####################################
@@ -377,6 +387,11 @@ Module ModelMeli
         End Try
     End Function
 
+    Private Function _JsonEscape(ByVal text As String) As String
+        Dim quoted As String = JsonConvert.ToString(text)
+        Return quoted.Substring(1, quoted.Length - 2)
+    End Function
+
     ''' <summary>
     ''' Credentials come from the stored procedure as title/value rows. A repeated title, or a
     ''' missing UrlMessage, UserId or ApiToken, throws and yields False.
@@ -401,9 +416,9 @@ Module ModelMeli
             'Body
             Dim body As String = dataTable.Rows(0).Item("body_template").ToString
             ' #userId is replaced before the message text is inserted, so a literal "#userId"
-            ' inside the message stays as written. The message is inserted without JSON escaping,
-            ' so quotes in it end up in the body as-is.
-            body = body.Replace("#userId", dic("UserId")).Replace("#receiverId", inputs("receiverId")).Replace("#message", inputs("message"))
+            ' inside the message stays as written. The message is JSON-escaped before insertion,
+            ' so quotes and line breaks in it keep the body valid.
+            body = body.Replace("#userId", dic("UserId")).Replace("#receiverId", inputs("receiverId")).Replace("#message", _JsonEscape(inputs("message")))
             'Response
             Dim response As IRestResponse = _ApiHandler(urlApi, Method.POST, autorization, Nothing, body)
             Call _addRequestTrack(body, response.Content, inputs("reference_order_number"), inputs("sale_order_id"), "Mensajes Meli - Trackings")
