@@ -13,7 +13,7 @@ Public Class NC_XMONTO
 
 
     ''' <summary>
-    ''' Looks up the sale order of the last non-new grid row with SP_CONTAR_FACT_SIIGO. It returns
+    ''' Looks up the sale order of the ticked grid row with SP_CONTAR_FACT_SIIGO. It returns
     ''' True only when the count is above zero. When the invoice is not found or a MySqlException
     ''' occurs, it shows a message and returns False.
     ''' </summary>
@@ -23,10 +23,10 @@ Public Class NC_XMONTO
         Dim connection As MySqlConnection = conexion.ObtenerConexion()
         Dim SALE As String = ""
         Dim sale_order_id = ""
-        ' Each pass overwrites SALE, so the value sent is the last row's. With no rows, the
-        ' initial value is sent.
+        ' Only a ticked row sets SALE, so the value sent is the ticked row's. With no ticked
+        ' row, the initial value is sent.
         For Each row As DataGridViewRow In BitacoraFacturacionListo.DataGridView1.Rows
-            If Not row.IsNewRow Then
+            If Not row.IsNewRow AndAlso row.Cells("chk").Value IsNot Nothing AndAlso row.Cells("chk").Value.ToString().Trim().Equals("True", StringComparison.OrdinalIgnoreCase) Then
                 sale_order_id = row.Cells("sale_order_id").Value
                 SALE = sale_order_id.ToString()
             End If
