@@ -57,8 +57,8 @@ Public Class NotaCredito
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim idCorrecto As Integer = Validar()
-        ' The flag is set and the form closed whatever Validar returns, including -1 after its
-        ' warning.
+        ' The form stays open when Validar returns -1 after its warning.
+        If idCorrecto = -1 Then Exit Sub
         BitacoraFacturacionListo.cat_nota_credito = True
 
         Me.Close()
