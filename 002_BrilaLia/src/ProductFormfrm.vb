@@ -174,6 +174,7 @@ Public Class ProductFormfrm
                 _loadKitItems(product_id)
             Else
                 KitCHKB.Checked = False
+                DataGridView3.Rows.Clear()
             End If
 
             'Aqui llenamos los controles 
@@ -429,6 +430,7 @@ Public Class ProductFormfrm
     Private Sub DataGridView2_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles DataGridView2.UserDeletingRow
         Dim result As Integer = Telerik.WinControls.RadMessageBox.Show("¿Desea eliminar esta fila?", "Aviso", MessageBoxButtons.YesNo)
         If result = DialogResult.No Then
+            e.Cancel = True
             Return
         ElseIf result = DialogResult.Yes Then
             Dim comm As New MySqlConnector.MySqlCommand
@@ -854,6 +856,7 @@ Public Class ProductFormfrm
         comm.Parameters.AddWithValue("@product_id", main_product_id)
 
         ModelMain._InsertUpdateData(comm)
+        _loadKitItems(main_product_id)
 
         MsgBox("Se guardo correctamente la información")
 
@@ -882,10 +885,11 @@ Public Class ProductFormfrm
     End Sub
 
     ''' <summary>
-    ''' Adds the stored components to the kit grid. kit_id is carried in the hidden column, so
+    ''' Replaces the kit grid rows with the stored components. kit_id is carried in the hidden column, so
     ''' Button5 updates these rows instead of inserting them again. A NULL cost shows as 0.
     ''' </summary>
     Public Sub _loadKitItems(ByVal main_product_id)
+        DataGridView3.Rows.Clear()
         Dim comm As New MySqlConnector.MySqlCommand
         Dim cost_tax_inc As Decimal
         comm.CommandText = "SELECT a.kit_id, a.product_id, a.kit_product_id, a.quantity, a.date_created, a.user_id, b.seller_sku, b.product_name, b.cost_tax_inc " &
