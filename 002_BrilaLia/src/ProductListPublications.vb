@@ -326,7 +326,7 @@ Public Class ProductListPublications
 
         If _resultsMax <= 0 Then
             Me.GroupBox9.Text = "Resultado: 0"
-
+            MDIParent1.MDIMessage_lbl.Text = "..."
             Exit Sub
         End If
 
