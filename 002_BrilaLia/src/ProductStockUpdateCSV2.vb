@@ -268,7 +268,7 @@ Public Class ProductStockUpdateCSV2
                             'error accesing data
                             productID = 0
                             itemStatus = "ERROR"
-                            seller_sku = productDS.Tables(0).Rows(0).Item("seller_sku")
+                            seller_sku = productDS.Tables(0).Rows(0).Item("seller_sku").ToString
                             supplier_name = "NA"
                             destination_id = 0
                             location_name = "NA"
