@@ -71,7 +71,7 @@ Public Class ProductStockUpdateCSVfrm
             Exit Sub
         End If
 
-        Dim fileReader As New System.IO.StreamReader(varFileName)
+        Using fileReader As New System.IO.StreamReader(varFileName)
         Dim strLine As String = ""
 
         If System.IO.File.Exists(varFileName) = True Then
@@ -135,6 +135,7 @@ Public Class ProductStockUpdateCSVfrm
         Else
             MsgBox("Ocurrio un error al abrir archivo.", MsgBoxStyle.Critical, "Error")
         End If
+        End Using
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
