@@ -32,7 +32,7 @@ Public Class PurchaseSaleOrderList
             .SelectedIndex = 0
         End With
 
-        the_sqlcommand_3.CommandText = "SELECT 1 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
+        the_sqlcommand_3.CommandText = "SELECT 0 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
         Dim ds_queries_list As DataSet = _GetDataSet(the_sqlcommand_3, "ds_sale_order_type_list")
         With OrderTypeCB
             .DataSource = ds_queries_list.Tables(0)
@@ -447,12 +447,30 @@ Public Class PurchaseSaleOrderList
             Exit Sub
         Else
 
+            Dim checked_rows As Integer = 0
             For i = 0 To DataGridView1.Rows.Count - 1
                 ' Unchecked cells hold Nothing or False, and both compare unequal to True.
                 If DataGridView1.Rows(i).Cells("chk").Value = True Then
+                    quantity = DataGridView1.Rows(i).Cells("quantity").Value
+                    price_tax_inc = DataGridView1.Rows(i).Cells("cost_tax_inc").Value
+                    If quantity <= 0 Then
+                        MsgBox("La ""cantidad"" de producto no puede ser menor a cero, verifiquelo por favor", vbCritical)
+                        DataGridView1.Rows(i).Selected = True
+                        Exit Sub
+                    ElseIf price_tax_inc <= 0 Then
+                        MsgBox("El ""costo unitario"" de producto no puede ir vacio o ser menor a cero, verifiquelo por favor", vbCritical)
+                        DataGridView1.Rows(i).Selected = True
+                        Exit Sub
+                    End If
+                    checked_rows += 1
                     total_tax_incl += (DataGridView1.Rows(i).Cells("cost_tax_inc").Value * DataGridView1.Rows(i).Cells("quantity").Value)
                 End If
             Next
+
+            If checked_rows = 0 Then
+                MsgBox("Debe seleccionar al menos una linea para realizar la orden de compra", vbInformation, "Alerta")
+                Exit Sub
+            End If
 
             ' Example: cost 58.00 × quantity 2 gives 116.00 with tax, and 116.00 / 1.16 gives
             ' 100.00 without tax.
@@ -486,7 +504,7 @@ Public Class PurchaseSaleOrderList
                         MsgBox("La ""cantidad"" de producto no puede ser menor a cero, verifiquelo por favor", vbCritical)
                         DataGridView1.Rows(i).Selected = True
                         Exit Sub
-                    ElseIf Len(price_tax_inc) <= 0 Or IsNothing(price_tax_inc) Then
+                    ElseIf price_tax_inc <= 0 Or IsNothing(price_tax_inc) Then
                         MsgBox("El ""costo unitario"" de producto no puede ir vacio o ser menor a cero, verifiquelo por favor", vbCritical)
                         DataGridView1.Rows(i).Selected = True
                         Exit Sub
@@ -618,7 +636,7 @@ Public Class PurchaseSaleOrderList
         End If
 
         'DECLARE FILE WRITER FOR TXT
-        Dim file_writer As IO.StreamWriter = IO.File.CreateText(folderPath & "\picking_" & today_date.Month & today_date.Day & today_date.Minute & ".txt")
+        Dim file_writer As IO.StreamWriter = IO.File.CreateText(folderPath & "\picking_" & today_date.ToString("yyyyMMddHHmm") & ".txt")
         'WRITE HEADERS COLUMN LINE TO TXT
         Dim delimiter = ";" 'Debe ser la misma que en el layout
         ' Counts every column, hidden ones and the checkbox included, so the export also has "chk"
