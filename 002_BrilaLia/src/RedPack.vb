@@ -32,13 +32,13 @@ Public Class RedPack
             txtComentarios.Focus()
             Exit Sub
         End If
-        If dgvFolios.SelectedRows.Count > 0 Then
+        If dgvFolios.SelectedCells.Count > 0 Then
             Dim result As DialogResult
             result = MessageBox.Show("Desea deshabilitar el folio seleccionado?", "Cancelar", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If result = vbYes Then
                 Dim _user As String = MDIParent1.UserID_lbl.Text
                 ' Reads the id by column name, so it still works while that column is hidden.
-                Dim _id As String = dgvFolios.SelectedRows(0).Cells("sale_order_folio_id").Value
+                Dim _id As String = dgvFolios.SelectedCells(0).OwningRow.Cells("sale_order_folio_id").Value
                 Call DesbloqueaFolio(_user, _id, txtComentarios.Text.Trim)
                 ' Reloading drops the deactivated number, since the update sets estatus to false
                 ' and the query lists only estatus=1.
