@@ -471,7 +471,7 @@ Partial Class Reembolsos1
         '
         Me.TexCorreo.EmbeddedLabelText = "Solo numeros, sin espacios"
         Me.TexCorreo.Location = New System.Drawing.Point(404, 252)
-        Me.TexCorreo.MaxLength = 18
+        Me.TexCorreo.MaxLength = 50
         Me.TexCorreo.Name = "TexCorreo"
         Me.TexCorreo.Size = New System.Drawing.Size(224, 20)
         Me.TexCorreo.TabIndex = 115
