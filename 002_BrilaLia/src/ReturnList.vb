@@ -226,12 +226,12 @@ Public Class ReturnList
         If RadioButton1.IsChecked Then
             If fdate1 <> "0" And fdate2 <> "0" Then
                 ' When both ends are the same day, LIKE '%yyyy-MM-dd%' matches any value on that
-                ' day, whatever its time part. Otherwise BETWEEN compares against the two date
-                ' literals.
+                ' day, whatever its time part. Otherwise the range runs from the start of the first
+                ' day to the end of the last day.
                 If fdate1 = fdate2 Then
                     cmd.CommandText = cmd.CommandText & " AND (date_created like '%" & fdate1 & "%')"
                 Else
-                    cmd.CommandText = cmd.CommandText & " AND (date_created between '" & fdate1 & "' AND '" & fdate2 & "')"
+                    cmd.CommandText = cmd.CommandText & " AND (date_created >= '" & fdate1 & "' AND date_created < DATE_ADD('" & fdate2 & "', INTERVAL 1 DAY))"
                 End If
             End If
         ElseIf RadioButton2.IsChecked Then
@@ -239,7 +239,7 @@ Public Class ReturnList
                 If fdate1 = fdate2 Then
                     cmd.CommandText = cmd.CommandText & " AND (date_processing like '%" & fdate1 & "%')"
                 Else
-                    cmd.CommandText = cmd.CommandText & " AND (date_processing between '" & fdate1 & "' AND '" & fdate2 & "')"
+                    cmd.CommandText = cmd.CommandText & " AND (date_processing >= '" & fdate1 & "' AND date_processing < DATE_ADD('" & fdate2 & "', INTERVAL 1 DAY))"
                 End If
             End If
         End If
@@ -568,11 +568,11 @@ Public Class ReturnList
 
                         retid = DataGridView1.Rows(i).Cells("id_return").Value
                         pid = DataGridView1.Rows(i).Cells("product_id").Value
-                        SellerSku = DataGridView1.Rows(i).Cells("seller_sku").Value
-                        reference_order_number = DataGridView1.Rows(i).Cells("reference_order_number").Value
+                        SellerSku = DataGridView1.Rows(i).Cells("seller_sku").Value.ToString()
+                        reference_order_number = DataGridView1.Rows(i).Cells("reference_order_number").Value.ToString()
                         channel_id = DataGridView1.Rows(i).Cells("channel_id").Value
                         quantity = DataGridView1.Rows(i).Cells("quantity").Value
-                        tracking_number = DataGridView1.Rows(i).Cells("tracking_number").Value
+                        tracking_number = DataGridView1.Rows(i).Cells("tracking_number").Value.ToString()
                         msid = DataGridView1.Rows(i).Cells("merchandise_state_id").Value
 
                         ' Rows with merchandise_state_id 7 get a message each and are left
@@ -633,10 +633,11 @@ skip1:
                                RadMessageIcon.Question) = DialogResult.Yes Then
                 LoginAlphaLevel.ShowDialog()
 
-                ' The text "0" left by the alpha login means no authorization. GoTo skip2 jumps
-                ' past every delete.
+                ' The text "0" left by the alpha login means no authorization. The method exits
+                ' before any delete, without the success message.
                 If (MDIParent1.AlphaLevelLBL.Text = "0") Then
-                    GoTo skip2
+                    alpha_level = 0
+                    Exit Sub
                 End If
 
                 Dim cmd_delete As New MySqlCommand
@@ -694,10 +695,19 @@ skip2:
             Dim ds As DataSet
 
             ' Read from the hidden column of the row that was double-clicked.
+            If IsDBNull(DataGridView1.CurrentRow.Cells("sale_order_id").Value) Then
+                MsgBox("Esta devolucion no tiene una orden de venta asociada.", MsgBoxStyle.Information, "Aviso")
+                Exit Sub
+            End If
             sale_order_id = DataGridView1.CurrentRow.Cells("sale_order_id").Value
 
             cmd.CommandText = "SELECT * FROM mu_v_bitacoraventas_light WHERE sale_order_id = " & sale_order_id
             ds = _GetDataSet(cmd, "sale_order_detail_info")
+
+            If ds.Tables(0).Rows.Count = 0 Then
+                MsgBox("Esta devolucion no tiene una orden de venta asociada.", MsgBoxStyle.Information, "Aviso")
+                Exit Sub
+            End If
 
             ' Only the first row of the sale order view is used.
             SaleOrderDetailForm.SaleOrderDetailIdLBL.Text = ds.Tables(0).Rows(0).Item("sale_order_detail_id")
