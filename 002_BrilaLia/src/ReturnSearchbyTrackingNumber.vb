@@ -288,11 +288,16 @@ showData:
     ''' these checks still hold.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = 7 Then
             Dim _returnId As Int32
             ' A null id_return means the subquery found no return for this order, so the user is
             ' offered to create one.
             If IsDBNull(DataGridView1.CurrentRow.Cells("id_return").Value) Then
+                If IsDBNull(DataGridView1.CurrentRow.Cells("sale_order_id").Value) Then
+                    MsgBox("El pedido no tiene detalle de venta", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Aviso")
+                    Exit Sub
+                End If
                 _returnId = 0
                 Dim _answer As Integer = Telerik.WinControls.RadMessageBox.Show("¿Desea crear una devolucion de este pedido?", "Aviso", MessageBoxButtons.YesNo, Telerik.WinControls.RadMessageIcon.Question)
                 If _answer = DialogResult.No Then
@@ -352,11 +357,19 @@ showData:
             Dim _ds As DataSet
             Dim _cmd As New MySqlCommand
             ' The value is converted to Int32 before it is concatenated into the SQL. A null
-            ' sale_order_id, possible from the LEFT JOIN sources, fails this conversion.
+            ' sale_order_id, possible from the LEFT JOIN sources, shows no detail.
+            If IsDBNull(DataGridView1.CurrentRow.Cells("sale_order_id").Value) Then
+                MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Sin resultados")
+                Exit Sub
+            End If
             _saleOrderId = DataGridView1.CurrentRow.Cells("sale_order_id").Value
             _cmd.CommandText = "SELECT * FROM mu_v_bitacoraventas_light WHERE sale_order_id = " & _saleOrderId
             _ds = ModelMain._GetDataSet(_cmd, "sale_info")
-            ' Only the first row of the view is shown. An empty result throws here.
+            ' Only the first row of the view is shown. An empty result shows no detail.
+            If _ds.Tables(0).Rows.Count = 0 Then
+                MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Sin resultados")
+                Exit Sub
+            End If
             SaleOrderDetailForm.SaleOrderDetailIdLBL.Text = _ds.Tables(0).Rows(0).Item("sale_order_detail_id")
             SaleOrderDetailForm.CustomerIdLBL.Text = _ds.Tables(0).Rows(0).Item("customer_id")
             SaleOrderDetailForm.ProductNameTxt.Text = _ds.Tables(0).Rows(0).Item("product_name")
@@ -447,7 +460,7 @@ showData:
             If DataGridView1.Columns("mediation_status") Is Nothing Then
                 Return
             End If
-            Dim mediationStatus As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+            Dim mediationStatus As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
             ' Only the sale_order_id cell is coloured. Open claims and disputes are red, closed
             ' ones are yellow, returns in either state are blue, and anything else, including '',
             ' is white.
