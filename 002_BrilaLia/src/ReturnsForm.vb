@@ -7,6 +7,8 @@ Public Class ReturnsForm
     ''' before that dialog returns. A value of 0 means no warehouse was chosen and stops the save.
     ''' </summary>
     Public selected_location_id As Integer = 0
+    ' Status of the return as it was loaded. Stays 0 for a new return.
+    Private loaded_status_id As Integer = 0
     ''' <summary>
     ''' Fills the lookup lists, then branches on SourceLBL. "1" (the designer default) means a new
     ''' return. Any other value loads the return whose id is in ReturnIdTXT, so both must be set
@@ -112,6 +114,7 @@ Public Class ReturnsForm
                 TrackingNumberTXT.Text = ds_returninfo.Tables(0).Rows(0).Item("tracking_number")
             End If
             ReturnStatusIdCB.SelectedValue = ds_returninfo.Tables(0).Rows(0).Item("current_status")
+            loaded_status_id = ds_returninfo.Tables(0).Rows(0).Item("current_status")
             ReasonIdCB.SelectedValue = ds_returninfo.Tables(0).Rows(0).Item("reason_id")
             MerchandiseStateIdCB.SelectedValue = ds_returninfo.Tables(0).Rows(0).Item("merchandise_state_id")
             If IsDBNull(ds_returninfo.Tables(0).Rows(0).Item("comments")) Then
@@ -365,10 +368,11 @@ Public Class ReturnsForm
                                              DT1.Rows(0).Item("sale_order_id"))
                             Else
                                 return_id = ReturnIdTXT.Text
-                                ' Status 5 writes stock. It needs warehouse_changestock = 1, a
-                                ' merchandise state other than 7 and a chosen warehouse, and each
-                                ' check throws before any write for this row.
-                                If return_status_id = 5 Then
+                                ' Status 5 writes stock when the return was not already at 5. It
+                                ' needs warehouse_changestock = 1, a merchandise state other than 7
+                                ' and a chosen warehouse, and each check throws before any write
+                                ' for this row.
+                                If return_status_id = 5 And loaded_status_id <> 5 Then
                                     If ds_userinfo.Tables(0).Rows(0).Item("warehouse_changestock") = 1 Then
                                         If merchandise_state_id = 7 Then
                                             Throw New Exception("Favor de verificar el estado de la mercancia.")
@@ -412,8 +416,8 @@ Public Class ReturnsForm
                                     End If
 
                                 Else
-                                    ' Statuses other than 5 update the return with location 0 and
-                                    ' do not touch stock.
+                                    ' Statuses other than 5, and a return already at 5, update the
+                                    ' return with location 0 and do not touch stock.
                                     Call _updReturn(return_id,
                                              product_id,
                                              seller_sku,
