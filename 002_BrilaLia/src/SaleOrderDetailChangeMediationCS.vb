@@ -16,6 +16,10 @@ Public Class SaleOrderDetailChangeMediationCS
         saleorderid = SaleOrderIdLbl.Text
         refnum = ReferenceOrderNumberLbl.Text
         ' Both drop-downs need a selection, since SelectedItem is Nothing otherwise.
+        If StatusCSCB.SelectedItem Is Nothing OrElse AreaCB.SelectedItem Is Nothing Then
+            MsgBox("No se selecciono el estatus o el area", MsgBoxStyle.Information, "Aviso")
+            Exit Sub
+        End If
         StatusCS = StatusCSCB.SelectedItem.Text
         RealReaso = RealReasonTxt.Text
         Area = AreaCB.SelectedItem.Text
