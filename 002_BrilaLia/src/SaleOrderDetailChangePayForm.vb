@@ -28,7 +28,7 @@ Public Class SaleOrderDetailChangePayForm
             CMD.Parameters.AddWithValue("@payment_id", newstatus)
             CMD.Parameters.AddWithValue("@sale_order_id", SaleOrderID)
             _InsertUpdateData(CMD)
-            SaleOrderDetailForm.PaymentNameTxt.Text = newstatus
+            SaleOrderDetailForm.PaymentNameTxt.Text = NewPaymentForm.GetItemText(NewPaymentForm.SelectedItem)
             Me.Dispose()
         Else
             MsgBox("No se seleccino un pedido de venta", MsgBoxStyle.Information, "Aviso")

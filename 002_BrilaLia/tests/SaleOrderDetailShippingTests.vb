@@ -134,7 +134,7 @@ Public Class SaleOrderDetailShippingTests
                                     End Sub))
         Assert.Equal(3, CInt(Db("SELECT payment_id FROM sale_order_header WHERE sale_order_id = @p0", so)))
         Assert.Equal(40, CInt(Db("SELECT carrier_id FROM sale_order_header WHERE sale_order_id = @p0", so)))
-        Assert.Equal("3", payment)
+        Assert.Equal(CStr(Db("SELECT payment_name FROM sale_order_payment_list WHERE payment_id = 3")), payment)
         Assert.Equal("Deprisa", carrier)
     End Sub
 
