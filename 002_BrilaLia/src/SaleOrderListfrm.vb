@@ -424,10 +424,10 @@ Public Class SaleOrderListfrm
         Dim strPath As String = "C:\MerchantExportCOL"
         If System.IO.Directory.Exists(strPath) = False Then System.IO.Directory.CreateDirectory(strPath)
         Dim file As System.IO.StreamWriter
-        ' The name joins month, day and minute with no padding or separators. For example, 3 March
-        ' at minute 7 of any hour gives "SOlisting_357.txt". Times with the same digits give the
-        ' same name, and CreateText overwrites an existing file.
-        file = System.IO.File.CreateText(strPath & "\SOlisting_" & mydate.Month & mydate.Day & mydate.Minute & ".txt")
+        ' The name holds the padded year, month, day, hour, minute and second. For example, 3 March
+        ' 2024 at 14:07:00 gives "SOlisting_20240303140700.txt". CreateText overwrites an existing
+        ' file.
+        file = System.IO.File.CreateText(strPath & "\SOlisting_" & mydate.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim csvFs = ";"
         ' cols is the last column index, and the tick box column at index 0 is included. The
