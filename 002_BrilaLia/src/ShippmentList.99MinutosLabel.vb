@@ -457,7 +457,7 @@ Partial Public Class ShippmentList
                         ""origin"": {
                              ""sender"": " & JsonText(senderName) & ",
                              ""nameSender"": " & JsonText(senderName) & ",
-                             ""lastNameSender"": " & JsonText(senderName) & ",
+                             ""lastNameSender"": " & JsonText(senderLastName) & ",
                              ""emailSender"":" & JsonText(senderMail) & ",
                              ""phoneSender"": " & JsonText(senderPhone) & ",
                              ""addressOrigin"": " & JsonText(senderAddress1) & ",
@@ -491,9 +491,12 @@ Partial Public Class ShippmentList
             httpResponse = DirectCast(httpRequest.GetResponse(), HttpWebResponse)
 
 
-            Dim reader = New StreamReader(httpResponse.GetResponseStream())
-            ' api now holds the raw response body, which is what gets logged as the response.
-            api = reader.ReadToEnd()
+            Using httpResponse
+                Using reader = New StreamReader(httpResponse.GetResponseStream())
+                    ' api now holds the raw response body, which is what gets logged as the response.
+                    api = reader.ReadToEnd()
+                End Using
+            End Using
             Dim rslt As String = api
 
             Dim MovieListResult = JsonConvert.DeserializeObject(Of AttributesRespuestaEtiqueta99Minutos)(rslt)
