@@ -51,8 +51,15 @@ Partial Public Class ShippmentList
         Next
 
         ' Every carrier is quoted concurrently, and the results come back in the same order as
-        ' _carrierList. If any quote task throws, the await rethrows and no rows are added.
-        Dim Restuls() As List(Of String()) = Await Task.WhenAll(tasks)
+        ' _carrierList. If any quote task throws, the error is reported and no rows are added.
+        Dim Restuls() As List(Of String())
+        Try
+            Restuls = Await Task.WhenAll(tasks)
+        Catch ex As Exception
+            RadMessageBox.Show("No se pudieron obtener las cotizaciones, intentelo de nuevo.", "Error al cotizar", MessageBoxButtons.OK, RadMessageIcon.Error)
+            UnlockButtons()
+            Exit Sub
+        End Try
 
         scdata.Clear()
         For Each res As List(Of String()) In Restuls
