@@ -49,7 +49,8 @@ Partial Public Class ShippmentList
 
     Private Sub _enviame(info_to, info_from)
         Dim Zone_to, Zone_from, estado_to, estado_from, SaleOrder As String
-        Dim weight_to, width_to, lengt_to, heigt_to As Integer
+        Dim width_to, lengt_to, heigt_to As Integer
+        Dim weight_to As Double
         Dim cmd As New MySqlCommand
         Dim cmd_dtc As New MySqlCommand
         Dim ds As DataSet
@@ -165,6 +166,7 @@ Partial Public Class ShippmentList
             End If
         Catch ex As Exception
             Dim mensaje = ex.Message
+            MsgBox(mensaje, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
