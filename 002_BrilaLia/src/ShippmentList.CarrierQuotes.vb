@@ -184,17 +184,17 @@ Partial Public Class ShippmentList
         Dim array1(5) As String
 
         'Definir costo basado en el peso
-        If (Weight >= 1 And Weight <= 5) Then
+        If (Weight > 0 And Weight <= 5) Then
             cost = 100
-        ElseIf (Weight >= 6 And Weight <= 20) Then
+        ElseIf (Weight > 5 And Weight <= 20) Then
             cost = 128
-        ElseIf (Weight >= 21 And Weight <= 40) Then
+        ElseIf (Weight > 20 And Weight <= 40) Then
             cost = 150
-        ElseIf (Weight >= 41 And Weight <= 60) Then
+        ElseIf (Weight > 40 And Weight <= 60) Then
             cost = 170
-        ElseIf (Weight >= 61 And Weight <= 100) Then
+        ElseIf (Weight > 60 And Weight <= 100) Then
             cost = 290
-        ElseIf (Weight >= 101 And Weight <= 200) Then
+        ElseIf (Weight > 100 And Weight <= 200) Then
             cost = 350
         End If
 
