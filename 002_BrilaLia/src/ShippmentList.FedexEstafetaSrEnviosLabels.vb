@@ -79,6 +79,10 @@ Partial Public Class ShippmentList
             ' return one row per detail line, and only the first is passed on.
             Dim objresult = modelofedex.CreaMultiguas(info_from.Tables(0).Rows(0), info_to.Tables(0).Rows(0), info_product.Tables(0).Rows(0), sale_order_id, "0", multiGuias)
 
+            If objresult.HighestSeverity = MerchantBLLWPF.wsFedexShip.NotificationSeverityType.ERROR Or objresult.HighestSeverity = MerchantBLLWPF.wsFedexShip.NotificationSeverityType.FAILURE Then
+                Throw New Exception("No se pudo crear Lormelix-Fedex: " & objresult.Notifications(0).Message)
+            End If
+
             ' Every child package is tied to the master shipment through this number, so it has to
             ' be read before the loop.
             Dim MasterTrackingNumber As String = objresult.CompletedShipmentDetail.MasterTrackingId.TrackingNumber
@@ -356,14 +360,18 @@ Partial Public Class ShippmentList
 
             ' The length is the UTF-8 byte count, not the character count, so multibyte characters
             ' are counted correctly.
-            httpWReq.GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(postparameters), 0, System.Text.Encoding.UTF8.GetBytes(postparameters).Count)
+            Using requestStream As System.IO.Stream = httpWReq.GetRequestStream()
+                requestStream.Write(System.Text.Encoding.UTF8.GetBytes(postparameters), 0, System.Text.Encoding.UTF8.GetBytes(postparameters).Count)
+            End Using
 
             ' GetResponse throws a WebException on 4xx and 5xx status codes. Such replies go
             ' straight to the Catch and never reach the error_message branch.
-            Dim httpResponse As System.Net.HttpWebResponse = CType(httpWReq.GetResponse(), Net.HttpWebResponse)
+            Using httpResponse As System.Net.HttpWebResponse = CType(httpWReq.GetResponse(), Net.HttpWebResponse)
 
-            Dim reader As New System.IO.StreamReader(httpResponse.GetResponseStream())
-            Html = reader.ReadToEnd()
+                Using reader As New System.IO.StreamReader(httpResponse.GetResponseStream())
+                    Html = reader.ReadToEnd()
+                End Using
+            End Using
 
             Dim JSONText As String = Html
 
@@ -371,7 +379,7 @@ Partial Public Class ShippmentList
 
             Dim status As String = jsonResponse.data.attributes.status
 
-            If IsNothing(status) And status <> "ERROR" Then
+            If IsNothing(status) OrElse status <> "ERROR" Then
                 Dim tracking As String = jsonResponse.data.attributes.tracking_number
                 Dim trackingUrlPdf As String = jsonResponse.data.attributes.label_url
                 Dim tracking_url_provider As String = jsonResponse.data.attributes.tracking_url_provider
