@@ -68,7 +68,7 @@ Partial Public Class ShippmentList
             ""Password"": """ & _jsonText(HanduPass) & """,
             ""parameters"": [
                 {
-                    ""registro"": """ & "29/09/2020" & """,
+                    ""registro"": """ & DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & """,
                     ""remitente"": """ & _jsonText(warehouse_info.Tables(0).Rows(0)("contact_name")) & """,
                     ""compania"": """ & _jsonText(warehouse_info.Tables(0).Rows(0)("company")) & """,
                     ""direccion"": """ & _jsonText(warehouse_info.Tables(0).Rows(0)("address_1")) & """,
@@ -118,10 +118,14 @@ Partial Public Class ShippmentList
             request = HttpWebRequest.Create(url)
             request.Method = "POST"
             request.ContentType = "application/json"
-            request.GetRequestStream().Write(System.Text.Encoding.UTF8.GetBytes(data), 0, System.Text.Encoding.UTF8.GetBytes(data).Count)
+            Using reqStream As Stream = request.GetRequestStream()
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(data), 0, System.Text.Encoding.UTF8.GetBytes(data).Count)
+            End Using
             _response = request.GetResponse()
-            Dim sr As StreamReader = New StreamReader(_response.GetResponseStream())
-            _responseData = sr.ReadToEnd()
+            Using sr As StreamReader = New StreamReader(_response.GetResponseStream())
+                _responseData = sr.ReadToEnd()
+            End Using
+            _response.Close()
 
             Dim varResponse As String = _responseData
             Dim jsonOBJ As JObject = JObject.Parse(varResponse)
@@ -179,6 +183,7 @@ Partial Public Class ShippmentList
             End If
 
         Catch ex As Exception
+            If TypeOf ex Is WebException AndAlso DirectCast(ex, WebException).Response IsNot Nothing Then DirectCast(ex, WebException).Response.Close()
             _responseData = ex.Message
             MsgBox("Ocurrio un error desconocido: " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Error")
             _addRequestTrack(logData, _responseData, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch HandU")
