@@ -91,7 +91,7 @@ Partial Public Class ShippmentList
         ' Convert.ToString turns DBNull columns into empty strings, so null address fields are
         ' sent empty instead of failing.
         Dim parametro As New JObject(
-            New JProperty("registro", "29/09/2020"),
+            New JProperty("registro", Date.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)),
             New JProperty("remitente", Convert.ToString(fromRow.Item("contact_name"))),
             New JProperty("compania", Convert.ToString(fromRow.Item("company"))),
             New JProperty("direccion", Convert.ToString(fromRow.Item("address_1"))),
@@ -156,6 +156,7 @@ Partial Public Class ShippmentList
             ' 5 bytes.
             post.Write(System.Text.Encoding.UTF8.GetBytes(dataHandU), 0,
                 System.Text.Encoding.UTF8.GetBytes(dataHandU).Count)
+            post.Close()
 
             ' A non-success HTTP status throws a WebException, so the Catch logs only the
             ' exception message, not the service's reply.
@@ -163,6 +164,8 @@ Partial Public Class ShippmentList
             ' reading the response:
             Dim sr As New StreamReader(response.GetResponseStream)
             Dim responseBody As String = sr.ReadToEnd
+            sr.Close()
+            response.Close()
 
             Dim json As String = responseBody
 
@@ -309,7 +312,9 @@ Partial Public Class ShippmentList
             objEnvia.destinatario.direccion.num_ext = receiver.Tables(0).Rows(0).Item("shipping_address2")
             objEnvia.destinatario.direccion.num_int = ""
 
+            dataJSON = JsonConvert.SerializeObject(objEnvia)
             Dim rpt As Modelos.clsRespuestaEnviaIEnvios = ie.CreaGuia(objEnvia)
+            response = JsonConvert.SerializeObject(rpt)
             If Not rpt.error Then
                 Dim cliente As New Net.WebClient
                 ' DownloadData blocks the form until the PDF arrives. A failed download throws
