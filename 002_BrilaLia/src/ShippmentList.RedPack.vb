@@ -193,7 +193,7 @@ Partial Public Class ShippmentList
             lg.Add(g)
             lg = ws_cotizador.coberturaNacional(RedPack_PIN, RedPack_ID, True, lg.ToArray).ToList
             Dim req_json As String = JsonConvert.SerializeObject(g)
-            ModelMain._addRequestTrack(req_json, JsonConvert.SerializeObject(guias), "0", CType(SaleOrderDetailForm.SaleOrderIdTxt, RadTextBoxBase).Text, "Merch Cobertura RedPack")
+            ModelMain._addRequestTrack(req_json, JsonConvert.SerializeObject(lg), "0", CType(SaleOrderDetailForm.SaleOrderIdTxt, RadTextBoxBase).Text, "Merch Cobertura RedPack")
             g = lg.Item(0)
             Dim AplicaEntrega As Boolean = False
             ' Home delivery counts as available if any coverage quote has the equivalence
