@@ -115,7 +115,7 @@ Partial Public Class ShippmentList
 		                    ""n_packages"": " & noPackage & ",
 		                    ""content_description"": " & Newtonsoft.Json.JsonConvert.ToString((dataproduct.Rows(0)("product_name").ToString.Trim.Replace(Chr(13), "").Replace(Chr(10), "")).Replace("'", "")) & ",
 		                    ""imported_id"": """ & sale_order_id & "/1"",
-		                    ""order_price"": " & totalOrderPrice & ",
+		                    ""order_price"": " & Convert.ToString(totalOrderPrice, System.Globalization.CultureInfo.InvariantCulture) & ",
 		                    ""weight"": """ & dataproduct.Rows(0)("weight") & """,
 		                    ""volume"": """ & volumen_weight & """,
 		                    ""type"": ""delivery""
@@ -232,7 +232,7 @@ Partial Public Class ShippmentList
             objClientHttp = DirectCast(System.Net.WebRequest.Create(endpointADV), System.Net.HttpWebRequest)
             objClientHttp.Method = "POST"
             objClientHttp.Headers("api-key") = api_key_enviame_colombia
-            objClientHttp.ContentType = "aplication/json"
+            objClientHttp.ContentType = "application/json"
             Dim enviame_x_array As Object
             ' The identifier is wrapped unquoted, so 12345 becomes [12345].
             enviame_x_array = "["
@@ -245,13 +245,16 @@ Partial Public Class ShippmentList
                          ""labelsPerPage"" : 3
                         }"
 
-            Dim streamOTputOjb = objClientHttp.GetRequestStream()
-            streamOTputOjb.Write(System.Text.Encoding.UTF8.GetBytes(request), 0, System.Text.Encoding.UTF8.GetBytes(request).Count())
+            Using streamOTputOjb = objClientHttp.GetRequestStream()
+                streamOTputOjb.Write(System.Text.Encoding.UTF8.GetBytes(request), 0, System.Text.Encoding.UTF8.GetBytes(request).Count())
+            End Using
 
             response = DirectCast(objClientHttp.GetResponse(), System.Net.HttpWebResponse)
 
-            Dim streamReaderEX As New System.IO.StreamReader(response.GetResponseStream())
-            responseJson = streamReaderEX.ReadToEnd()
+            Using streamReaderEX As New System.IO.StreamReader(response.GetResponseStream())
+                responseJson = streamReaderEX.ReadToEnd()
+            End Using
+            response.Close()
 
             Dim respEnviameLabels = Newtonsoft.Json.JsonConvert.DeserializeObject(Of MerchantBLLWPF.Modelos.clsResponseEnviameEtiquetas)(responseJson)
 
