@@ -41,6 +41,7 @@ Partial Public Class ShippmentList
         Dim widthToship As Double
         Dim depthToship As Double
         Dim heightToship As Double
+        Dim addedRows As New List(Of Integer)
 
 
         Try
@@ -208,9 +209,10 @@ Partial Public Class ShippmentList
             ' This is the same count as bytes.Length.
             Dim length = Encoding.UTF8.GetBytes(Request_99Min).Count
 
-            Dim req = httpRequest.GetRequestStream()
+            Using req = httpRequest.GetRequestStream()
 
-            req.Write(bytes, 0, length)
+                req.Write(bytes, 0, length)
+            End Using
 
             ' HttpWebRequest throws a WebException on a non-success status. The Catch block then
             ' logs the exception message in place of a response body.
@@ -235,7 +237,7 @@ Partial Public Class ShippmentList
                     ' Each row holds the first column unchecked, the "99Min" tag, the option
                     ' title, the constant 10, the cost and the delivery type description.
                     newItem = {False, "99Min", result2(i).SelectToken("title"), 10, result2(i).SelectToken("cost"), result2(i).SelectToken("deliveryType.description").ToString}
-                    DataGridViewSrEnvios.Rows.Add(newItem)
+                    addedRows.Add(DataGridViewSrEnvios.Rows.Add(newItem))
                 End If
             Next
 
@@ -249,7 +251,16 @@ Partial Public Class ShippmentList
 
         Catch ex As Exception
             Result = ex.Message
+            If TypeOf ex Is WebException AndAlso DirectCast(ex, WebException).Response IsNot Nothing Then
+                DirectCast(ex, WebException).Response.Close()
+            End If
+            For j As Integer = addedRows.Count - 1 To 0 Step -1
+                DataGridViewSrEnvios.Rows.RemoveAt(addedRows(j))
+            Next
             _addRequestTrack(Request_99Min, Result, "0", SaleOrderDetailForm.SaleOrderIdTxt.Text, "Merch 99Min")
+            MsgBox("No fue posible cotizar con 99Minutos: " & ex.Message)
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
     End Sub
 End Class
