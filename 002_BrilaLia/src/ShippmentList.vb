@@ -81,6 +81,7 @@ Partial Class ShippmentList
         Dim RadListDataItem17 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
         Dim RadListDataItem18 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
         Dim RadListDataItem19 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
+        Dim RadListDataItem20 As Telerik.WinControls.UI.RadListDataItem = New Telerik.WinControls.UI.RadListDataItem()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ShippmentList))
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.RadLabel1 = New Telerik.WinControls.UI.RadLabel()
@@ -167,7 +168,8 @@ Partial Class ShippmentList
         RadListDataItem16.Text = "16"
         RadListDataItem17.Text = "17"
         RadListDataItem18.Text = "18"
-        RadListDataItem19.Text = "20"
+        RadListDataItem19.Text = "19"
+        RadListDataItem20.Text = "20"
         RadListDataItem19.TextAlignment = System.Drawing.ContentAlignment.MiddleCenter
         Me.cbototalguias.Items.Add(RadListDataItem1)
         Me.cbototalguias.Items.Add(RadListDataItem2)
@@ -188,6 +190,7 @@ Partial Class ShippmentList
         Me.cbototalguias.Items.Add(RadListDataItem17)
         Me.cbototalguias.Items.Add(RadListDataItem18)
         Me.cbototalguias.Items.Add(RadListDataItem19)
+        Me.cbototalguias.Items.Add(RadListDataItem20)
         Me.cbototalguias.Location = New System.Drawing.Point(326, 15)
         Me.cbototalguias.Name = "cbototalguias"
         Me.cbototalguias.Size = New System.Drawing.Size(37, 24)
