@@ -20,9 +20,11 @@ Public Class ShippmentTracking
         DGTracking.Columns.Clear()
         DGTracking.DataSource = Nothing
 
-        ' GROUP BY status_name returns one row per status, listed newest date first.
-        CMD.CommandText = "SELECT * FROM `sale_order_tracking_history` where tracking_number = @tracking_number " &
-            vbTab & "GROUP BY  status_name ORDER BY date_tracking DESC"
+        ' Keeping only the newest row of each status_name returns one row per status, listed newest date first.
+        CMD.CommandText = "SELECT h.* FROM `sale_order_tracking_history` h where h.tracking_number = @tracking_number " &
+            vbTab & "AND h.date_tracking = (SELECT MAX(h2.date_tracking) FROM `sale_order_tracking_history` h2 " &
+            vbTab & "WHERE h2.tracking_number = h.tracking_number AND h2.status_name <=> h.status_name) " &
+            vbTab & "ORDER BY h.date_tracking DESC"
         CMD.Parameters.AddWithValue("@tracking_number", tracking_number)
 
         Dim dsData As DataSet = _GetDataSet(CMD, "ds_tracking")
