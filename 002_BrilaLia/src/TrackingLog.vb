@@ -111,6 +111,7 @@ Public Class TrackingLog
         DateTimePicker1.Value = Today
         DateTimePicker2.Value = Today
         Telerik.WinControls.RadMessageBox.Show("La fecha final debe ser posterior a la inicial.", "Fecha Incorrecta", MessageBoxButtons.OK, Telerik.WinControls.RadMessageIcon.Error)
+        MDIParent1.MDIMessage_lbl.Text = "..."
         Exit Sub
       End If
     Else
@@ -138,7 +139,7 @@ Public Class TrackingLog
         ' time part.
         mySqlCommand1.CommandText &= "	AND date_created like'%" & SDateD & " %'"
       Else
-            mySqlCommand1.CommandText &= " AND date_created BETWEEN '" & SDateD & "' AND '" & SDateH & "'"
+            mySqlCommand1.CommandText &= " AND date_created >= '" & SDateD & "' AND date_created < DATE_ADD('" & SDateH & "', INTERVAL 1 DAY)"
     End If
     Else
         mySqlCommand1.CommandText &= " AND date_created >=(DATE_SUB(CURDATE(), INTERVAL 2 MONTH))"
@@ -208,6 +209,7 @@ Public Class TrackingLog
     Else
 
       GroupBox2.Text = "Resultado:0"
+      MDIParent1.MDIMessage_lbl.Text = "..."
 
       MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "sin resultados")
 
