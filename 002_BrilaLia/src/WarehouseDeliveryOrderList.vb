@@ -84,7 +84,7 @@ Public Class WarehouseDeliveryOrderList
             .SelectedIndex = 0
         End With
 
-        cmd_filters.CommandText = "SELECT 1 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
+        cmd_filters.CommandText = "SELECT 0 AS 'sale_order_type_id', '--Todos--' AS 'order_sale_name' UNION SELECT sale_order_type_id,order_sale_name FROM sale_order_type ORDER BY 2;"
         dt_nameorder_type = ModelMain._GetDataTable(cmd_filters)
 
         With OrderTypeCB
@@ -128,7 +128,7 @@ Public Class WarehouseDeliveryOrderList
 
         With Me.cbshippingtype
             .DataSource = dt
-            .DisplayMember = "Tipo Envio"
+            .DisplayMember = "shipping_type"
             .ValueMember = "shipping_type"
             .SelectedIndex = 0
         End With
@@ -1200,7 +1200,7 @@ soh.shipping_type
             ProductFormfrm.ShowDialog()
         End If
 
-        If e.ColumnIndex = 24 Then
+        If e.ColumnIndex = 20 Then
             Dim track_no As String
             track_no = DataGridView1.CurrentRow.Cells("tracking_number").Value
             ShippmentTracking.tracking_number = track_no
