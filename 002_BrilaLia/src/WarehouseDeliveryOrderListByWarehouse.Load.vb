@@ -99,7 +99,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         shipping_types = _GetDataTable(my_command1)
         With cbshippingtype
             .DataSource = shipping_types
-            .DisplayMember = "Tipo Envio"
+            .DisplayMember = "shipping_type"
             .ValueMember = "shipping_type"
             .SelectedIndex = 0
         End With
