@@ -38,10 +38,10 @@ Partial Class WarehouseDeliveryOrderListByWarehouse
         Dim _warehouseId As Int32 = CInt(WarehouseIdCB.SelectedValue.ToString())
 
         Dim _shippingType As String = ""
-        ' Joined with plain commas, unlike the channel status list. The result is wrapped in a
-        ' single pair of quotes where it is used.
-        Dim _shippingTypes As String = cbshippingtype.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("shipping_type") & ",")
-        _shippingType = _shippingTypes.Substring(0, _shippingTypes.Length - 1)
+        ' Joined with "','" like the channel status list, but three characters are cut, so the
+        ' result is wrapped in an outer pair of quotes where it is used.
+        Dim _shippingTypes As String = cbshippingtype.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("shipping_type") & "','")
+        _shippingType = _shippingTypes.Substring(0, _shippingTypes.Length - 3)
 
 
         Dim _SearchString = String.Empty
@@ -124,7 +124,7 @@ Partial Class WarehouseDeliveryOrderListByWarehouse
        `sod`.`sale_order_status_id`                                                                                                            AS `sale_order_status_id`,
        `soh`.`sale_order_type_id`                                                                                                              AS `sale_order_type_id`,
        `soh`.`location_id_kit`                                                                                                                 AS `location_id_kit`,
-       `sot`.`order_sale_name`                                                                                                                 AS `sale_order_type_name`,
+       `soty`.`order_sale_name`                                                                                                                AS `sale_order_type_name`,
        `w`.`warehouse_id`                                                                                                                      AS `warehouse_id`,
        `w`.`warehouse_name`                                                                                                                    AS `warehouse_name`,
        `w`.`warehouse_type_id`                                                                                                                 AS `warehouse_type_id`,
@@ -175,7 +175,7 @@ Partial Class WarehouseDeliveryOrderListByWarehouse
                                     left join `merchantu`.`supplier` `s` on `p`.`supplier_id` = `s`.`supplier_id` 
                                     left join `merchantu`.`user` `u` on `soh`.`user_id` = `u`.`user_id` 
                                     left join `merchantu`.`customer` `c` on `soh`.`customer_id` = `c`.`customer_id` 
-                                    left join `merchantu`.`sale_order_type` `sot` on `soh`.`sale_order_type_id` = `sot`.`sale_order_type_id` 
+                                    left join `merchantu`.`sale_order_type` `soty` on `soh`.`sale_order_type_id` = `soty`.`sale_order_type_id` 
                                     left join `merchantu`.`carrier` on `soh`.`carrier_id` = `merchantu`.`carrier`.`carrier_id`
                                     left join `merchantu`.`mu_v_locationinfo` `w` on `w`.`location_id` = `soh`.`warehouse_id` "
 
@@ -202,7 +202,7 @@ Partial Class WarehouseDeliveryOrderListByWarehouse
                 Else
                     _cmd.CommandText = _cmd.CommandText & " Left Join(SELECT xt.sale_order_id, MAX(xt.date_created) as 'date_created'
                                                           From sale_order_tracking As xt
-                                                          Where xt.date_created between '" & _fromFinal & "' AND '" & _toFinal & "' And xt.sale_order_status_id in (" & channelstatus & ") group by xt.sale_order_id) as sot ON sot.sale_order_id = sod.sale_order_id WHERE 1=1"
+                                                          Where xt.date_created >= '" & _fromFinal & "' AND xt.date_created < DATE_ADD('" & _toFinal & "', INTERVAL 1 DAY) And xt.sale_order_status_id in (" & channelstatus & ") group by xt.sale_order_id) as sot ON sot.sale_order_id = sod.sale_order_id WHERE 1=1"
                 End If
             Else
                 _cmd.CommandText = _cmd.CommandText & " Left Join(SELECT xt.sale_order_id, MAX(xt.date_created) as 'date_created'
@@ -314,7 +314,7 @@ Partial Class WarehouseDeliveryOrderListByWarehouse
             If _fromFinal = _toFinal Then
                 _cmd.CommandText = _cmd.CommandText & " AND sot.date_created like " & "'%" & _fromFinal & "%'"
             Else
-                _cmd.CommandText = _cmd.CommandText & " AND sot.date_created between " & "'" & _fromFinal & "'" & " AND " & "'" & _toFinal & "'"
+                _cmd.CommandText = _cmd.CommandText & " AND sot.date_created >= " & "'" & _fromFinal & "'" & " AND sot.date_created < DATE_ADD(" & "'" & _toFinal & "'" & ", INTERVAL 1 DAY)"
             End If
         Else
             _cmd.CommandText = _cmd.CommandText & " AND sot.date_created >= (DATE_SUB(CURDATE(), INTERVAL 2 MONTH))"
