@@ -94,7 +94,11 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
                         orderNumber = DataGridViewRow.Cells("sale_order_id").Value
                         varItemName = DataGridViewRow.Cells("product_name").Value
                         varSupplierName = DataGridViewRow.Cells("supplier_name").Value
-                        varCarrier = DataGridViewRow.Cells("carrier_name").Value
+                        If IsDBNull(DataGridViewRow.Cells("carrier_name").Value) Then
+                            varCarrier = ""
+                        Else
+                            varCarrier = DataGridViewRow.Cells("carrier_name").Value
+                        End If
 
                         ' Picking lists are only built when the logged-in user's warehouse_id is
                         ' 1. For other users, the ticked rows are only counted.
@@ -275,13 +279,12 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
                                                 Next
 
                                                 varTag = "0"
-                                                ' The stored label is fetched first. If the row has
-                                                ' no tracking number ("0"), that label is replaced
-                                                ' by one downloaded through mdlML and then adjusted
-                                                ' by carrier.
+                                                ' The stored label is fetched first. If there is
+                                                ' no stored label ("0"), one is downloaded through
+                                                ' mdlML instead and then adjusted by carrier.
                                                 labelData = ModelWarehouse._getTrackingNumberBase64(orderNumber, "1", False)
 
-                                                If trackingNumber = "0" Then
+                                                If labelData = "0" Then
                                                     labelData = mdlML.GetLabelPDF(varTrackingNumber, orderNumber)
                                                     ' Carriers not named here get the MEL adjustment.
                                                     ' The names must match exactly, including the two
