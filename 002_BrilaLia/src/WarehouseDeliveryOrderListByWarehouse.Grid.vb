@@ -19,7 +19,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
                 Else
                     ' Order-id background: red for open claims or disputes, yellow for closed
                     ' ones, blue for any return, white otherwise.
-                    Dim mediation_status As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+                    Dim mediation_status As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
 
                     If mediation_status = "claim_opened" Or mediation_status = "dispute_opened" Then
                         DataGridView1.Rows(e.RowIndex).Cells("sale_order_id").Style.BackColor = Color.IndianRed
@@ -73,7 +73,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
                 If (DataGridView1.Rows(e.RowIndex).Cells("customer_id").Value = "27" Or DataGridView1.Rows(e.RowIndex).Cells("customer_id").Value = "87" Or DataGridView1.Rows(e.RowIndex).Cells("customer_id").Value = "86") Then
                     ' The item counter is highlighted only for customer ids 27, 87 and 86, and
                     ' only when more than one item is on the order.
-                    If DataGridView1.Rows(e.RowIndex).Cells("count_items").Value > 1 Then
+                    If Not IsDBNull(DataGridView1.Rows(e.RowIndex).Cells("count_items").Value) AndAlso DataGridView1.Rows(e.RowIndex).Cells("count_items").Value > 1 Then
                         DataGridView1.Rows(e.RowIndex).Cells("count_items").Style.BackColor = Color.OrangeRed
                     Else
                         DataGridView1.Rows(e.RowIndex).Cells("count_items").Style.BackColor = Color.White
@@ -144,9 +144,9 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
             ' The marker is 30 characters long, which is why the number starts at pos + 30.
             pos = ZPLCanal.LastIndexOf("^FO136,879^A0N,27,36^FWN^FH^FD")
 
-            ' This is the first " of " in the label, so it must come after the marker. Otherwise
-            ' the length goes negative, Substring throws and the result is 0.
-            pos1 = ZPLCanal.IndexOf(" of ")
+            ' This is the first " of " after the marker. If none follows, the length goes
+            ' negative, Substring throws and the result is 0.
+            pos1 = ZPLCanal.IndexOf(" of ", pos + 30)
 
             If pos > 0 Then
                 canal = ZPLCanal.Substring(pos + 30, pos1 - (pos + 30))
@@ -167,10 +167,10 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         Dim sw As StreamWriter 'declaramos una variable de tipo sw
 
         If Not Directory.Exists(folder) Then Directory.CreateDirectory(folder)
-        ' The name has no year, hour or zero padding. Day 13 of January at minute 5 and day 3 of
-        ' November at minute 5 both give "picking_1135.txt", and CreateText overwrites an existing
+        ' The name has no year, and month and day are not zero padded. Day 13 of January and day 3
+        ' of November at the same time give the same name, and CreateText overwrites an existing
         ' file.
-        sw = File.CreateText("C:\MerchantExportCOL\" & "picking_" & dt.Month & dt.Day & dt.Minute & ".txt") 'guardamos los datos ingresados en el archivo de texto
+        sw = File.CreateText("C:\MerchantExportCOL\" & "picking_" & dt.Month & dt.Day & dt.ToString("HHmm") & ".txt") 'guardamos los datos ingresados en el archivo de texto
 
         Dim skip As String = ";"  'configuramos un delimitador con el punto y coma
         ' This is the last column index, so the loops below write every column, including the
