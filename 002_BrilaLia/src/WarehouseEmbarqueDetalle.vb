@@ -103,7 +103,7 @@ Public Class WarehouseEmbarqueDetalle
             If obj.ShowDialog = DialogResult.OK Then
                 Dim exporta As New Exporta_dt_to_excel
 
-                If exporta.GeneraExcel(dt, obj.FileName & ".xlsx") = False Then
+                If exporta.GeneraExcel(dt, obj.FileName) = False Then
                     MsgBox(" Error al generar el archivo, consulta a tu area de IT")
                     Exit Sub
                 End If
@@ -247,10 +247,14 @@ Public Class WarehouseEmbarqueDetalle
         Next
 
         ' The folder must already exist, because WriteAllText does not create it. A file with the
-        ' same batch name is overwritten. This is not inside a Try.
+        ' same batch name is overwritten. A write error is shown in a message box.
         Dim path = "C:\MerchantExportCOL\"
         Dim archivo = path & "manifiesto_" & Batch & ".csv"
-        IO.File.WriteAllText(archivo, headerRow)
+        Try
+            IO.File.WriteAllText(archivo, headerRow)
+        Catch ex As Exception
+            System.Windows.MessageBox.Show(ex.Message, "Error", System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Error)
+        End Try
 
     End Sub
 
