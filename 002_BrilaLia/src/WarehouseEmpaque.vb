@@ -15,8 +15,9 @@ Public Class WarehouseEmpaque
     End Sub
 
     Private Sub txtbox_sale_order_1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtbox_sale_order_1.KeyPress
-        ' Only Enter (character 13) acts. Other keys edit the box normally.
-        If e.KeyChar = Convert.ToChar(13) Then
+        ' Only Enter (character 13) acts, and only while the box is editable. Other keys edit the
+        ' box normally.
+        If e.KeyChar = Convert.ToChar(13) AndAlso Not txtbox_sale_order_1.ReadOnly Then
             Dim tot_items As Integer = 0
             Dim seller_sku, customer_name, reference_order_number, tracking_number, sale_order_id As String
             Dim ds As DataSet
@@ -87,8 +88,8 @@ Public Class WarehouseEmpaque
                     End If
                 Else
                     CustomerNameLBL.Text = ds.Tables(0).Rows(0).Item("customer_name")
-                    ' A null reference number is stored as "0". The header tracking number is used
-                    ' as returned, with no "0" fallback.
+                    ' A null reference number is stored as "0". An empty or missing header
+                    ' tracking number also becomes "0".
                     If IsDBNull(ds.Tables(0).Rows(0).Item("reference_order_number")) Then
                         reference_order_number = "0"
                     Else
@@ -96,6 +97,9 @@ Public Class WarehouseEmpaque
                     End If
                     cmd.CommandText = "SELECT tracking_number FROM sale_order_header WHERE sale_order_id = '" & sale_order_id & "'"
                     tracking_number = ModelMain._execScalar(cmd)
+                    If IsNothing(tracking_number) Or Len(tracking_number) <= 0 Then
+                        tracking_number = "0"
+                    End If
                 End If
                 TrackingNumberLBL.Text = tracking_number
                 If ds.Tables(0).Rows.Count <> 0 Then
@@ -110,6 +114,7 @@ Public Class WarehouseEmpaque
                     GroupBox2.Text = "Total Items: " & tot_items
                     ' The order box is locked and the label box opened, so the next scan lands on
                     ' the label.
+                    txtbox_sale_order_1.Text = sale_order_id
                     txtbox_sale_order_1.ReadOnly = True
                     TrackingNumberTXT.ReadOnly = False
                     TrackingNumberTXT.Focus()
