@@ -158,6 +158,7 @@ Public Class WarehouseEmpaqueBeta
                         ' always 11 characters, and that length is what marks COORDINADORA.
                         Case 15
                             Dim gfg As String = TrackingNumberTXT.Text
+                            tracking_number_txt = gfg
                             Dim SearchResult As Integer = gfg.IndexOf("7")
                             If SearchResult <> -1 Then
                                 tracking_number_txt = gfg.Remove(SearchResult, 1)
@@ -410,9 +411,9 @@ Public Class WarehouseEmpaqueBeta
                     If sale_order_detail_status_id = 5 Then
                         Throw New Exception("Pedido Cancelado")
                     End If
-                    ' This branch rejects CANCELED, canceled, cancelled and CLOSED. REFUNDED is
-                    ' rejected only when the number matched the order directly.
-                    If shipping_status = "CANCELED" Or shipping_status = "canceled" Or shipping_status = "cancelled" Or shipping_status = "CLOSED" Then
+                    ' This branch rejects CANCELED, canceled, cancelled, CLOSED and REFUNDED, as
+                    ' the direct-match branch does.
+                    If shipping_status = "CANCELED" Or shipping_status = "canceled" Or shipping_status = "cancelled" Or shipping_status = "CLOSED" Or shipping_status = "REFUNDED" Then
                         Throw New Exception("Pedido Cancelado")
                     End If
 
@@ -677,22 +678,33 @@ Public Class WarehouseEmpaqueBeta
                     Dim valid_multiguia As String
 
                     ' contador starts at 1 because the scanned label is the first one, so a flag
-                    ' of 3 asks for 2 more. The loop only ends after that many entries pass
-                    ' _validMultiguia. A cancelled or wrong entry sounds the alarm and asks again.
+                    ' of 3 asks for 2 more. The loop ends after that many distinct entries pass
+                    ' _validMultiguia. A wrong or repeated entry sounds the alarm and asks again;
+                    ' an empty or cancelled entry clears the order without writing anything.
                     Dim contador As Integer = 1
                     Dim max_iteration As Integer
+                    Dim extra_guias As New List(Of String)
                     max_iteration = MultiguiaContLbl.Text
                     While contador < max_iteration
                         valid_multiguia = InputBox("Ingrese numero de guia adicional", "Multiguia", " ")
                         valid_multiguia = valid_multiguia.Replace(" ", "")
-                        If _validMultiguia(valid_multiguia, sale_order_id) Then
-                            _InsertOrderShipped(sale_order_id, "0", product_id, valid_multiguia, CarrierNameLbl.Text, ds_userinfo.Tables(0).Rows(0)("warehouse_id").ToString)
+                        If valid_multiguia = "" Then
+                            MsgBox("Multiguia no capturada. Intente de nuevo", vbOKOnly + vbInformation, "Aviso")
+                            _clearAlerts()
+                            _getTotalShippedOrders()
+                            Exit Sub
+                        End If
+                        If Not extra_guias.Contains(valid_multiguia) AndAlso valid_multiguia <> TrackingNumberLbl.Text AndAlso valid_multiguia <> TrackingNumberTXT.Text AndAlso _validMultiguia(valid_multiguia, sale_order_id) Then
+                            extra_guias.Add(valid_multiguia)
                             contador += 1
                         Else
                             My.Computer.Audio.Play(My.Resources.IndustrialAlarm, AudioPlayMode.Background)
                             ErrorLbl.Text = "Multiguia Invalida"
                         End If
                     End While
+                    For Each guia As String In extra_guias
+                        _InsertOrderShipped(sale_order_id, "0", product_id, guia, CarrierNameLbl.Text, ds_userinfo.Tables(0).Rows(0)("warehouse_id").ToString)
+                    Next
 
                     ' Each grid row sets its detail line to status 2 and inserts one
                     ' m_order_shipping row with the scanned number. Kit components repeat both
