@@ -145,7 +145,7 @@ Public Class WarehouseInventoryList
 
         DataGridView1.Columns(7).Name = "unit_cost_tax_exc_last_rec"
         DataGridView1.Columns(7).HeaderText = "CostoUltimaEntrada"
-        DataGridView1.Columns(7).DataPropertyName = "product_avg_cost"
+        DataGridView1.Columns(7).DataPropertyName = "unit_cost_tax_exc_last_rec"
         DataGridView1.Columns(7).ReadOnly = True
 
         DataGridView1.Columns(8).Name = "product_avg_cost"
@@ -155,7 +155,7 @@ Public Class WarehouseInventoryList
 
         DataGridView1.Columns(9).Name = "cost_tax_exc"
         DataGridView1.Columns(9).HeaderText = "CostoViejo"
-        DataGridView1.Columns(9).DataPropertyName = "CostoViejo"
+        DataGridView1.Columns(9).DataPropertyName = "cost_tax_exc"
         DataGridView1.Columns(9).ReadOnly = True
 
         DataGridView1.Columns(10).Name = "supplier_name"
@@ -279,7 +279,7 @@ Public Class WarehouseInventoryList
                         productid_ = DataGridView1.Rows(j).Cells("product_id").Value
                         productname_ = DataGridView1.Rows(j).Cells("product_name").Value
                         codebar_ = DataGridView1.Rows(j).Cells("codebar").Value
-                        minstock_ = DataGridView1.Rows(j).Cells("min_stock").Value
+                        minstock_ = CType(DataGridView1.Rows(j).DataBoundItem, DataRowView)("min_stock")
 
                         SQL.CommandText = "UPDATE product SET product_name = @product_name, codebar = @codebar, min_stock = @min_stock WHERE product_id = @product_id"
                         ' The same command is reused for every row, so its parameters are cleared
@@ -523,7 +523,7 @@ IF
 			ORDER BY
 				`pi_x9`.`date_add` DESC 
 				LIMIT 1 
-				) = 0 
+				) 
 			),(
 		SELECT
 			`pac`.`avg_cost` 
