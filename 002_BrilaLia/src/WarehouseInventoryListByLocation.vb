@@ -82,9 +82,10 @@ Public Class WarehouseInventoryListByLocation
             End With
         Else
             ' This branch runs while the flag is 0, during Load and while the type handler rebinds
-            ' the warehouse list. In that case locations are loaded for warehouse_id 1, not for
-            ' the selected warehouse.
-            Dim warehouse_id As Integer = 1
+            ' the warehouse list. Locations are loaded for the selected warehouse, or for
+            ' warehouse_id 1 while the selected value is not yet a warehouse id.
+            Dim warehouse_id As Integer
+            If Not Integer.TryParse(Convert.ToString(WarehouseIdCB.SelectedValue), warehouse_id) Then warehouse_id = 1
             Dim cls_Connection_local As New MySqlCommand
             Dim ds_location_list As DataSet
             Dim qry As String
@@ -257,10 +258,9 @@ Public Class WarehouseInventoryListByLocation
             System.IO.Directory.CreateDirectory(vlocalRoute)
         End If
         Dim file_invExport As System.IO.StreamWriter
-        ' The file name joins month, day and minute without padding or separators. For example,
-        ' January 12 at minute 3 and November 2 at minute 3 both give "inv_loc_1123.txt".
+        ' The file name joins the zero-padded year, month, day, hour, minute and second.
         ' File.CreateText overwrites any file that already has the name.
-        file_invExport = System.IO.File.CreateText(vlocalRoute & "\inv_loc_" & fechaI.Month & fechaI.Day & fechaI.Minute & ".txt")
+        file_invExport = System.IO.File.CreateText(vlocalRoute & "\inv_loc_" & fechaI.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim delimiter As String = ";"
         Dim filacabecera, stext As String
