@@ -303,7 +303,7 @@ Public Class WarehouseOldOrders
 		                                    sale_order_header AS soh
                                        
                                     WHERE
-	                                    soh.tracking_number = @tracking_number or soh.shipping_id_number = @tracking_number 
+	                                    (soh.tracking_number = @tracking_number or soh.shipping_id_number = @tracking_number) 
 																			and soh.date_add >=(DATE_SUB(CURDATE(), INTERVAL 10 day));"
                         cmd2.Parameters.AddWithValue("@tracking_number", TrackingNumber)
                         Dim maindata As DataSet = ModelMain._GetDataSet(cmd2, "info2_dataset")
@@ -330,7 +330,7 @@ Public Class WarehouseOldOrders
                             ' DBNull.ToString returns an empty string, so unshipped rows meet the
                             ' second condition.
                             For y = 0 To DataGridView1.Rows.Count - 1
-                                If DataGridView1.Rows(y).Cells("hours_delayed").Value >= 10 And DataGridView1.Rows(y).Cells("date_shipped").Value = "" Then
+                                If DataGridView1.Rows(y).Cells("hours_delayed").Value <> "" AndAlso DataGridView1.Rows(y).Cells("hours_delayed").Value >= 10 And DataGridView1.Rows(y).Cells("date_shipped").Value = "" Then
                                     DataGridView1.Rows(y).DefaultCellStyle.BackColor = Color.Red
                                 Else
                                     DataGridView1.Rows(y).DefaultCellStyle.BackColor = Color.White
@@ -368,7 +368,7 @@ Public Class WarehouseOldOrders
                         ' Same recoloring as above but with a 20-hour limit. The branch of the
                         ' latest scan decides the limit for all rows.
                         For y = 0 To DataGridView1.Rows.Count - 1
-                            If DataGridView1.Rows(y).Cells("hours_delayed").Value >= 20 And DataGridView1.Rows(y).Cells("date_shipped").Value = "" Then
+                            If DataGridView1.Rows(y).Cells("hours_delayed").Value <> "" AndAlso DataGridView1.Rows(y).Cells("hours_delayed").Value >= 20 And DataGridView1.Rows(y).Cells("date_shipped").Value = "" Then
                                 DataGridView1.Rows(y).DefaultCellStyle.BackColor = Color.Red
                             Else
                                 DataGridView1.Rows(y).DefaultCellStyle.BackColor = Color.White
@@ -435,9 +435,9 @@ Public Class WarehouseOldOrders
             Directory.CreateDirectory(csvFilepath)
         End If
 
-        ' The name uses month, day and minute with no separators, e.g. 3 November at 10:05 gives
-        ' "delayed_1135.txt". CreateText overwrites an existing file with the same name.
-        Dim fileSysObject = File.CreateText(csvFilepath & "\" & "delayed_" & dt.Month & dt.Day & dt.Minute & ".txt")
+        ' The name uses the full date and time down to the second, e.g. 3 November 2024 at 10:05:07
+        ' gives "delayed_20241103100507.txt". CreateText overwrites an existing file with the same name.
+        Dim fileSysObject = File.CreateText(csvFilepath & "\" & "delayed_" & dt.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim delimiter As String = ";"
         Dim cols_totales As Integer
