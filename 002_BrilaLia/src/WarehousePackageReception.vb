@@ -39,6 +39,11 @@ Public Class WarehousePackageReception
 
             _trackingNumber = TrackingNumberTXT.Text
 
+            If Len(_trackingNumber.Trim()) <= 3 Then
+                _clearAlerts()
+                Exit Sub
+            End If
+
             Dim valida As Integer = Len(_trackingNumber)
 
             ' Fedex is tested first because any scan of 34 or more characters counts as Fedex,
@@ -199,7 +204,7 @@ Public Class WarehousePackageReception
                 If Not IsDBNull(myDS.Tables(0).Rows(0)("id_return")) Then
                     comand.CommandText = "UPDATE return_package_reception SET reception_status = 2 WHERE tracking_number = @tracking_number"
                     ModelMain._InsertUpdateData(comand)
-                Else
+                ElseIf Not IsDBNull(myDS.Tables(0).Rows(0)("sale_order_id")) Then
 
                     _product_id = myDS.Tables(0).Rows(0)("product_id")
                     _seller_sku = myDS.Tables(0).Rows(0)("seller_sku")
