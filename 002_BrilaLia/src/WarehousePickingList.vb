@@ -22,7 +22,7 @@ Public Class WarehousePickingList
             .SelectedIndex = 0
         End With
 
-        ' Today and tomorrow differ, so the default range uses the BETWEEN branch.
+        ' Today and tomorrow differ, so the default range uses the date range branch.
         DateTimePicker1.Value = DateTime.Now.AddDays(0)
         DateTimePicker2.Value = DateTime.Now.AddDays(1)
     End Sub
@@ -98,7 +98,7 @@ Public Class WarehousePickingList
             If FechaMin = FechaMax Then
                 cmd_orders_list.CommandText = cmd_orders_list.CommandText & " AND (date_created like '%" & FechaMin & "%')"
             Else
-                cmd_orders_list.CommandText = cmd_orders_list.CommandText & " AND (date_created between '" & FechaMin & "' AND '" & FechaMax & "')"
+                cmd_orders_list.CommandText = cmd_orders_list.CommandText & " AND (date_created >= '" & FechaMin & "' AND date_created < DATE_ADD('" & FechaMax & "', INTERVAL 1 DAY))"
             End If
         Else
             ' Without a date filter, only batches created in the two months before today are
