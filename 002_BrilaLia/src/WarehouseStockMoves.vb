@@ -210,9 +210,9 @@ Public Class WarehouseStockMoves
                 ' yyyy-MM-dd string.
                 globalcmd.CommandText += " AND (a.date_created like '%" & minDateFormatted & "%')"
             Else
-                ' BETWEEN on date-only strings compares against midnight at the start of the upper
-                ' day, so moves later on that day fall outside the range.
-                globalcmd.CommandText += " AND (a.date_created between '" & minDateFormatted & "' AND '" & maxDateFormatted & "')"
+                ' The upper bound is midnight at the start of the day after the last selected day,
+                ' so moves at any time on that day fall inside the range.
+                globalcmd.CommandText += " AND (a.date_created >= '" & minDateFormatted & "' AND a.date_created < DATE_ADD('" & maxDateFormatted & "', INTERVAL 1 DAY))"
             End If
         End If
 
@@ -417,10 +417,9 @@ Public Class WarehouseStockMoves
             System.IO.Directory.CreateDirectory(appPath)
         End If
         Dim cellText As String
-        ' The name joins month, day and minute with no padding, hour or year, so different times
-        ' can produce the same name. Month 1, day 12, minute 5 and month 11, day 2, minute 5 both
-        ' give 1125. CreateText overwrites an existing file of that name.
-        Dim SaveFile As System.IO.StreamWriter = System.IO.File.CreateText(appPath & "\stockmoves_" & TheDate.Month & TheDate.Day & TheDate.Minute & ".txt")
+        ' The name joins zero-padded year, month, day, hour, minute and second. CreateText
+        ' overwrites an existing file of that name.
+        Dim SaveFile As System.IO.StreamWriter = System.IO.File.CreateText(appPath & "\stockmoves_" & TheDate.ToString("yyyyMMddHHmmss") & ".txt")
         Dim delimiter As String = ";"
 
         Dim cols As Integer = DataGridView1.Columns.Count - 1
@@ -625,7 +624,7 @@ Public Class WarehouseStockMoves
             If minDateFormatted = maxDateFormatted Then
                 globalcmd.CommandText += " AND (a.date_created like '%" & minDateFormatted & "%')"
             Else
-                globalcmd.CommandText += " AND (a.date_created between '" & minDateFormatted & "' AND '" & maxDateFormatted & "')"
+                globalcmd.CommandText += " AND (a.date_created >= '" & minDateFormatted & "' AND a.date_created < DATE_ADD('" & maxDateFormatted & "', INTERVAL 1 DAY))"
             End If
         End If
 
@@ -790,7 +789,7 @@ Public Class WarehouseStockMoves
     ''' <summary>
     ''' Only column 2 opens the detail form. That column is seller_sku in both layouts because the
     ''' checkbox column takes index 0. Any exception raised while filling the form is caught and
-    ''' dropped, so nothing opens and no message is shown.
+    ''' shown in a message, and the form does not open.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         'hago un if para filtrar el click solo a columnas necesarias
@@ -903,6 +902,7 @@ Public Class WarehouseStockMoves
                 SaleOrderDetailForm.SaleOrderIdTxt.Text = sale_order_id
                 SaleOrderDetailForm.ShowDialog()
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub
