@@ -46,9 +46,9 @@ Public Class WarehouseTransferList
             ' With auto-generation off, only the columns configured below are shown, whatever else
             ' the view returns.
             DataGridView1.AutoGenerateColumns = False
-            ' There are ten text columns here. The checkbox inserted at index 0 shifts them to
-            ' 1..10, so the indices below assume 11 columns in total.
-            DataGridView1.ColumnCount = 10
+            ' There are eleven text columns here. The checkbox inserted at index 0 shifts them to
+            ' 1..11, so the indices below assume 12 columns in total.
+            DataGridView1.ColumnCount = 11
 
             Dim mCheckBoxColumn As New DataGridViewCheckBoxColumn()
             mCheckBoxColumn.HeaderText = ""
@@ -87,42 +87,42 @@ Public Class WarehouseTransferList
             DataGridView1.Columns(5).Width = 70
             DataGridView1.Columns(5).ReadOnly = True
 
-            DataGridView1.Columns(5).Name = "source_location_reference"
-            DataGridView1.Columns(5).HeaderText = "Origen"
-            DataGridView1.Columns(5).DataPropertyName = "source_location_reference"
-            DataGridView1.Columns(5).Width = 70
-            DataGridView1.Columns(5).ReadOnly = True
-
-            DataGridView1.Columns(6).Name = "destination_location_reference"
-            DataGridView1.Columns(6).HeaderText = "Destino"
-            DataGridView1.Columns(6).DataPropertyName = "destination_location_reference"
+            DataGridView1.Columns(6).Name = "source_location_reference"
+            DataGridView1.Columns(6).HeaderText = "Origen"
+            DataGridView1.Columns(6).DataPropertyName = "source_location_reference"
             DataGridView1.Columns(6).Width = 70
             DataGridView1.Columns(6).ReadOnly = True
 
-            DataGridView1.Columns(7).Name = "date_created"
-            DataGridView1.Columns(7).HeaderText = "Creacion"
-            DataGridView1.Columns(7).DataPropertyName = "date_created"
+            DataGridView1.Columns(7).Name = "destination_location_reference"
+            DataGridView1.Columns(7).HeaderText = "Destino"
+            DataGridView1.Columns(7).DataPropertyName = "destination_location_reference"
             DataGridView1.Columns(7).Width = 70
             DataGridView1.Columns(7).ReadOnly = True
 
-            DataGridView1.Columns(8).Name = "comments"
-            DataGridView1.Columns(8).HeaderText = "Comentarios"
-            DataGridView1.Columns(8).DataPropertyName = "comments"
+            DataGridView1.Columns(8).Name = "date_created"
+            DataGridView1.Columns(8).HeaderText = "Creacion"
+            DataGridView1.Columns(8).DataPropertyName = "date_created"
             DataGridView1.Columns(8).Width = 70
             DataGridView1.Columns(8).ReadOnly = True
 
-            DataGridView1.Columns(9).Name = "user_fullname"
-            DataGridView1.Columns(9).HeaderText = "CreadoPor"
-            DataGridView1.Columns(9).DataPropertyName = "user_fullname"
+            DataGridView1.Columns(9).Name = "comments"
+            DataGridView1.Columns(9).HeaderText = "Comentarios"
+            DataGridView1.Columns(9).DataPropertyName = "comments"
             DataGridView1.Columns(9).Width = 70
             DataGridView1.Columns(9).ReadOnly = True
 
-
-            DataGridView1.Columns(10).Name = "subsatatus_name"
-            DataGridView1.Columns(10).HeaderText = "subsatatus"
-            DataGridView1.Columns(10).DataPropertyName = "subsatatus_name"
+            DataGridView1.Columns(10).Name = "user_fullname"
+            DataGridView1.Columns(10).HeaderText = "CreadoPor"
+            DataGridView1.Columns(10).DataPropertyName = "user_fullname"
             DataGridView1.Columns(10).Width = 70
             DataGridView1.Columns(10).ReadOnly = True
+
+
+            DataGridView1.Columns(11).Name = "substatus_name"
+            DataGridView1.Columns(11).HeaderText = "subsatatus"
+            DataGridView1.Columns(11).DataPropertyName = "subsatatus_name"
+            DataGridView1.Columns(11).Width = 70
+            DataGridView1.Columns(11).ReadOnly = True
 
             DataGridView1.DataSource = _result.Tables(0)
 
