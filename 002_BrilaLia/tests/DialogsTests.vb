@@ -79,6 +79,15 @@ Public Class DialogsTests
         DirectCast(Find(f, name), Button).PerformClick()
     End Sub
 
+    ''' <summary>Clicks the button; a message box that it opens (Mono's has no name), such as "Sin resultados", is closed with OK.</summary>
+    Friend Shared Sub ClickClosingBoxes(f As Form, name As String)
+        Dim boxes As New Timer With {.Interval = 150}
+        AddHandler boxes.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(m) m.Name = "" AndAlso m.Visible AndAlso Not m.IsMdiContainer).ToList().ForEach(Sub(m) m.DialogResult = DialogResult.OK)
+        boxes.Start()
+        Click(f, name)
+        boxes.Stop()
+    End Sub
+
     ''' <summary>A key pressed on the control as the message loop hands it on: first the forms' command keys, then KeyDown.</summary>
     Friend Shared Sub PressKey(c As Control, key As Keys)
         Dim m As Message = Message.Create(c.Handle, &H100, New IntPtr(key), IntPtr.Zero)

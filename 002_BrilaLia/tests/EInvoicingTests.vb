@@ -205,6 +205,15 @@ Public Class EInvoicingTests
     End Sub
 
     <Fact>
+    Public Sub NcMasivaCreditsAnInvoiceOfTwoUnitsForItsTotal()
+        Dim ref = "NCM-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
+        Aplicar("NC MASIVA", ref, Function() CreditNote(soid) IsNot Nothing)
+        Assert.EndsWith(" 238.0000", CreditNote(soid))
+    End Sub
+
+    <Fact>
     Public Sub ExportacionPdfWritesTheInvoicePdfOrAZipOfThem()
         Dim refs = {"PDF1-" & Tag, "PDF2-" & Tag}
         Dim soids = SearchableOrders(refs)

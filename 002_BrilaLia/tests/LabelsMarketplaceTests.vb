@@ -162,6 +162,26 @@ Public Class LabelsMarketplaceTests
     End Sub
 
     <Fact>
+    Public Sub SalidasXAlmacenFindsTheOrdersOfEveryShippingTypePicked()
+        LogIn()
+        Dim orders = {NewOrder("MEL Distribution", False), NewOrder("MEL Distribution", False)}
+        Dim types = {"tipoA" & orders(0), "tipoB" & orders(1)}
+        For i = 0 To 1
+            Db("UPDATE sale_order_header SET shipping_type = @p1 WHERE sale_order_id = @p0", orders(i), types(i))
+        Next
+        Screen("WarehouseDeliveryOrderListByWarehouse", False).Dispose() ' a new one lists the new shipping types as it loads
+        Dim f = Screen("WarehouseDeliveryOrderListByWarehouse")
+        Dim list As Telerik.WinControls.UI.RadListControl = Ctl(f, "cbshippingtype")
+        list.ClearSelected()
+        For i = 0 To list.Items.Count - 1
+            If types.Contains(CStr(list.Items(i).Value)) Then list.SetSelected(i, True)
+        Next
+        Ctl(f, "SearchTxt").Text = orders(0) & "," & orders(1)
+        DialogsTests.ClickClosingBoxes(f, "Button3")
+        Assert.Equal(2, DirectCast(Ctl(f, "DataGridView1"), DataGridView).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub SalidasPrintsThePickTicketAndTheLabel()
         LogIn()
         Dim order = NewOrder("MEL Distribution")

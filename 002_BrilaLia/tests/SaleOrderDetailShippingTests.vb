@@ -113,6 +113,21 @@ Public Class SaleOrderDetailShippingTests
     End Sub
 
     <Fact>
+    Public Sub BitacoraVentasOverTwoDaysFindsTheLineAddedOnTheLastDay()
+        Dim so = NewOrder()
+        Using b As New BitacoraVentas
+            b.Show()
+            DirectCast(Ctl(b, "CustomerIdLB"), ListBox).ClearSelected()
+            Ctl(b, "SearchTxt").Text = CStr(so)
+            DirectCast(Ctl(b, "chb_FilterByDate"), Telerik.WinControls.UI.RadCheckBox).Checked = True
+            DirectCast(Ctl(b, "DateTimePicker1"), DateTimePicker).Value = Today.AddDays(-1)
+            DirectCast(Ctl(b, "DateTimePicker2"), DateTimePicker).Value = Today
+            DialogsTests.ClickClosingBoxes(b, "Button3")
+            Assert.Contains(DirectCast(Ctl(b, "DataGridView1"), DataGridView).Rows.Cast(Of DataGridViewRow), Function(r) CInt(r.Cells("sale_order_id").Value) = so)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PaymentAndCarrierDialogsChangeTheOrder()
         Dim so = NewOrder()
         Dim payment As String = "", carrier As String = ""
