@@ -29,9 +29,9 @@ Public Class MenuScreensTests
     ''' Logs in a warehouse 1 user (allowed to handle returns) as MDIParent1 starts, clicks the menu item (runs its handler) and hands its
     ''' screen to act; the main window is closed after.
     ''' </summary>
-    Private Sub FromMenu(handler As String, screen As String, act As Action(Of Form))
+    Private Sub FromMenu(handler As String, screen As String, act As Action(Of Form), Optional inventario As Integer = 0)
         Dim user = tag & "U" & New Random().Next(1000, 9999).ToString()
-        Exec("INSERT INTO `user` (user_name, user_fullname, email, password, warehouse_id, active, warehouse_returns) VALUES (@p0, 'Prueba MNU', @p1, 'clave', 1, 1, 1)", user, user & "@x.co")
+        Exec("INSERT INTO `user` (user_name, user_fullname, email, password, warehouse_id, active, warehouse_returns, warehouse_inventario) VALUES (@p0, 'Prueba MNU', @p1, 'clave', 1, 1, 1, @p2)", user, user & "@x.co", inventario)
         Dim mdi As Form = Nothing
         Try
             act(DialogsTests.OpenFromMenu(user, "clave", handler, screen, mdi))
@@ -146,6 +146,22 @@ Public Class MenuScreensTests
                                            Assert.Equal(7D, CDec(Grid(f).Rows(0).Cells(s.Item3).Value))
                                        End Sub)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub The_inventory_list_saves_a_product_name_edited_in_its_grid()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, codebar, active) VALUES (@p0, 'Prueba', @p0, 1)", tag & "N")
+        Exec("INSERT INTO product_location (product_id, location_id, quantity) VALUES (@p0, 4, 7)", p)
+        FromMenu("VentasInventarioenuItem_Click", "WarehouseInventoryList", Sub(f)
+                                                                             Ctl(Of TextBox)(f, "SearchTxt").Text = tag & "N"
+                                                                             DialogsTests.Click(f, "Button3")
+                                                                             Grid(f).Rows(0).Cells("chk").Value = True
+                                                                             Grid(f).Rows(0).Cells("product_name").Value = "Prueba editada"
+                                                                             Pick(f, "ActionMerchantCB", "ActualizarOtros")
+                                                                             DialogsTests.Answer(Yes, MsgOk)
+                                                                             DialogsTests.Click(f, "Button2")
+                                                                         End Sub, inventario:=1)
+        Assert.Equal("Prueba editada", DialogsTests.Db("SELECT product_name FROM product WHERE product_id = @p0", p))
     End Sub
 
     <Fact>
