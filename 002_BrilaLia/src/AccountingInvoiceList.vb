@@ -66,7 +66,7 @@ Public Class AccountingInvoiceList
             If dateQlsInit = dateQlsEnd Then
                 myQls.CommandText = myQls.CommandText & " AND (a.reception_date like '%" & dateQlsInit & "%')"
             Else
-                myQls.CommandText = myQls.CommandText & " AND (a.reception_date between '" & dateQlsInit & "' AND '" & dateQlsEnd & "')"
+                myQls.CommandText = myQls.CommandText & " AND (a.reception_date between '" & dateQlsInit & "' AND '" & dateQlsEnd & " 23:59:59')"
             End If
         End If
         myQls.CommandText = myQls.CommandText & "ORDER BY a.reception_date DESC"
@@ -282,7 +282,7 @@ Public Class AccountingInvoiceList
             If dateQlsInit = dateQlsEnd Then
                 myQls.CommandText = myQls.CommandText & " AND (a.date_created like '%" & dateQlsInit & "%')"
             Else
-                myQls.CommandText = myQls.CommandText & " AND (a.date_created between '" & dateQlsInit & "' AND '" & dateQlsEnd & "')"
+                myQls.CommandText = myQls.CommandText & " AND (a.date_created between '" & dateQlsInit & "' AND '" & dateQlsEnd & " 23:59:59')"
             End If
         End If
         myQls.CommandText = myQls.CommandText & " ORDER BY a.id DESC"

@@ -133,7 +133,7 @@ Public Class WarehouseDeliveryOrderList
             .SelectedIndex = 0
         End With
 
-        ' With the end set to tomorrow, the BETWEEN search covers every line added today.
+        ' With the end set to tomorrow, the date range search covers every line added today.
         DateTimePicker1.Value = DateTime.Now.AddDays(0)
         DateTimePicker2.Value = DateTime.Now.AddDays(1)
 
@@ -502,9 +502,7 @@ soh.shipping_type
                 ' date_add.
                 cmd_SO.CommandText += " AND sod.date_add like '%" + _dateStartFormated + "%'"
             Else
-                ' BETWEEN on bare dates reads the end as midnight, so lines added later on the end
-                ' day fall outside the range.
-                cmd_SO.CommandText += " AND sod.date_add between '" + _dateStartFormated + "' AND '" + _dateEndFormated + "'"
+                cmd_SO.CommandText += " AND sod.date_add >= '" + _dateStartFormated + "' AND sod.date_add < DATE_ADD('" + _dateEndFormated + "', INTERVAL 1 DAY)"
             End If
         Else
             ' Without the date filter, only lines added in the last two months are searched.

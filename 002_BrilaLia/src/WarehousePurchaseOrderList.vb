@@ -98,14 +98,12 @@ Public Class WarehousePurchaseOrderList
         End If
         '-BUSCA SI HAY RANGO DE FECHA PARA AGREGAR AL QUERY
         If (startdate <> "0" And enddate <> "0") Then
-            ' For a single day, LIKE on the date text matches any time on that day. BETWEEN with
-            ' plain date strings compares against midnight, so the default today-to-tomorrow range
-            ' covers all of today. If date_add holds a time, rows on the end date itself count
-            ' only at exactly 00:00:00.
+            ' For a single day, LIKE on the date text matches any time on that day. A range takes in
+            ' the whole end day.
             If startdate = enddate Then
                 cmd.CommandText = cmd.CommandText & " AND a.date_add like '%" & startdate & "%'"
             Else
-                cmd.CommandText = cmd.CommandText & " AND a.date_add between '" & startdate & "' AND '" & enddate & "'"
+                cmd.CommandText = cmd.CommandText & " AND a.date_add >= '" & startdate & "' AND a.date_add < DATE_ADD('" & enddate & "', INTERVAL 1 DAY)"
             End If
         End If
         cmd.CommandText = cmd.CommandText & " ORDER BY a.date_add DESC"
