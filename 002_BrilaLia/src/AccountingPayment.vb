@@ -330,11 +330,14 @@ Public Class AccountingPayment
         Dim creditNoteId As Integer = 0
 
         If _valData() Then
+            If Not Decimal.TryParse(payTXT.Text, pay) Then
+                MsgBox("El monto no es un numero valido", MsgBoxStyle.Information, "Aviso")
+                Exit Sub
+            End If
             ' Invoices are written before the amount check below. A rejected overpayment still
             ' leaves them saved.
             _saveInvoice()
 
-            pay = Convert.ToDecimal(payTXT.Text)
             am = Convert.ToDecimal(AmountTXT.Text)
             ' A negative balance means the payment exceeds the total and is refused. A balance of
             ' 0 marks the paynote paid (status 3). A positive balance leaves it at status 1 from
