@@ -570,7 +570,7 @@ Public Class AccountingInvoiceList
         ' The name uses the zero-padded date and time to the second. For example, 5 March 2024
         ' at 14:07:12 gives "SOlisting_20240305140712.txt". File.CreateText overwrites an existing
         ' file of that name, and the credit-note export uses its own prefix.
-        Dim sw As System.IO.StreamWriter = System.IO.File.CreateText(path & "\SOlisting_" & dateExport.ToString("yyyyMMddHHmmss") & ".txt")
+        Using sw As System.IO.StreamWriter = System.IO.File.CreateText(path & "\SOlisting_" & dateExport.ToString("yyyyMMddHHmmss") & ".txt")
         Dim sep = ";" : Dim colCount = DataGridView1.Columns.Count - 1 : Dim colHead, colData As String
         If True Then ' export the column headers first 
             colHead = ""
@@ -593,7 +593,7 @@ Public Class AccountingInvoiceList
                 sw.WriteLine(colData)
             End If
         Next
-        sw.Close()
+        End Using
         MsgBox("Se exporto correctamente")
         Process.Start("C:\MerchantExportCOL") ' this part optional opens folder 
     End Sub
