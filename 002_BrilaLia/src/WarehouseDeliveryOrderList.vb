@@ -908,7 +908,7 @@ soh.shipping_type
                 ' For customers 27, 87 and 86, a count above 1 turns the count cell orange-red.
                 ' Through the column binding, that count is count_items_2.
                 If DataGridView1.Rows(e.RowIndex).Cells("customer_id").Value = "27" Or DataGridView1.Rows(e.RowIndex).Cells("customer_id").Value = "87" Or DataGridView1.Rows(e.RowIndex).Cells("customer_id").Value = "86" Then
-                    If DataGridView1.Rows(e.RowIndex).Cells("count_items").Value > 1 Then
+                    If Not IsDBNull(DataGridView1.Rows(e.RowIndex).Cells("count_items").Value) AndAlso DataGridView1.Rows(e.RowIndex).Cells("count_items").Value > 1 Then
                         DataGridView1.Rows(e.RowIndex).Cells("count_items").Style.BackColor = Color.OrangeRed
                     Else
                         DataGridView1.Rows(e.RowIndex).Cells("count_items").Style.BackColor = Color.White
