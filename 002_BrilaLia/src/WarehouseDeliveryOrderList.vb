@@ -991,7 +991,11 @@ soh.shipping_type
 
                     Select Case row.Cells("customer_id").Value
                         Case 27, 87, 86
-                            _carrier = row.Cells("carrier_name").Value
+                            If IsDBNull(row.Cells("carrier_name").Value) Then
+                                _carrier = ""
+                            Else
+                                _carrier = row.Cells("carrier_name").Value
+                            End If
                             ' Printing happens only when the download returns True.
                             If ModelWarehouse._download_MLLabel_BETA(sale_order_id, _shipping_id_number,
                                         row.Cells("product_id").Value, row.Cells("seller_sku").Value,
