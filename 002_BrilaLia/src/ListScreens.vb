@@ -34,14 +34,14 @@ Module ListScreens
     End Sub
 
     ''' <summary>
-    ''' Writes the checked rows, ";"-separated with a header line, to C:\MerchantExportCOL\name_MDm.txt
-    ''' (month, day, minute) and returns the file's path.
+    ''' Writes the checked rows, ";"-separated with a header line, to C:\MerchantExportCOL\name_yyyyMMddHHmmss.txt
+    ''' and returns the file's path.
     ''' </summary>
     Public Function _ExportChecked(grid As DataGridView, name As String) As String
         Dim folder As String = "C:\MerchantExportCOL"
         If Not Directory.Exists(folder) Then Directory.CreateDirectory(folder)
         Dim d As Date = Date.Now
-        Dim file As String = folder & "\" & name & "_" & d.Month & d.Day & d.Minute & ".txt"
+        Dim file As String = folder & "\" & name & "_" & d.ToString("yyyyMMddHHmmss") & ".txt"
         Dim cols = grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.Name <> "chk").ToList
         Using w As New StreamWriter(file)
             w.WriteLine(String.Join(";", cols.Select(Function(c) c.Name)))

@@ -310,10 +310,10 @@ Public Class PurchaseOrderList
         End If
 
         Dim archivo As System.IO.StreamWriter
-        ' The name joins the month, day and minute without padding. For example, month 1, day 12,
-        ' minute 5 gives "purchaselist_1125.txt". CreateText overwrites a file that already has
-        ' the same name.
-        archivo = System.IO.File.CreateText(ruta & "\purchaselist_" & fech.Month & fech.Day & fech.Minute & ".txt")
+        ' The name holds the padded year, month, day, hour, minute and second. For example, 12
+        ' January 2024 at 09:05:00 gives "purchaselist_20240112090500.txt". CreateText overwrites a
+        ' file that already has the same name.
+        archivo = System.IO.File.CreateText(ruta & "\purchaselist_" & fech.ToString("yyyyMMddHHmmss") & ".txt")
 
         'CREAR ENCABEZADO
         Dim sepColumn As String = ";"

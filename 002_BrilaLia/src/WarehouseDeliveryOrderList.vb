@@ -1226,10 +1226,10 @@ soh.shipping_type
             System.IO.Directory.CreateDirectory(carpeta)
         End If
 
-        ' The name uses month, day and minute, without padding and without the hour. For example,
-        ' month 3, day 7, minute 45 gives picking_3745.txt. CreateText replaces an existing file
-        ' of the same name.
-        Dim w As IO.StreamWriter = IO.File.CreateText(carpeta & "\picking_" & dia.Month & dia.Day & dia.Minute & ".txt")
+        ' The name uses the padded date and time to the second. For example, 7 March 2024 at
+        ' 14:45:00 gives picking_20240307144500.txt. CreateText replaces an existing file of the
+        ' same name.
+        Dim w As IO.StreamWriter = IO.File.CreateText(carpeta & "\picking_" & dia.ToString("yyyyMMddHHmmss") & ".txt")
         Dim separator = ";"
         Dim maxColindex = DataGridView1.Columns.Count - 1
         Dim colValue As String

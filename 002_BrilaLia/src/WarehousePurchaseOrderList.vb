@@ -256,10 +256,10 @@ Public Class WarehousePurchaseOrderList
         End If
         ' Create a file and write the headers, followed by the content of DataGridView
         Dim fileWriter As System.IO.StreamWriter
-        ' CreateText overwrites an existing file. The name joins month, day and minute without
-        ' padding. For example, month 3, day 5, minute 7 gives purchaselist_357.txt, which repeats
-        ' at minute 7 of every hour that day.
-        fileWriter = System.IO.File.CreateText(exportFolder & "\purchaselist_" & dt.Month & dt.Day & dt.Minute & ".txt")
+        ' CreateText overwrites an existing file. The name holds the padded year, month, day, hour,
+        ' minute and second. For example, 5 March 2024 at 14:07:00 gives
+        ' purchaselist_20240305140700.txt.
+        fileWriter = System.IO.File.CreateText(exportFolder & "\purchaselist_" & dt.ToString("yyyyMMddHHmmss") & ".txt")
         ' Write Columns to the file
         Dim columnCount As Integer = Me.DataGridView1.Columns.Count - 1
 
