@@ -263,7 +263,7 @@ Partial Public Class BitacoraVentas
 
         If DataGridView1.Columns("mediation_status") Is Nothing Then
         Else
-            Dim _mediation_status As String = DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value
+            Dim _mediation_status As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells("mediation_status").Value)
             ' Open claims and disputes show red and closed ones yellow. Returns in either state
             ' show blue, and any other value shows white.
             If _mediation_status = "claim_opened" Or _mediation_status = "dispute_opened" Then
