@@ -37,10 +37,10 @@ Partial Public Class BitacoraVentas
             Directory.CreateDirectory(path)
         End If
 
-        ' The name uses only month, day and minute with no padding. January 12 at minute 5 and
-        ' November 2 at minute 5 both give "bitacora_ventas_1125.txt". This StreamWriter
-        ' constructor overwrites an existing file, so the later export replaces the earlier one.
-        Dim objWriter As New System.IO.StreamWriter(path + "\bitacora_ventas_" & myDate.Month & myDate.Day & myDate.Minute & ".txt")
+        ' The name holds the padded year, month, day, hour, minute and second. For example, 12
+        ' January 2024 at 09:05:00 gives "bitacora_ventas_20240112090500.txt". This StreamWriter
+        ' constructor overwrites an existing file.
+        Dim objWriter As New System.IO.StreamWriter(path + "\bitacora_ventas_" & myDate.ToString("yyyyMMddHHmmss") & ".txt")
 
         separator = ";"
 

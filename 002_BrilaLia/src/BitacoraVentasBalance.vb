@@ -564,10 +564,9 @@ Public Class BitacoraVentasBalance
     End Sub
 
     ''' <summary>
-    ''' Exports only ticked rows and only visible columns, separated by ';'. The file name joins
-    ''' month, day and minute without padding or hour: month 3, day 14, minute 5 gives "3145". An
-    ''' export in the same minute of another hour therefore reuses the name, and the StreamWriter
-    ''' overwrites that file.
+    ''' Exports only ticked rows and only visible columns, separated by ';'. The file name holds
+    ''' the padded year, month, day, hour, minute and second: 14 March 2024 at 09:05:00 gives
+    ''' "20240314090500". The StreamWriter overwrites an existing file of that name.
     ''' </summary>
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim dt As DateTime = DateTime.Now
@@ -575,7 +574,7 @@ Public Class BitacoraVentasBalance
         If Not System.IO.Directory.Exists(dir) Then
             System.IO.Directory.CreateDirectory(dir)
         End If
-        Dim objWriter As New System.IO.StreamWriter(dir & "\bitacora_ventas_balance_" & dt.Month & dt.Day & dt.Minute & ".txt")
+        Dim objWriter As New System.IO.StreamWriter(dir & "\bitacora_ventas_balance_" & dt.ToString("yyyyMMddHHmmss") & ".txt")
         Dim delimiter As String = ";"
         Dim data As String
         ' This is the last column index. A delimiter follows every visible column except this one,

@@ -629,10 +629,9 @@ WHERE 1 = 1 "
         Dim Folder As String = "C:\MerchantExport"
         If (Not IO.Directory.Exists(Folder)) Then IO.Directory.CreateDirectory(Folder)
         Dim objExportDataTable As New MerchantBLLWinForm.Exporta_dt_to_excel
-        ' Month, day and minute are joined without separators, so month 11 day 2 minute 7 and
-        ' month 1 day 12 minute 7 both give "1127". An export in the same minute reuses the same
-        ' name.
-        Dim FilePath As String = Folder & "\cs_bitacora_reembolso_" & fechaexcel.Month & fechaexcel.Day & fechaexcel.Minute & ".xlsx"
+        ' The name holds the padded year, month, day, hour, minute and second. For example, 2
+        ' November 2024 at 14:07:00 gives "cs_bitacora_reembolso_20241102140700.xlsx".
+        Dim FilePath As String = Folder & "\cs_bitacora_reembolso_" & fechaexcel.ToString("yyyyMMddHHmmss") & ".xlsx"
         ' Exports the whole result table, including the hidden and unbound query columns, not what
         ' the grid shows or which rows are checked.
         If objExportDataTable.GeneraExcel(ds_orderlist, FilePath) = False Then
@@ -683,9 +682,9 @@ WHERE 1 = 1 "
             IO.Directory.CreateDirectory(PathFile)
         End If
 
-        ' The name is "Reembolso <id> " followed by month, day, minute and second with no
-        ' separators, so it repeats only within the same second-of-minute pattern.
-        nombreArchivo = PathFile & "\Reembolso " & sale_order_id & " " & FechaArchivo.Month & FechaArchivo.Day & FechaArchivo.Minute & FechaArchivo.Second & ".pdf"
+        ' The name is "Reembolso <id> " followed by the padded year, month, day, hour, minute
+        ' and second, for example "Reembolso 1001 20241102140703.pdf".
+        nombreArchivo = PathFile & "\Reembolso " & sale_order_id & " " & FechaArchivo.ToString("yyyyMMddHHmmss") & ".pdf"
 
 
 
