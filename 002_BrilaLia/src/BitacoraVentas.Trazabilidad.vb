@@ -71,7 +71,7 @@ Partial Public Class BitacoraVentas
         ElseIf inifecha = endfecha Then
             cmd.CommandText &= " AND DATE(" & firstTrace & ") = @ini"
         Else
-            cmd.CommandText &= " AND " & firstTrace & " BETWEEN @ini AND @fin"
+            cmd.CommandText &= " AND DATE(" & firstTrace & ") BETWEEN @ini AND @fin"
         End If
         cmd.Parameters.AddWithValue("@ini", inifecha)
         cmd.Parameters.AddWithValue("@fin", endfecha)

@@ -219,9 +219,7 @@ Public Class BitacoraVentasBalance
             If final_start_date = final_end_date Then
                 query.CommandText = query.CommandText + " AND (a.date_add like '%" + final_start_date + "%')"
             Else
-                ' Both bounds are midnight, so rows later on the end day fall outside; a range
-                ' ending tomorrow covers all of today.
-                query.CommandText = query.CommandText + " AND (a.date_add between '" + final_start_date + "' AND '" + final_end_date + "')"
+                query.CommandText = query.CommandText + " AND (a.date_add >= '" + final_start_date + "' AND a.date_add < DATE_ADD('" + final_end_date + "', INTERVAL 1 DAY))"
             End If
         Else
             ' Even with the date filter off, only the last two months are searched.
