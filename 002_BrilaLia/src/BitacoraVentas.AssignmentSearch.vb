@@ -14,17 +14,17 @@ Partial Public Class BitacoraVentas
         Dim inifecha As String = String.Format("{0:yyyy-MM-dd}", inidate)
         Dim enddate As Date = Convert.ToDateTime(DateTimePicker2.Text)
         Dim endfecha As String = String.Format("{0:yyyy-MM-dd}", enddate)
-        ' Ids are joined as "4,9," and the trailing comma is then cut off, giving "4,9". At least
-        ' one item must be selected, because with none the length passed to Substring is -1 and it
-        ' throws. The supplier and status lists follow the same rule.
+        ' Ids are joined as "4,9," and the trailing comma is then cut off, giving "4,9". With no
+        ' item selected the string stays empty and no filter is added for that list. The supplier
+        ' and status lists follow the same rule.
         Dim customee As String = CustomerIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("customer_id") & ",")
-        customee = customee.Substring(0, customee.Length - 1)
+        customee = customee.Substring(0, Math.Max(0, customee.Length - 1))
         Dim supplier As String = SupplierIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("supplier_id") & ",")
-        supplier = supplier.Substring(0, supplier.Length - 1)
+        supplier = supplier.Substring(0, Math.Max(0, supplier.Length - 1))
         Dim statuss As String = StatusIdLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("sale_order_status_id") & ",")
-        statuss = statuss.Substring(0, statuss.Length - 1)
+        statuss = statuss.Substring(0, Math.Max(0, statuss.Length - 1))
         Dim statuuss As String = ChannelStatusLB.SelectedItems.Aggregate("", Function(current, SelectItems) current & SelectItems("status_name") & "','")
-        statuuss = statuuss.Substring(0, statuuss.Length - 2)
+        statuuss = statuuss.Substring(0, Math.Max(0, statuuss.Length - 2))
         ' The selected value is converted to Integer at run time, so it must be numeric. A value
         ' of 0 skips the order type filter.
         Dim stypeS As Integer = OrderTypeCB.SelectedValue.ToString()
