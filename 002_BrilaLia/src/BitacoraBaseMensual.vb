@@ -34,7 +34,7 @@ Public Class BitacoraBaseMensual
                            "WHERE 1=1 " &
                            "AND (sale_order_type_id in (1,3)) " &
                            "AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) " &
-                           "GROUP BY customer_name " &
+                           "GROUP BY customer_id,customer_name " &
                            "ORDER BY 2;;"
 
         Dim ds_channel_list As DataSet = _GetDataSet(_list_query, "ds_channel_list")

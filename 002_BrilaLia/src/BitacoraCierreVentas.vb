@@ -16,7 +16,7 @@ Public Class BitacoraCierreVentas
 
         'Start Customer List
         Dim sqlcomm3 As New MySqlCommand
-        sqlcomm3.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+        sqlcomm3.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id,customer_name ORDER BY 2;"
         Dim DS_ChannelList = ModelMain._GetDataSet(sqlcomm3, "ds_channel_list")
         With CustomerIdLB
             .DataSource = DS_ChannelList.Tables(0)

@@ -22,7 +22,7 @@ Public Class BitacoraFinanzas
         Dim _ChannelCommand As New MySqlCommand
         ' Customers are limited to sale order types 1 and 3 with orders added in the last month. A
         ' customer with no recent orders cannot be picked here.
-        _ChannelCommand.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+        _ChannelCommand.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id,customer_name ORDER BY 2;"
         Dim ds_customer_list As DataSet = _GetDataSet(_ChannelCommand, "ds_customer_list")
         With CustomerIdLB
             .DataSource = ds_customer_list.Tables(0)

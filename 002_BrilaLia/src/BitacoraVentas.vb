@@ -23,8 +23,8 @@ Partial Public Class BitacoraVentas
         'Carga canales
         Dim myCommand2 = New MySqlCommand()
         ' Lists only channels with order types 1 or 3 added in the last month, so a channel with
-        ' no recent orders is missing from the filter. GROUP BY keeps one row per channel name.
-        myCommand2.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+        ' no recent orders is missing from the filter. GROUP BY keeps one row per channel.
+        myCommand2.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id,customer_name ORDER BY 2;"
         Dim ds_2 As DataSet = _GetDataSet(myCommand2, "ds_channel_list")
         With CustomerIdLB
             .DataSource = ds_2.Tables(0)

@@ -24,9 +24,9 @@ Public Class BitacoraVentasBalance
 
         Dim query5 As New MySqlCommand
         ' Only customers with order type 1 or 3 and an order added within the last month are
-        ' listed, one row per customer name. Others cannot be picked, although the search itself
+        ' listed, one row per customer. Others cannot be picked, although the search itself
         ' is not limited this way.
-        query5.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+        query5.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id,customer_name ORDER BY 2;"
         Dim ds_channel_list As DataSet = _GetDataSet(query5, "ds_channel_list")
         With CustomerIdLB
             .DataSource = ds_channel_list.Tables(0)

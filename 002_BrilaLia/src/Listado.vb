@@ -27,7 +27,7 @@ Public Class Listado
 	                                c.customer_name 
                                 FROM merchant_filter_customer_id as a
                                 INNER JOIN customer as c on (c.customer_id = a.customer_id)
-                                GROUP BY c.customer_name 
+                                GROUP BY c.customer_id,c.customer_name 
                                 ORDER BY 2;"
         ds_channel_list = _GetDataSet(_Command, "ds_channel_list")
         With CustomerIdLB

@@ -22,8 +22,8 @@ Public Class PurchaseSaleOrderList
 
         Dim the_sqlcommand_3 As MySqlCommand = New MySqlCommand
         ' Row 0 means every customer, because the search skips the customer filter when the id is
-        ' 0. The list is grouped by customer_name, so each name appears once.
-        the_sqlcommand_3.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) GROUP BY customer_name ORDER BY 2;"
+        ' 0. The list is grouped by customer_id and customer_name, so each customer appears once.
+        the_sqlcommand_3.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) GROUP BY customer_id,customer_name ORDER BY 2;"
         Dim ds_sale_channel_list As DataSet = _GetDataSet(the_sqlcommand_3, "ds_channel_list")
         With CustomerIdCB
             .DataSource = ds_sale_channel_list.Tables(0)

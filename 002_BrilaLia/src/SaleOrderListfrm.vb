@@ -29,8 +29,8 @@ Public Class SaleOrderListfrm
 
         cmd = New MySqlConnector.MySqlCommand
         ' Lists only customers that appear on sale_order_type_id = 1 rows of the view. GROUP BY
-        ' customer_name gives one entry per name.
-        cmd.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getOrderlistSalidasMenudeo WHERE 1=1 AND (sale_order_type_id = 1) GROUP BY customer_name ORDER BY 2;"
+        ' customer_id, customer_name gives one entry per customer.
+        cmd.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getOrderlistSalidasMenudeo WHERE 1=1 AND (sale_order_type_id = 1) GROUP BY customer_id,customer_name ORDER BY 2;"
         dsCustomer = _GetDataSet(cmd, "ds_channel_list")
         With CustomerIdCB
             .DataSource = dsCustomer.Tables(0)

@@ -6,7 +6,7 @@ Public Class TrackingLog
     Dim mySqlCommand As New MySqlCommand
 
 
-    mySqlCommand.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_name ORDER BY 2;"
+    mySqlCommand.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) AND (date_add>=CURDATE() + INTERVAL '-1' MONTH) GROUP BY customer_id,customer_name ORDER BY 2;"
     Dim ds_customer_list As DataSet = _GetDataSet(mySqlCommand, "ds_customer_list")
     With CustomerIdLB
       .DataSource = ds_customer_list.Tables(0)

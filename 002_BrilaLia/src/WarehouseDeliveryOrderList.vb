@@ -52,9 +52,9 @@ Public Class WarehouseDeliveryOrderList
         Dim dt_merchant_actions_01 As New DataTable
         Dim dt_nameorder_type As New DataTable
 
-        ' Customers come from sale order types 1 and 3 and are grouped by name, so customers
-        ' sharing a name show once.
-        cmd_filters.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) /*AND (date_add>=CURDATE() + INTERVAL '-1' MONTH)*/ GROUP BY customer_name ORDER BY 2;"
+        ' Customers come from sale order types 1 and 3 and are grouped by id and name, so each
+        ' customer shows once.
+        cmd_filters.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) /*AND (date_add>=CURDATE() + INTERVAL '-1' MONTH)*/ GROUP BY customer_id,customer_name ORDER BY 2;"
         dt_Customer = ModelMain._GetDataTable(cmd_filters)
 
         With CustomerIdLB

@@ -17,7 +17,7 @@ Partial Public Class WarehouseDeliveryOrderListByWarehouse
         Dim my_command As New MySqlCommand
 
         Dim ds_channel_list As DataSet
-        my_command.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) /*AND (date_add>=CURDATE() + INTERVAL '-1' MONTH)*/ GROUP BY customer_name ORDER BY 2;"
+        my_command.CommandText = "SELECT 0 AS 'customer_id', '--Todos--' AS 'customer_name' UNION SELECT customer_id,customer_name FROM v_getSaleOrderHeaderList WHERE 1=1 AND (sale_order_type_id in (1,3)) /*AND (date_add>=CURDATE() + INTERVAL '-1' MONTH)*/ GROUP BY customer_id,customer_name ORDER BY 2;"
         ds_channel_list = _GetDataSet(my_command, "ds_channel_list")
 
         With CustomerIdLB
