@@ -94,7 +94,7 @@ Partial Public Class BitacoraVentasCS
                         If user("sales_reinvoicing") = 1 Then
                             desc = "items[" & indice & "][description]=" & WebUtility.UrlEncode(order_ref & "_" & sale_id & "_" & product_name)
                         Else
-                            desc = "items[" & indice & "][description]=" & order_ref & "_" & product_name
+                            desc = "items[" & indice & "][description]=" & WebUtility.UrlEncode(order_ref & "_" & product_name)
                         End If
                         aprice = "items[" & indice & "][price]=" & product_price
                         adisc = "items[" & indice & "][discount]=0"
@@ -273,9 +273,9 @@ Partial Public Class BitacoraVentasCS
                 Dim stockspray = "items[0][stock_id]=" & Category
                 Dim desc As String
                 If user("sales_reinvoicing") = 1 Then
-                    desc = "items[0][description]=" & order_ref & "_" & sale_id & "_" & lrow.Cells("product_name").Value
+                    desc = "items[0][description]=" & WebUtility.UrlEncode(order_ref & "_" & sale_id & "_" & lrow.Cells("product_name").Value)
                 Else
-                    desc = "items[0][description]=" & order_ref & "_" & lrow.Cells("product_name").Value
+                    desc = "items[0][description]=" & WebUtility.UrlEncode(order_ref & "_" & lrow.Cells("product_name").Value)
                 End If
 
                 Dim aprice = "items[0][price]=" & product_price
