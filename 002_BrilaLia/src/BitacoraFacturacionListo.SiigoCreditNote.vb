@@ -446,8 +446,8 @@ Partial Public Class BitacoraFacturacionListo
             it.description = r.Cells("Description").Value.ToString()
             ' CInt rounds half to even, so a quantity of 2.5 becomes 2 and 3.5 becomes 4.
             it.quantity = CInt(Convert.ToDouble(r.Cells("item_quantity").Value))
-            ' The line price is the tax-inclusive total from the grid.
-            it.price = Convert.ToDouble(r.Cells("total_price_tax_inc").Value)
+            ' The price is the tax-inclusive unit price; Siigo multiplies it by the quantity.
+            it.price = Convert.ToDouble(r.Cells("unit_price_tax_inc").Value)
             it.discount = 0
             it.transport = Nothing
             listaItems.Add(it)
