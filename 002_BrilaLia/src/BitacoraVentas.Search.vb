@@ -205,6 +205,7 @@ Partial Public Class BitacoraVentas
                 Telerik.WinControls.RadMessageBox.Show(
                     "La fecha final debe ser posterior a la inicial.",
                     "Fecha incorrecta", MessageBoxButtons.OK, Telerik.WinControls.RadMessageIcon.Error)
+                MDIParent1.MDIMessage_lbl.Text = "..."
                 Exit Sub
             End If
         Else
@@ -258,6 +259,7 @@ Partial Public Class BitacoraVentas
         ' caption reflects the empty result.
         If totrows <= 0 Then
             GroupBox2.Text = "Resultado: 0"
+            MDIParent1.MDIMessage_lbl.Text = "..."
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
             Exit Sub
         End If

@@ -81,6 +81,7 @@ Partial Public Class BitacoraVentas
         Dim rows As Integer = ds.Tables(0).Rows.Count
         If rows <= 0 Then
             GroupBox2.Text = "Resultado: 0"
+            MDIParent1.MDIMessage_lbl.Text = "..."
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
             Return
         End If

@@ -175,6 +175,7 @@ Public Class BitacoraVentasBalance
                 DateTimePicker1.Value = Today
                 DateTimePicker2.Value = Today
                 MsgBox("La fecha final debe ser posterior a la inicial.")
+                MDIParent1.MDIMessage_lbl.Text = "..."
                 Return
             End If
         Else
@@ -525,6 +526,7 @@ Public Class BitacoraVentasBalance
             ' The grid is left with no columns, and TXTTotalAmount keeps the previous search's
             ' total.
             Me.GroupBox2.Text = "Resultado: 0"
+            MDIParent1.MDIMessage_lbl.Text = "..."
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
         End If
     End Sub

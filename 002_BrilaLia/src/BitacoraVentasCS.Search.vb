@@ -251,6 +251,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
                 DateTimePicker1.Value = Today
                 DateTimePicker2.Value = Today
                 RadMessageBox.Show("La fecha final debe ser posterior a la inicial.", "Fecha incorrecta", MessageBoxButtons.OK, RadMessageIcon.Error)
+                MDIParent1.MDIMessage_lbl.Text = "..."
                 Return
             End If
         Else
@@ -338,11 +339,13 @@ GROUP BY PP.sale_order_id),0))                                                AS
         If IsNothing(rs) Then
             NumberOfSO = 0
             GroupBox2.Text = "Resultado: 0"
+            MDIParent1.MDIMessage_lbl.Text = "..."
             MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
         Else
             NumberOfSO = rs.Rows.Count
             If NumberOfSO <= 0 Then
                 GroupBox2.Text = "Resultado: 0"
+                MDIParent1.MDIMessage_lbl.Text = "..."
                 MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
             Else
                 GroupBox2.Text = "Resultado: " & NumberOfSO & " registros"
@@ -698,8 +701,8 @@ GROUP BY PP.sale_order_id),0))                                                AS
                 ' uses the names and properties above.
                 DataGridView1.DataSource = rs
 
-                ' Replaces the "Ejecutando query..." text only when rows were found. On an empty
-                ' result the label keeps that text.
+                ' Replaces the "Ejecutando query..." text, as the empty-result and reversed-range
+                ' exits above also do.
                 MDIParent1.MDIMessage_lbl.Text = "..."
 
                 ' The total covers every returned row, not only the checked ones, and it starts at
