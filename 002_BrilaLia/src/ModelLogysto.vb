@@ -351,6 +351,9 @@ Module ModelLogysto
             requestStream2 = response2.GetResponseStream()
             Dim readerxx As IO.StreamReader = New IO.StreamReader(requestStream2)
             Dim datastring2 As String = readerxx.ReadToEnd()
+            requestStream2.Close()
+            readerxx.Close()
+            response2.Close()
 
             ' The tracking label carries TipoOrden so transfers of different types can be told
             ' apart in the track log.
@@ -365,12 +368,9 @@ Module ModelLogysto
             Else
                 retornoApi = True
             End If
-            requestStream2.Close()
-            readerxx.Close()
-            response2.Close()
-
             Return retornoApi
         Catch ex As Net.WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
             _addRequestTrack(jsonSolicitud, ex.ToString, "0", transfer_id, "LOGYSTO OV")
             Dim row_log As String() = New String() {transfer_id, "ERROR", ex.ToString}
             WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row_log)
@@ -518,6 +518,9 @@ Module ModelLogysto
             requestStream2 = response2.GetResponseStream()
             Dim readerxx As IO.StreamReader = New IO.StreamReader(requestStream2)
             Dim datastring2 As String = readerxx.ReadToEnd()
+            requestStream2.Close()
+            readerxx.Close()
+            response2.Close()
 
             ' Tracked under a different label prefix than the other two transfer functions, with
             ' TipoOrden appended.
@@ -531,12 +534,9 @@ Module ModelLogysto
             Else
                 retornoApi = True
             End If
-            requestStream2.Close()
-            readerxx.Close()
-            response2.Close()
-
             Return retornoApi
         Catch ex As Net.WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
             _addRequestTrack(jsonSolicitud, ex.ToString, "0", transfer_id, "ZALT OV")
             Dim row_log As String() = New String() {transfer_id, "ERROR", ex.ToString}
             WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row_log)
@@ -684,6 +684,9 @@ Module ModelLogysto
             requestStream2 = response2.GetResponseStream()
             Dim readerxx As IO.StreamReader = New IO.StreamReader(requestStream2)
             Dim datastring2 As String = readerxx.ReadToEnd()
+            requestStream2.Close()
+            readerxx.Close()
+            response2.Close()
 
             _addRequestTrack(jsonSolicitud, datastring2, "0", transfer_id, "LOGYSTO OV - " + TipoOrden)
 
@@ -695,12 +698,9 @@ Module ModelLogysto
             Else
                 retornoApi = True
             End If
-            requestStream2.Close()
-            readerxx.Close()
-            response2.Close()
-
             Return retornoApi
         Catch ex As Net.WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
             _addRequestTrack(jsonSolicitud, ex.ToString, "0", transfer_id, "LOGYSTO OV")
             Dim row_log As String() = New String() {transfer_id, "ERROR", ex.ToString}
             WarehouseDeliveryOrderListLog.DataGridView1.Rows.Add(row_log)

@@ -483,7 +483,9 @@ Partial Public Class ShippmentList
 
             Dim data As Byte() = Encoding.UTF8.GetBytes(payloadString)
 
-            httpRequest.GetRequestStream().Write(data, 0, data.Count)
+            Using reqStream As Stream = httpRequest.GetRequestStream()
+                reqStream.Write(data, 0, data.Count)
+            End Using
             Dim httpResponse As HttpWebResponse
 
             ' HttpWebRequest throws WebException on an error status, so such replies reach the

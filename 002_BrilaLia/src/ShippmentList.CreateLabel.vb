@@ -57,11 +57,15 @@ Partial Public Class ShippmentList
                             }"
             ' Length is taken from the encoded bytes, not the string, so accented characters are
             ' counted correctly. The tracking number is placed unquoted in the counter array.
-            request.GetRequestStream.Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetBytes(postData).Count)
+            Using reqStream As Stream = request.GetRequestStream()
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(postData), 0, System.Text.Encoding.UTF8.GetBytes(postData).Count)
+            End Using
 
             response = request.GetResponse
             reader = New StreamReader(response.GetResponseStream)
             responseData = reader.ReadToEnd()
+            reader.Close()
+            response.Close()
             Dim objText As String = responseData
 
             Dim el As Modelos.AttributesRespuestaEtiquetaPdf99Minutos = JsonConvert.DeserializeObject(Of Modelos.AttributesRespuestaEtiquetaPdf99Minutos)(objText)
@@ -223,11 +227,15 @@ Partial Public Class ShippmentList
 
             ' Byte count matters here too, because names such as "Público" contain accented
             ' characters.
-            request.GetRequestStream.Write(System.Text.Encoding.UTF8.GetBytes(postDataD), 0, System.Text.Encoding.UTF8.GetBytes(postDataD).Count)
+            Using reqStream As Stream = request.GetRequestStream()
+                reqStream.Write(System.Text.Encoding.UTF8.GetBytes(postDataD), 0, System.Text.Encoding.UTF8.GetBytes(postDataD).Count)
+            End Using
             response = request.GetResponse
             reader = New StreamReader(response.GetResponseStream)
 
             responseData = reader.ReadToEnd()
+            reader.Close()
+            response.Close()
             Dim objText As String = responseData
 
             ' Parsing throws on a non-JSON body, which sends it to the catch even if it contains
