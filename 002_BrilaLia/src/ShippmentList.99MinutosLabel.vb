@@ -456,7 +456,7 @@ Partial Public Class ShippmentList
                         ""receivedId"": """",
                         ""origin"": {
                              ""sender"": " & JsonText(senderName) & ",
-                             ""nameSender"": " & JsonText(senderName) & ",
+                             ""nameSender"": " & JsonText(senderNmValid) & ",
                              ""lastNameSender"": " & JsonText(senderLastName) & ",
                              ""emailSender"":" & JsonText(senderMail) & ",
                              ""phoneSender"": " & JsonText(senderPhone) & ",
