@@ -238,21 +238,20 @@ Partial Public Class ShippmentList
         Dim service As Boolean = False
 
         ' A weight outside every band leaves price at 0, and no quote is added. That includes
-        ' weights below 1, above 200, or between bands such as 5.5. For example, a weight of 12
-        ' prices at 180.
-        If weight >= 1 And weight <= 5 Then
+        ' weights of 0 or less and above 200. For example, a weight of 12 or 5.5 prices at 180.
+        If weight > 0 And weight <= 5 Then
             price = 130
-        ElseIf weight >= 6 And weight <= 20 Then
+        ElseIf weight > 5 And weight <= 20 Then
             price = 180
-        ElseIf weight >= 21 And weight <= 40 Then
+        ElseIf weight > 20 And weight <= 40 Then
             price = 245
-        ElseIf weight >= 41 And weight <= 60 Then
+        ElseIf weight > 40 And weight <= 60 Then
             price = 380
-        ElseIf weight >= 61 And weight <= 100 Then
+        ElseIf weight > 60 And weight <= 100 Then
             price = 530
-        ElseIf weight >= 101 And weight <= 150 Then
+        ElseIf weight > 100 And weight <= 150 Then
             price = 620
-        ElseIf weight >= 151 And weight <= 200 Then
+        ElseIf weight > 150 And weight <= 200 Then
             price = 760
         End If
 
