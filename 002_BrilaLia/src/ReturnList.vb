@@ -676,6 +676,7 @@ skip2:
     ''' columns. Index 1 is id_return and index 11 is date_processing.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = 1 Then
             Dim retId As Integer
 
