@@ -477,9 +477,9 @@ Public Class ReturnList
             Directory.CreateDirectory(filePath)
         End If
 
-        ' The name joins month, day and minute without padding. Month 3, day 14, minute 5 gives
-        ' returns_3145.txt. The same name recurs, and File.CreateText overwrites an existing file.
-        Dim sw As StreamWriter = File.CreateText(filePath + "\returns_" & st_date.Month & st_date.Day & st_date.Minute & ".txt")
+        ' The name holds the padded year, month, day, hour, minute and second. 14 March 2024 at
+        ' 10:05:00 gives returns_20240314100500.txt. File.CreateText overwrites an existing file.
+        Dim sw As StreamWriter = File.CreateText(filePath + "\returns_" & st_date.ToString("yyyyMMddHHmmss") & ".txt")
 
         Dim tmp As String
         Dim delimiter As String = ";"
