@@ -582,6 +582,12 @@ Public Class ReturnList
                             GoTo skip1
                         End If
 
+                        ' A return already at status 5 was put into stock before, so it is left
+                        ' unchanged and its stock is not added twice.
+                        Dim cmd_status As New MySqlCommand("SELECT current_status FROM `return` WHERE id_return = @id_return")
+                        cmd_status.Parameters.AddWithValue("@id_return", retid)
+                        If _execScalar(cmd_status) = 5 Then GoTo skip1
+
                         Dim cmd_loc As New MySqlCommand
                         Dim cmd As New MySqlCommand
 
