@@ -53,6 +53,13 @@ namespace Telerik.WinControls.UI
             handles.Clear();
             base.Dispose(disposing);
         }
+        /// <summary>A message still queued for the form once it is disposed (a mouse move as it closes under the pointer) is
+        /// dropped, as .NET has no window left to take it; Mono hands it on, the read of Handle throws and the application exits.</summary>
+        protected override void WndProc(ref Message m)
+        {
+            if (IsDisposed) return;
+            base.WndProc(ref m);
+        }
         /// <summary>
         /// Mono's DataGridView drops the selected rows on Delete without raising UserDeletingRow and UserDeletedRow, so the
         /// screens' handlers never ask or cancel. Delete on a grid of this form runs DeleteRows as its last KeyDown handler,
