@@ -99,9 +99,9 @@ Public Class LocationFormfrm
             Exit Sub
         End If
 
-        ' No separator is added. Example: aisle "a" with X 1, Y 2, Z 3 gives "a123", which is
-        ' stored as "A123".
-        barcode = pasillo + eje_x + eje_y + eje_z
+        ' A dash separates the parts, so X 1 / Y 23 and X 12 / Y 3 get different barcodes. Example:
+        ' aisle "a" with X 1, Y 2, Z 3 gives "a-1-2-3", which is stored as "A-1-2-3".
+        barcode = pasillo + "-" + eje_x + "-" + eje_y + "-" + eje_z
         sql = $"INSERT INTO `location` (`location_type_id`, `warehouse_id`, `location_name`, `is_scrap`, `is_return`, `pasillo`, `x`, `y`, `z`, `barcode`, `active`) VALUES (@location_type_id, @warehouse_id, @location_name, @is_scrap, @is_return, @pasillo, @x, @y, @z, @barcode, 1);"
         cmd.CommandText = sql
         cmd.Parameters.AddWithValue("@location_type_id", locationtypeid)
