@@ -172,7 +172,7 @@ create table sale_order_refunds (sale_order_refund_id int auto_increment primary
 create table sale_order_warranty (id int auto_increment primary key, sale_order_id int, tracking_number varchar(100), user_id int, date_created datetime default current_timestamp);
 create table sale_order_mediation_customer_service (id int auto_increment primary key, sale_order_id int, reference_order_number varchar(100), status_cs varchar(100), area_cs varchar(100),
   real_reason varchar(255), user_id int, date_created datetime default current_timestamp);
-create table sale_order_folio (sale_order_folio_id int auto_increment primary key, carrier_id int, folio bigint, estatus tinyint default 1, user_id int, date_modified datetime);
+create table sale_order_folio (sale_order_folio_id int auto_increment primary key, carrier_id int, folio bigint, estatus tinyint default 1, user_id int, date_modified datetime, comentarios text);
 create table sale_order_folio_listo (id int auto_increment primary key, serie varchar(20), folio int, id_customer int, invoice_type_id int, estatus tinyint default 1,
   date_created datetime default current_timestamp, unique key (serie, folio, id_customer, invoice_type_id));
 create table sale_order_billing_info (sale_order_id int primary key, person_company varchar(20), doc_type int, doc_number varchar(50), first_name varchar(150),

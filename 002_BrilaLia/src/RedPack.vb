@@ -61,9 +61,10 @@ Public Class RedPack
 
     Private Sub DesbloqueaFolio(ByVal user, ByVal id, ByVal comentarios)
         Dim cmd As New MySqlCommand
-        cmd.CommandText = "update sale_order_folio set estatus=false, user_id=@user_id, date_modified=now() where sale_order_folio_id=@sale_order_folio_id;"
+        cmd.CommandText = "update sale_order_folio set estatus=false, user_id=@user_id, comentarios=@comentarios, date_modified=now() where sale_order_folio_id=@sale_order_folio_id;"
         cmd.Parameters.AddWithValue("@user_id", user)
         cmd.Parameters.AddWithValue("@sale_order_folio_id", id.ToString)
+        cmd.Parameters.AddWithValue("@comentarios", comentarios)
         ModelMain._InsertUpdateData(cmd)
     End Sub
 End Class
