@@ -241,13 +241,13 @@ Public Class WarehouseInventoryList
                             Dim CantidadInventario As Integer
                             Dim CantidadActual As Integer
                             '---
-                            If IsDBNull(DataGridView1.Rows(j).Cells("inventory_qty").Value) Or IsNothing(DataGridView1.Rows(j).Cells("inventory_qty").Value) Then
+                            If Not DataGridView1.Columns.Contains("inventory_qty") OrElse IsDBNull(DataGridView1.Rows(j).Cells("inventory_qty").Value) OrElse IsNothing(DataGridView1.Rows(j).Cells("inventory_qty").Value) Then
                                 CantidadInventario = 0
                             Else
                                 CantidadInventario = DataGridView1.Rows(j).Cells("inventory_qty").Value
                             End If
 
-                            If IsDBNull(DataGridView1.Rows(j).Cells("inv_new").Value) Or IsNothing(DataGridView1.Rows(j).Cells("inv_new").Value) Then
+                            If Not DataGridView1.Columns.Contains("inv_new") OrElse IsDBNull(DataGridView1.Rows(j).Cells("inv_new").Value) OrElse IsNothing(DataGridView1.Rows(j).Cells("inv_new").Value) Then
                                 CantidadActual = 0
                             Else
                                 CantidadActual = DataGridView1.Rows(j).Cells("inv_new").Value
