@@ -122,9 +122,9 @@ Public Class ProductStockUpdateCSVfrm
                     End If
                     ' Column 1 is the product key and column 3 the new stock; column 2 is never
                     ' read. A line such as "123;x;5" gives key 123 and quantity 5. Lines with
-                    ' fewer than three fields throw here.
+                    ' fewer than three fields (a blank last line) get no quantity.
                     Dim row As String() = New String() {varProductID, varSellerSKU,
-                                                        varProductName, tempLine(2)}
+                                                        varProductName, If(tempLine.Length > 2, tempLine(2), "")}
                     DataGridView1.Rows.Add(row)
                 End If
                 i += 1
