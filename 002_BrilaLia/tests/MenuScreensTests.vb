@@ -542,4 +542,35 @@ Public Class MenuScreensTests
             Assert.Equal({"almex > almex_returns"}, Grid(f).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("origen").Value & " > " & r.Cells("destino").Value))
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Two_locations_of_one_aisle_whose_axes_read_alike_get_their_own_barcodes()
+        FromMenu("UbicacionesToolStripMenuItem_Click", "LocationListfrm", Sub(f)
+            For Each xy In {("1", "23"), ("12", "3")}
+                DialogsTests.Answer(("LocationFormfrm", Sub(d)
+                                                            DialogsTests.Find(d, "LocationNameTxt").Text = tag & "-" & xy.Item1
+                                                            DialogsTests.Find(d, "PasilloTxt").Text = tag
+                                                            DialogsTests.Find(d, "XTxt").Text = xy.Item1
+                                                            DialogsTests.Find(d, "YTxt").Text = xy.Item2
+                                                            DialogsTests.Find(d, "ZTxt").Text = "4"
+                                                            DialogsTests.Click(d, "Button1")
+                                                        End Sub))
+                DialogsTests.Click(f, "Button1")
+            Next
+        End Sub)
+        Assert.Equal(2L, Convert.ToInt64(DialogsTests.Db("SELECT COUNT(DISTINCT barcode) FROM location WHERE pasillo = @p0", tag)))
+    End Sub
+
+    <Fact>
+    Public Sub A_RedPack_folio_is_unlocked_with_its_comment_kept()
+        Dim folio = Exec("INSERT INTO sale_order_folio (carrier_id, folio, estatus) VALUES (6, @p0, 1)", New Random().Next(100000, 999999))
+        FromMenu("FoliosRedpackToolStripMenuItem_Click", "RedPack", Sub(f)
+            Dim g = Ctl(Of DataGridView)(f, "dgvFolios")
+            g.CurrentCell = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("sale_order_folio_id").Value) = folio).Cells(1)
+            Ctl(Of Control)(f, "txtComentarios").Text = "Folio dañado " & tag
+            DialogsTests.Answer(("", Sub(m) m.DialogResult = DialogResult.Yes), MsgOk)
+            DialogsTests.Click(f, "btnDesbloquear")
+        End Sub)
+        Assert.Equal("Folio dañado " & tag, DialogsTests.Db("SELECT comentarios FROM sale_order_folio WHERE sale_order_folio_id = @p0 AND estatus = 0", folio))
+    End Sub
 End Class
