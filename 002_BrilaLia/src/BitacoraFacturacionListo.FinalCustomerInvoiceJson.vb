@@ -68,7 +68,7 @@ Partial Public Class BitacoraFacturacionListo
                                 ' The same body is parsed again into the type that GuardarNC
                                 ' stores.
                                 Dim responseObject_Response As CLS_RESPONS_NC.NotaCredito = JsonConvert.DeserializeObject(Of CLS_RESPONS_NC.NotaCredito)(responseBody)
-                                GuardarNC(responseObject_Response)
+                                GuardarNC(responseObject_Response, sale_order_id)
 
                             Else
                                 MessageBox.Show("Error al enviar la nota: " & responseObject.stamp.status)

@@ -17,7 +17,7 @@ Partial Public Class BitacoraFacturacionListo
     ''' This always returns Nothing. Success is shown only by the message box, and failure surfaces
     ''' as an exception to the caller.
     ''' </summary>
-    Private Function GuardarNC(jsonResponse As Modelos.CLS_RESPONS_NC.NotaCredito) As Object
+    Private Function GuardarNC(jsonResponse As Modelos.CLS_RESPONS_NC.NotaCredito, saleOrderId As String) As Object
         Dim oConexion As New Modelos.clsConexion.DataAccessLayer()
 
         Using conn As MySqlConnector.MySqlConnection = oConexion.ObtenerConexion()
@@ -85,12 +85,13 @@ Partial Public Class BitacoraFacturacionListo
                         cmd.Parameters.AddWithValue("@_Payments_value", System.DBNull.Value)
                     End If
 
-                    ' The note's header, each item and first payment are written for every grid
-                    ' row that has both a sale_order_id and a reference, one row per note item.
+                    ' The note's header, each item and first payment are written once, for the
+                    ' first grid row of the note's sale order that has a reference, one row per
+                    ' note item. Rows of other sale orders are passed over.
                     For Each dgvRow As DataGridViewRow In DataGridView1.Rows
                         If dgvRow.IsNewRow Then Continue For
                         Dim saleOrderObj = dgvRow.Cells("sale_order_id").Value
-                        If saleOrderObj Is Nothing OrElse saleOrderObj Is System.DBNull.Value Then Continue For
+                        If saleOrderObj Is Nothing OrElse saleOrderObj Is System.DBNull.Value OrElse Convert.ToString(saleOrderObj) <> saleOrderId Then Continue For
 
                         cmd.Parameters("@_sale_order_id").Value = Convert.ToInt32(saleOrderObj)
 
@@ -112,8 +113,9 @@ Partial Public Class BitacoraFacturacionListo
                             End If
                         End If
 
-                        ' A row without a reference is skipped entirely, so a grid where no row
-                        ' has one saves nothing but still commits and reports success.
+                        ' A row without a reference is skipped entirely, so when no row of the
+                        ' sale order has one nothing is saved but it still commits and reports
+                        ' success.
                         If String.IsNullOrWhiteSpace(ref) Then Continue For
                         cmd.Parameters("@_sale_order_id").Value = Convert.ToInt32(saleOrderObj)
                         cmd.Parameters("@_reference_order_number").Value = ref
@@ -131,6 +133,7 @@ Partial Public Class BitacoraFacturacionListo
                         Else
                             cmd.ExecuteNonQuery()
                         End If
+                        Exit For
                     Next
 
                     transaction.Commit()
