@@ -244,22 +244,23 @@ Partial Public Class BitacoraFacturacionListo
                 For Each row As DataGridViewRow In DataGridView1.Rows
                     If Not row.IsNewRow AndAlso Convert.ToBoolean(row.Cells("chk").Value) AndAlso row.Cells("sale_order_id").Value.ToString() = selectedRow.Cells("sale_order_id").Value.ToString() Then
                         ' Convert.ToInt32 rounds the quantity to the nearest whole number, with
-                        ' halves going to even: 2.5 gives 2 and 3.5 gives 4.
+                        ' halves going to even: 2.5 gives 2 and 3.5 gives 4. The price is the
+                        ' tax-inclusive unit price; Siigo multiplies it by the quantity.
                         items.Add(New Cls_NotaCredito.Item_Nota() With {
                             .code = row.Cells("CODE_item").Value.ToString(),
                             .description = row.Cells("Description").Value.ToString(),
                             .quantity = Convert.ToInt32(row.Cells("item_quantity").Value),
-                            .price = Convert.ToDouble(row.Cells("Price").Value),
+                            .price = Convert.ToDouble(row.Cells("unit_price_tax_inc").Value),
                             .discount = 0,
                             .transport = Nothing ' Dejar en blanco el objeto Transporte
                             })
 
                         Taxis.Add(New Cls_NotaCredito.Taxis_() With {.id = 9292})
-                        ' One payment is added per item row, carrying that row's VALUETOTAL and
-                        ' falling due today.
+                        ' One payment is added per item row, carrying that row's tax-inclusive
+                        ' line total and falling due today.
                         payments.Add(New Cls_NotaCredito.Payment_nota() With {
                             .id = Convert.ToInt32(row.Cells("Payemet_id").Value),
-                            .value = Convert.ToDouble(row.Cells("VALUETOTAL").Value),
+                            .value = Convert.ToDouble(row.Cells("total_price_tax_inc").Value),
                             .due_date = DateTime.Now.ToString("yyyy-MM-dd")
                         })
                     End If
@@ -317,7 +318,7 @@ Partial Public Class BitacoraFacturacionListo
                             .code = row.Cells("CODE_item").Value.ToString(),
                             .description = row.Cells("Description").Value.ToString(),
                             .quantity = Convert.ToInt32(row.Cells("item_quantity").Value),
-                            .price = Convert.ToDouble(row.Cells("Price").Value),
+                            .price = Convert.ToDouble(row.Cells("unit_price_tax_inc").Value),
                             .discount = 0,
                             .taxes = Nothing,
                             .transport = Nothing ' Dejar en blanco el objeto Transporte
@@ -325,7 +326,7 @@ Partial Public Class BitacoraFacturacionListo
 
                         payments.Add(New Cls_NotaCredito.Payment_nota() With {
                             .id = Convert.ToInt32(row.Cells("Payemet_id").Value),
-                            .value = Convert.ToDouble(row.Cells("VALUETOTAL").Value),
+                            .value = Convert.ToDouble(row.Cells("total_price_tax_inc").Value),
                             .due_date = DateTime.Now.ToString("yyyy-MM-dd")
                         })
                     End If
