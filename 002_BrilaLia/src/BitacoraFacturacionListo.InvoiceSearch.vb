@@ -55,9 +55,11 @@ Partial Public Class BitacoraFacturacionListo
         ' Inner joins to the product view and to the supplier, header, status, customer, user and
         ' carrier tables drop any line that lacks a match in one of them. All other tables are
         ' left joined. listo_request contributes no selected column, so its extra matches collapse
-        ' under DISTINCT. Each tbl_Siigo_Request row for the order, however, yields its own row
-        ' per line. payment_name lists the order's sale_order_pays entries as name and amount,
-        ' separated by commas, and falls back to the header payment method when there are none.
+        ' under DISTINCT. A tbl_Siigo_Request row joins only the line whose product_id is its
+        ' item_code, so a line appears once per document (invoice or credit note) that holds
+        ' its product, and once with empty document columns when none does. payment_name lists
+        ' the order's sale_order_pays entries as name and amount, separated by commas, and falls
+        ' back to the header payment method when there are none.
         ' WHERE 1=1 lets every filter appended below start with AND.
         cmd.CommandText = "select distinct `sod`.`sale_order_detail_id`                                                           AS `sale_order_detail_id`,
            `sod`.`sale_order_id`                                                                  AS `sale_order_id`,
@@ -219,7 +221,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
              left join `sale_order_payment_list` `sopl` on `sopl`.`payment_id` = `soh`.`payment_id`
             LEFT JOIN m_melimediations as b ON b.meli_oid = soh.reference_order_number
       left join listo_request LR on `sod`.sale_order_id=LR.sale_order_id
-			LEFT JOIN tbl_Siigo_Request SR ON `sod`.sale_order_id= SR.sale_order_id
+			LEFT JOIN tbl_Siigo_Request SR ON `sod`.sale_order_id= SR.sale_order_id AND SR.item_code = `sod`.product_id
 
     where 1=1 "
         ' Search text of three characters or fewer is ignored. Each comma-separated part becomes
@@ -763,7 +765,7 @@ GROUP BY PP.sale_order_id),0))                                                AS
                     ' IFNULL in the query keeps total_price_tax_inc from being DBNull, whose
                     ' ToString is empty and would make Decimal.Parse throw. The value is written
                     ' to text and parsed back with the same current culture. The sum runs over
-                    ' result rows, so a line returned once per matching tbl_Siigo_Request row adds
+                    ' result rows, so a line returned once per document holding its product adds
                     ' its amount each time.
                     TotalAmount += Decimal.Parse(dr.Item("total_price_tax_inc").ToString)
                 Next
