@@ -98,9 +98,9 @@ Partial Public Class BitacoraFacturacionListo
                             invoice_response_ref = invoice_response_ref & sale_order_id & "_"
                             invoice_id_ref = "items[" & linea & "][stock_id]=" & category_id
                             If u("sales_reinvoicing") = 1 Then
-                                invoice_desc_ref = "items[" & linea & "][description]=" & reference_order_number & "_" & sale_order_id & "_" & product_name
+                                invoice_desc_ref = "items[" & linea & "][description]=" & System.Net.WebUtility.UrlEncode(reference_order_number & "_" & sale_order_id & "_" & product_name)
                             Else
-                                invoice_desc_ref = "items[" & linea & "][description]=" & reference_order_number & "_" & product_name
+                                invoice_desc_ref = "items[" & linea & "][description]=" & System.Net.WebUtility.UrlEncode(reference_order_number & "_" & product_name)
                             End If
                             invoice_price_ref = "items[" & linea & "][price]=" & unit_price_tax_inc
                             invoice_disc_ref = "items[" & linea & "][discount]=0"
@@ -301,9 +301,9 @@ Partial Public Class BitacoraFacturacionListo
                 items_id = "items[0][stock_id]=" & category_id
 
                 If u("sales_reinvoicing") = 1 Then
-                    items_desc = "items[0][description]=" & reference_order_number & "_" & sale_order_id & "_" & row.Cells("product_name").Value
+                    items_desc = "items[0][description]=" & System.Net.WebUtility.UrlEncode(reference_order_number & "_" & sale_order_id & "_" & row.Cells("product_name").Value)
                 Else
-                    items_desc = "items[0][description]=" & reference_order_number & "_" & row.Cells("product_name").Value
+                    items_desc = "items[0][description]=" & System.Net.WebUtility.UrlEncode(reference_order_number & "_" & row.Cells("product_name").Value)
                 End If
 
                 items_price = "items[0][price]=" & unit_price_tax_inc
