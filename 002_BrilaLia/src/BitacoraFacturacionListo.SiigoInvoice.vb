@@ -134,10 +134,10 @@ Partial Public Class BitacoraFacturacionListo
                     If Not Convert.ToBoolean(row.Cells("chk").Value) Then Continue For
 
                     Dim soId As Integer = Convert.ToInt32(row.Cells("sale_order_id").Value)
-                    ' Unicidad por SO: primer renglón con ese SO
-                    If selectedSOs.Add(soId) Then
-                        selectedRows.Add(row)
-                    End If
+                    ' Every ticked line is kept, in the order EnviarFacturaAsync built one item
+                    ' per ticked line, so an order with several lines keeps all of them.
+                    selectedSOs.Add(soId)
+                    selectedRows.Add(row)
                 Next
 
                 ' Header values are already bound, but returning here executes nothing. The Using
@@ -152,10 +152,10 @@ Partial Public Class BitacoraFacturacionListo
                     MessageBox.Show("La factura no trae items en el JSON.", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Return False
                 End If
-                ' The counts must be equal. Otherwise pairing by index would leave items or orders
+                ' The counts must be equal. Otherwise pairing by index would leave items or lines
                 ' without a partner.
                 If selectedRows.Count <> jsonResponse.items.Count Then
-                    MessageBox.Show($"No coincide cantidad: SO únicos marcados={selectedRows.Count} vs Items SIIGO={jsonResponse.items.Count}.", "Validación", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show($"No coincide cantidad: líneas marcadas={selectedRows.Count} vs Items SIIGO={jsonResponse.items.Count}.", "Validación", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Return False
                 End If
 
