@@ -124,7 +124,7 @@ Public Class Reembolsos1
             End If
         ElseIf CmbDevolucion.Text = "T-TOTAL" Then
             TxtCantidadDev.Enabled = False
-            numero = Decimal.Parse(TxtPrecio.Text, New System.Globalization.CultureInfo("es-MX"))
+            numero = Decimal.Parse((TxtCantidad.Text) * (TxtPrecio.Text), New System.Globalization.CultureInfo("es-MX"))
             DwCantidadDevolver.SelectedIndex = -1
             DwCantidadDevolver.Items.Clear()
             DwCantidadDevolver.Text = TxtCantidad.Text
