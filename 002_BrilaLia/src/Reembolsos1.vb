@@ -274,7 +274,7 @@ Public Class Reembolsos1
             SearchTxt.Focus()
             GroupReembolso.Enabled = False
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub CmbReembolso_SelectedIndexChanged(sender As Object, e As Telerik.WinControls.UI.Data.PositionChangedEventArgs) Handles CmbReembolso.SelectedIndexChanged
