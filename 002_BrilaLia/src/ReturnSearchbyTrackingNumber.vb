@@ -67,6 +67,7 @@ Public Class ReturnSearchbyTrackingNumber
 	                LIMIT 1 
 	                ) AS `id_return`,
 	                a.tracking_number,
+	                b.shipment_provider AS return_shipment_provider,
 	                b.mediation_status 
                 FROM
 	                m_melimediations_shipping_details a
@@ -102,6 +103,7 @@ Public Class ReturnSearchbyTrackingNumber
 	                LIMIT 1 
 	                ) AS `id_return`,
 	                a.tracking_number,
+	                a.shipment_provider AS return_shipment_provider,
 	                a.mediation_status 
                 FROM
 	                v_getSaleOrderDetailList2 a 
@@ -136,6 +138,7 @@ Public Class ReturnSearchbyTrackingNumber
 	                    LIMIT 1 
 	                    ) AS `id_return`,
 	                    a.tracking_number,
+	                    a.carrier_name AS return_shipment_provider,
 	                    b.mediation_status 
                     FROM
 	                    shipping_label_info AS a
@@ -310,7 +313,7 @@ showData:
                 _referenceOrderNumber = DataGridView1.CurrentRow.Cells("reference_order_number").Value
                 _warehouseId = 1
                 _trackingNumber = DataGridView1.CurrentRow.Cells("tracking_number").Value
-                _returnShipmentProvider = DataGridView1.CurrentRow.Cells("return_shipment_provider").Value
+                _returnShipmentProvider = Convert.ToString(DataGridView1.CurrentRow.Cells("return_shipment_provider").Value)
                 ' Both spellings are checked so either casing maps to courier 1. Any provider text
                 ' that matches none of these gives 4.
                 If InStr(1, _returnShipmentProvider, "Fedex") > 0 Or InStr(1, _returnShipmentProvider, "FedEx") > 0 Then
