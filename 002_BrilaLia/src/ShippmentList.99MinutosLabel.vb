@@ -566,6 +566,7 @@ Partial Public Class ShippmentList
                 Throw New Exception(rslt)
             End If
         Catch ex As Exception
+            If TypeOf ex Is WebException AndAlso DirectCast(ex, WebException).Response IsNot Nothing Then DirectCast(ex, WebException).Response.Close()
             ' The exception text replaces the response body in the log entry.
             api = ex.Message
             MsgBox("Ocurrio un error al crear guia: " & Environment.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
