@@ -451,6 +451,7 @@ Partial Public Class ShippmentList
             End If
 
         Catch ex As Exception
+            If TypeOf ex Is Net.WebException AndAlso DirectCast(ex, Net.WebException).Response IsNot Nothing Then DirectCast(ex, Net.WebException).Response.Close()
             ' The exception text replaces the response body in the log entry.
             Html = ex.Message
             MsgBox("Ocurrio un error al crear guia: " & Environment.NewLine & ex.Message, MsgBoxStyle.Critical, "Error")
