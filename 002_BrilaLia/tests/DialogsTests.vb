@@ -430,5 +430,14 @@ Public Class DialogsTests
         Assert.Equal("2:150.00 3:100.00", CStr(Db("SELECT GROUP_CONCAT(payment_id, ':', ROUND(mount, 2) ORDER BY id SEPARATOR ' ') FROM sale_order_pays WHERE sale_order_id = @p0", so_id)))
         Assert.Equal("2 3", CStr(Db("SELECT CONCAT(COUNT(*), ' ', SUM(quantity)) FROM sale_order_detail WHERE sale_order_id = @p0", so_id)))
         Assert.Equal(120D, CDec(Db("SELECT total_cost_tax_inc FROM sale_order_header WHERE sale_order_id = @p0", so_id)))
+        ' opened again, as the order list opens it, with its seller (the user logged in, who isn't here): its lines are listed
+        Db("UPDATE sale_order_header SET user_id = @p1 WHERE sale_order_id = @p0", so_id, Db("SELECT user_id FROM `user` WHERE user_name = @p0", tag))
+        f.Close()
+        f = DefaultForm("SaleOrderFormfrm")
+        Find(f, "SourceLBL").Text = "0"
+        Find(f, "TxtSaleOrderId").Text = so_id
+        f.Show()
+        Assert.Equal(2, DirectCast(Find(f, "DataGridView1"), DataGridView).Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+        f.Close()
     End Sub
 End Class

@@ -181,6 +181,36 @@ Public Class EInvoicingTests
         Assert.Equal(SavedInvoice(soids(0)), SavedInvoice(soids(1)))
     End Sub
 
+    <Fact>
+    Public Sub ClienteFinalInvoicesEachLineOfAnOrderAndTheSearchListsEachOnce()
+        Dim ref = "CFL-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Dim second = Db("INSERT INTO product (product_name, supplier_id) SELECT 'Base einv', p.supplier_id FROM product p JOIN sale_order_detail d ON d.product_id = p.product_id WHERE d.sale_order_id = @p0; SELECT LAST_INSERT_ID()", soid)
+        Db("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_exc, unit_price_tax_inc) VALUES (@p0, @p1, 1, 100, 119)", soid, second)
+        Aplicar("Fac.Cliente Final", ref, Function() CInt(Db("SELECT COUNT(*) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1", soid)) = 2)
+        Assert.Equal(2L, Convert.ToInt64(Db("SELECT COUNT(DISTINCT item_code) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1", soid)))
+        Dim screen = DefaultForm("BitacoraFacturacionListo", fresh:=True)
+        screen.Show()
+        screen.Controls.Find("SearchTxt", True)(0).Text = ref
+        DirectCast(screen.Controls.Find("Button3", True)(0), Button).PerformClick()
+        Assert.Equal(2, DirectCast(screen.Controls.Find("DataGridView1", True)(0), DataGridView).Rows.Count)
+        screen.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ClienteFinalCreditsEachInvoicedOrderWithItsOwnNote()
+        Dim refs = {"CFN1-" & Tag, "CFN2-" & Tag}
+        Dim soids = SearchableOrders(refs)
+        For i = 0 To 1
+            Aplicar("Fac.Cliente Final/Automatica", Lines(soids(i), refs(i)))
+        Next
+        Aplicar("Fac.Cliente Final", String.Join(",", refs), Function() CInt(Db("SELECT COUNT(DISTINCT Id) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1", soids(1))) = 2)
+        For Each soid In soids
+            Assert.Equal("1 238.0000", CStr(Db("SELECT CONCAT(COUNT(DISTINCT Id), ' ', MAX(total)) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 0", soid)))
+        Next
+        Assert.Equal(0L, Convert.ToInt64(Db("SELECT COUNT(*) FROM tbl_Siigo_Request a JOIN tbl_Siigo_Request b ON b.Id = a.Id WHERE a.sale_order_id = @p0 AND b.sale_order_id = @p1 AND a.Tipo_Documento = 0", soids(0), soids(1))))
+    End Sub
+
     Private Shared Function CreditNote(soid As Integer) As Object
         Return Db("SELECT CONCAT(document_name, ' ', total) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 0 LIMIT 1", soid)
     End Function

@@ -340,6 +340,13 @@ Public Class MenuScreensTests
                                                           End Sub)
         Assert.Equal("P 3 300.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, CantidadDevolver, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", three)))
         Assert.Equal("P 2 200.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, CantidadDevolver, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", two)))
+        ' a total refund of a two-piece order: both pieces
+        Dim whole = RefundableOrder(2)
+        FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              NewRefund(f, whole, "T-TOTAL")
+                                                              SaveToNequi(f)
+                                                          End Sub)
+        Assert.Equal("T 200.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", whole)))
     End Sub
 
     <Fact>
@@ -349,6 +356,14 @@ Public Class MenuScreensTests
                                                               NewRefund(f, so, "T-TOTAL")
                                                               Pick(f, "CmbReembolso", "04-Tranferencia")
                                                               Pick(f, "CmbBanco", " 007-Bancolombia")
+                                                              ' saved before the account type is picked: it fails, and the user is told
+                                                              Dim told = False
+                                                              DialogsTests.Answer(("", Sub(m)
+                                                                                           told = True
+                                                                                           m.Close()
+                                                                                       End Sub))
+                                                              DialogsTests.Click(f, "BtnGuardar")
+                                                              Assert.True(told)
                                                               Pick(f, "CmbTipoCuenta", "CH-Cuenta Ahorros")
                                                               Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
                                                               f.Controls.Find("TexCuentaBancaria", True)(0).Text = "123456789"
@@ -572,5 +587,21 @@ Public Class MenuScreensTests
             DialogsTests.Click(f, "btnDesbloquear")
         End Sub)
         Assert.Equal("Folio dañado " & tag, DialogsTests.Db("SELECT comentarios FROM sale_order_folio WHERE sale_order_folio_id = @p0 AND estatus = 0", folio))
+    End Sub
+
+    <Fact>
+    Public Sub A_return_made_from_the_tracking_search_gets_the_order_s_courier()
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "RT")
+        Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, tracking_number, shipment_provider) VALUES (@p0, 27, @p1, 'Fedex')", tag, tag & "TRK")
+        Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc) VALUES (@p0, @p1, 1, 100)", so, p)
+        FromMenu("BusquedaToolStripMenuItem_Click", "ReturnSearchbyTrackingNumber", Sub(f)
+            Ctl(Of Control)(f, "TrackingNumberTxt").Text = tag & "TRK"
+            DialogsTests.Click(f, "Button1")
+            Grid(f).CurrentCell = Grid(f).Rows(0).Cells(7)
+            DialogsTests.Answer(Yes)
+            DialogsTests.DoubleClick(Grid(f), 7, 0)
+            Application.OpenForms.Cast(Of Form)().Where(Function(r) r.Name = "ReturnsForm").ToList().ForEach(Sub(r) r.Close())
+        End Sub)
+        Assert.Equal(1, CInt(DialogsTests.Db("SELECT carrier_id FROM `return` WHERE reference_order_number = @p0", tag)))
     End Sub
 End Class
