@@ -591,7 +591,7 @@ Public Class MenuScreensTests
 
     <Fact>
     Public Sub A_return_made_from_the_tracking_search_gets_the_order_s_courier()
-        Dim p = Exec("INSERT INTO product (seller_sku, product_name, active) VALUES (@p0, 'Prueba', 1)", tag & "RT")
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', @p1, 1)", tag & "RT", Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag))
         Dim so = Exec("INSERT INTO sale_order_header (reference_order_number, customer_id, tracking_number, shipment_provider) VALUES (@p0, 27, @p1, 'Fedex')", tag, tag & "TRK")
         Exec("INSERT INTO sale_order_detail (sale_order_id, product_id, quantity, unit_price_tax_inc) VALUES (@p0, @p1, 1, 100)", so, p)
         FromMenu("BusquedaToolStripMenuItem_Click", "ReturnSearchbyTrackingNumber", Sub(f)
