@@ -356,6 +356,8 @@ Public Class MenuScreensTests
                                                               NewRefund(f, so, "T-TOTAL")
                                                               Pick(f, "CmbReembolso", "04-Tranferencia")
                                                               Pick(f, "CmbBanco", " 007-Bancolombia")
+                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+                                                              f.Controls.Find("TexCuentaBancaria", True)(0).Text = "123456789"
                                                               ' saved before the account type is picked: it fails, and the user is told
                                                               Dim told = False
                                                               DialogsTests.Answer(("", Sub(m)
@@ -365,8 +367,6 @@ Public Class MenuScreensTests
                                                               DialogsTests.Click(f, "BtnGuardar")
                                                               Assert.True(told)
                                                               Pick(f, "CmbTipoCuenta", "CH-Cuenta Ahorros")
-                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
-                                                              f.Controls.Find("TexCuentaBancaria", True)(0).Text = "123456789"
                                                               DialogsTests.Answer(MsgOk)
                                                               DialogsTests.Click(f, "BtnGuardar")
                                                           End Sub)
