@@ -83,7 +83,7 @@ Public Class EInvoicingTests
         Return forms.GetType().GetProperty(name).GetValue(forms)
     End Function
 
-    Private Shared Function Descendants(c As Control) As IEnumerable(Of Control)
+    Friend Shared Function Descendants(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Descendants(x)))
     End Function
 

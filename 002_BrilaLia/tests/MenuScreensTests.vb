@@ -604,4 +604,24 @@ Public Class MenuScreensTests
         End Sub)
         Assert.Equal(1, CInt(DialogsTests.Db("SELECT carrier_id FROM `return` WHERE reference_order_number = @p0", tag)))
     End Sub
+
+    <Fact>
+    Public Sub A_stock_file_ending_in_a_blank_line_loads_each_of_its_rows()
+        Dim supplier = Exec("INSERT INTO supplier (supplier_name, active) VALUES (@p0, 1)", tag)
+        Dim p = Exec("INSERT INTO product (seller_sku, product_name, supplier_id, active) VALUES (@p0, 'Prueba', @p1, 1)", tag & "K", supplier)
+        Dim file = Path.Combine(Path.GetTempPath(), tag & "K.csv")
+        IO.File.WriteAllText(file, "id,x,cantidad" & vbCrLf & p & ",x,7" & vbCrLf & vbCrLf)
+        Dim f As New ProductStockUpdateCSVfrm
+        f.Show()
+        CType(Ctl(Of Control)(f, "CBSupplier_id"), Object).SelectedValue = supplier
+        ' Mono's open-file dialog: the file name box (the type box shows its filter), then Open
+        DialogsTests.Answer(("", Sub(d)
+                                     Dim all = EInvoicingTests.Descendants(d).ToList()
+                                     all.OfType(Of ComboBox)().First(Function(c) Not c.Text.Contains("(")).Text = file
+                                     all.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                 End Sub))
+        DialogsTests.Click(f, "Button3")
+        Assert.Equal({tag & "K 7", "NA "}, Grid(f).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(1).Value & " " & r.Cells(3).Value))
+        f.Close()
+    End Sub
 End Class
