@@ -220,8 +220,8 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
             GroupBox3.Text = "Resultado: " & NumResults & " registros"
             For i As Integer = 0 To ds_detail_list.Tables(0).Rows.Count - 1
 
-                ' Margin and total are set to 0 here. They are filled only when quantity or price
-                ' is edited.
+                ' Margin is set to 0 here and filled only when quantity or price is edited. The
+                ' total is quantity times price, as an edit computes it, so _Totals shows the order's total.
                 row = New String() {
                 ds_detail_list.Tables(0).Rows(i).Item("product_id"),
                 ds_detail_list.Tables(0).Rows(i).Item("seller_sku"),
@@ -230,7 +230,7 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
                 ds_detail_list.Tables(0).Rows(i).Item("product_real_cost"),
                 ds_detail_list.Tables(0).Rows(i).Item("sale_unit_price_tax_inc"),
                 0,
-                0,
+                (CDec(ds_detail_list.Tables(0).Rows(i).Item("quantity")) * CDec(ds_detail_list.Tables(0).Rows(i).Item("sale_unit_price_tax_inc"))).ToString("0,0.00"),
                 ds_detail_list.Tables(0).Rows(i).Item("sale_order_detail_id")}
 
                 DataGridView1.Rows.Add(row)
