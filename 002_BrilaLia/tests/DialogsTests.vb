@@ -438,6 +438,7 @@ Public Class DialogsTests
         Find(f, "TxtSaleOrderId").Text = so_id
         f.Show()
         Assert.Equal(2, DirectCast(Find(f, "DataGridView1"), DataGridView).Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+        Assert.Equal(CDec(Db("SELECT total_price_tax_inc FROM sale_order_header WHERE sale_order_id = @p0", so_id)), CDec(Find(f, "TxtExtendedPrice").Text))
         f.Close()
     End Sub
 End Class
