@@ -274,9 +274,9 @@ Public Class EInvoicingTests
         ModelUser.ds_userinfo = ModelMain._GetDataSet(cmd, "ds_userinfo")
     End Sub
 
-    ''' <summary>Servicio a Clientes › Bitacora Ventas SC: searches the reference, ticks its lines and clicks the button.</summary>
-    Private Shared Function VentasCS(reference As String, button As String, done As Func(Of Boolean)) As List(Of String)
-        Dim screen = DefaultForm("BitacoraVentasCS")
+    ''' <summary>Servicio a Clientes › Bitacora Ventas SC (or the screen named): searches the reference, ticks its lines and clicks the button.</summary>
+    Private Shared Function VentasCS(reference As String, button As String, done As Func(Of Boolean), Optional screenName As String = "BitacoraVentasCS") As List(Of String)
+        Dim screen = DefaultForm(screenName)
         screen.Show()
         screen.Controls.Find("SearchTxt", True)(0).Text = reference
         DirectCast(screen.Controls.Find("Button3", True)(0), Button).PerformClick()
@@ -320,6 +320,17 @@ Public Class EInvoicingTests
         Dim log = DirectCast(DefaultForm("WarehouseDeliveryOrderListLog", fresh:=True).Controls.Find("DataGridView1", True)(0), DataGridView)
         VentasCS(ref, "Button1", Function() log.Rows.Count > 0)
         Assert.Equal({soid.ToString(), "OK"}, {log.Rows(0).Cells(0).Value, log.Rows(0).Cells(1).Value})
+    End Sub
+
+    <Fact>
+    Public Sub EnviarAfOfTheListoLogSendsAProductNameWithAnAmpersandWhole()
+        Dim ref = "AFL-" & Tag
+        Dim soid = SearchableOrders(ref)(0)
+        Db("UPDATE product p JOIN sale_order_detail d ON d.product_id = p.product_id SET p.category_id = '43211500', p.product_name = 'Lampara & Base' WHERE d.sale_order_id = @p0", soid)
+        LogInAsSeller(soid, reinvoicing:=1)
+        Dim sent = Function() Db("SELECT request_str FROM autofactura_request WHERE sale_order_id = @p0", soid)
+        VentasCS(ref, "Button1", Function() sent() IsNot Nothing, "BitacoraFacturacionListo")
+        Assert.Contains("_Lampara+%26+Base", Convert.ToString(sent()))
     End Sub
 
     <Fact>
