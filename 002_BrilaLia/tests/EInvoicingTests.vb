@@ -145,6 +145,15 @@ Public Class EInvoicingTests
                            End Function).ToArray()
     End Function
 
+    ''' <summary>SearchableOrders, each then invoiced on its own through "Fac.Cliente Final/Automatica".</summary>
+    Private Shared Function InvoicedOrders(ParamArray refs() As String) As Integer()
+        Dim soids = SearchableOrders(refs)
+        For i = 0 To refs.Length - 1
+            Aplicar("Fac.Cliente Final/Automatica", Lines(soids(i), refs(i)))
+        Next
+        Return soids
+    End Function
+
     Private Shared Function SavedInvoice(soid As Integer) As Object
         Return Db("SELECT document_name FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1 ORDER BY document_number LIMIT 1", soid)
     End Function
@@ -200,10 +209,7 @@ Public Class EInvoicingTests
     <Fact>
     Public Sub ClienteFinalCreditsEachInvoicedOrderWithItsOwnNote()
         Dim refs = {"CFN1-" & Tag, "CFN2-" & Tag}
-        Dim soids = SearchableOrders(refs)
-        For i = 0 To 1
-            Aplicar("Fac.Cliente Final/Automatica", Lines(soids(i), refs(i)))
-        Next
+        Dim soids = InvoicedOrders(refs)
         Aplicar("Fac.Cliente Final", String.Join(",", refs), Function() CInt(Db("SELECT COUNT(DISTINCT Id) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 1", soids(1))) = 2)
         For Each soid In soids
             Assert.Equal("1 238.0000", CStr(Db("SELECT CONCAT(COUNT(DISTINCT Id), ' ', MAX(total)) FROM tbl_Siigo_Request WHERE sale_order_id = @p0 AND Tipo_Documento = 0", soid)))
@@ -228,8 +234,7 @@ Public Class EInvoicingTests
     <Fact>
     Public Sub NcParcialCreditsTheAmountTyped()
         Dim ref = "NCP-" & Tag
-        Dim soid = SearchableOrders(ref)(0)
-        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
+        Dim soid = InvoicedOrders(ref)(0)
         Aplicar("NC Parcial", ref, Function() CreditNote(soid) IsNot Nothing)
         Assert.EndsWith(" 50.0000", CreditNote(soid))
     End Sub
@@ -237,8 +242,7 @@ Public Class EInvoicingTests
     <Fact>
     Public Sub NcMasivaCreditsAnInvoiceOfTwoUnitsForItsTotal()
         Dim ref = "NCM-" & Tag
-        Dim soid = SearchableOrders(ref)(0)
-        Aplicar("Fac.Cliente Final/Automatica", Lines(soid, ref))
+        Dim soid = InvoicedOrders(ref)(0)
         Aplicar("NC MASIVA", ref, Function() CreditNote(soid) IsNot Nothing)
         Assert.EndsWith(" 238.0000", CreditNote(soid))
     End Sub
@@ -246,10 +250,7 @@ Public Class EInvoicingTests
     <Fact>
     Public Sub ExportacionPdfWritesTheInvoicePdfOrAZipOfThem()
         Dim refs = {"PDF1-" & Tag, "PDF2-" & Tag}
-        Dim soids = SearchableOrders(refs)
-        For i = 0 To 1
-            Aplicar("Fac.Cliente Final/Automatica", Lines(soids(i), refs(i)))
-        Next
+        Dim soids = InvoicedOrders(refs)
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), refs(0) & ".pdf")
         Aplicar("Exportacion PDF", refs(0), Function() IO.File.Exists(file))
         Assert.Equal("%PDF", IO.File.ReadAllText(file).Substring(0, 4))
