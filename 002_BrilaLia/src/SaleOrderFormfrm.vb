@@ -9,6 +9,8 @@ Public Class SaleOrderFormfrm
     ''' payment loop after that dialog has run, because AgregoPago must be True.
     ''' </summary>
     Dim dtPagos As DataTable
+    ''' <summary>Lines of an opened order that the user deleted from the grid. Save deletes them from the order.</summary>
+    Dim DeletedLines As New List(Of String)
     Private Sub SaleOrderFormfrm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim cmCustomerList As New MySqlCommand()
@@ -486,6 +488,10 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
         _Totals()
     End Sub
 
+    Private Sub DataGridView1_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles DataGridView1.UserDeletingRow
+        If Val(CStr(e.Row.Cells("sale_order_detail_id").Value)) > 0 Then DeletedLines.Add(e.Row.Cells("sale_order_detail_id").Value)
+    End Sub
+
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Try
 
@@ -637,6 +643,12 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
                     _updSaleOrderDetail(sodetails_id, quantity, price, NetoPrice2, price_real, NetoCost, comments2)
                 End If
 
+            Next
+            For Each line In DeletedLines
+                Dim cmDeleteLine As New MySqlCommand("DELETE FROM sale_order_detail WHERE sale_order_detail_id = @sale_order_detail_id AND sale_order_id = @sale_order_id")
+                cmDeleteLine.Parameters.AddWithValue("@sale_order_detail_id", line)
+                cmDeleteLine.Parameters.AddWithValue("@sale_order_id", sale_order_id)
+                _InsertUpdateData(cmDeleteLine)
             Next
             ' A non-zero id counts as success. With an empty grid the loop never runs,
             ' sale_order_id stays 0, and the error branch is taken without any write.
