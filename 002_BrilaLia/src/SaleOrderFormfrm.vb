@@ -323,9 +323,8 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
                 MsgBox("Sin resultados en la busqueda", MsgBoxStyle.Critical, "Sin resultados")
             Else
 
-                ' A searched product enters with quantity 1 and its default price. Margin, total
-                ' and line id start at 0, so the line adds nothing to the total until quantity or
-                ' price is edited.
+                ' A searched product enters with quantity 1 and its default price, so its total is
+                ' that price. Margin and line id start at 0.
                 Dim row = New String() {
                         dsSearchProduct.Tables(0).Rows(0).Item("product_id"),
                         dsSearchProduct.Tables(0).Rows(0).Item("seller_sku"),
@@ -333,7 +332,7 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
                         1,
                         dsSearchProduct.Tables(0).Rows(0).Item("product_real_cost"),
                         dsSearchProduct.Tables(0).Rows(0).Item("default_price"),
-                        0, 0, 0}
+                        0, CDec(dsSearchProduct.Tables(0).Rows(0).Item("default_price")).ToString("0,0.00"), 0}
 
                 DataGridView1.Rows.Add(row)
                 _Totals()
@@ -376,7 +375,7 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
                     .Item("product_real_cost"),
                     .Item("default_price"),
                     0,
-                    0}
+                    CDec(.Item("default_price")).ToString("0,0.00")}
 
                 End With
 
