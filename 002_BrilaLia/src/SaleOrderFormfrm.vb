@@ -399,8 +399,11 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
             Dim margin As Decimal
             Dim total As Decimal
 
+            ' Text that is not a number counts as 0. A quantity is set to 0, which the check below
+            ' refuses, and a price stays as typed, which Save refuses.
+            If Not IsNumeric(DataGridView1.CurrentRow.Cells("quantity").Value) Then DataGridView1.CurrentRow.Cells("quantity").Value = 0
             qty = DataGridView1.CurrentRow.Cells("quantity").Value
-            price = DataGridView1.CurrentRow.Cells("price").Value
+            price = If(IsNumeric(DataGridView1.CurrentRow.Cells("price").Value), DataGridView1.CurrentRow.Cells("price").Value, 0)
             cost = DataGridView1.CurrentRow.Cells("cost").Value
             ' The price > 0 guard keeps the margin from dividing by zero. Margin is a percentage
             ' of price: price 100 and cost 80 give (100 - 80) / 100 * 100 = 20.00.
