@@ -189,6 +189,10 @@ Public Class Reembolsos1
                 MsgBox("Debe de selecionar un Banco", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            If CmbTipoCuenta.Text.Trim = "" Then
+                MsgBox("Debe de selecionar un tipo de Cuenta", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
             ' The refund may not exceed quantity times unit price; 3 pieces at 20000 allow at most
             ' 60000.
             If CDec(TxtCantidadDev.Text) > CDec(TxtCantidad.Text * TxtPrecio.Text) Then
@@ -287,6 +291,7 @@ Public Class Reembolsos1
             TexCuentaBancaria.Text = "9999999999"
             TexCuentaBancaria.ReadOnly = True
             TexCuentaBancaria.Enabled = False
+            CmbTipoCuenta.Text = "OT-Otro"
             CmbBanco.Text = "998-MercadoPago"
         ElseIf CmbReembolso.Text = "02-NEQUI" Or CmbReembolso.Text = "03-DAVIPLATA" Then
             TexCorreo.Visible = False
