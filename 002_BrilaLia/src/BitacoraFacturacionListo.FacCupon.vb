@@ -95,8 +95,8 @@ Partial Public Class BitacoraFacturacionListo
                 Dim Cont As Integer = 0
                 Dim Json As String = ""
                 Dim request As New AtributosRequestGenerateXml
-                ' The date becomes a string in the current culture's format.
-                Dim IssuedOn As String = Now
+                ' The date is sent in ISO form, whatever the current culture.
+                Dim IssuedOn As String = Now.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                 Dim IssuedAt As String = "04010"
                 Dim PaymentMethod As String = "PUE"
                 Dim PaymentForm As String = "31"

@@ -100,7 +100,7 @@ Partial Public Class BitacoraVentasCS
                         Dim folio_incrementar As Integer = 0
                         Dim group_order_request As String = ""
                         Dim atributosrequestgxml = New AtributosRequestGenerateXml()
-                        Dim issued_on As String = Now
+                        Dim issued_on As String = Now.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture)
 
                         ' The issuer, receiver, payment and tax values below are fixed for every
                         ' consolidated invoice. The exception is the issuer id, which is read from
