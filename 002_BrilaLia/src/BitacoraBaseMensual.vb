@@ -334,11 +334,10 @@ WHERE 1=1 "
         Search_query.CommandText +=
                     " AND p.product_id <> 30100"
 
-        ' Grouping by order gives one row per order. Per-line columns such as SKU, Producto, Qty
-        ' and Precio Total show a single line of a multi-line order, and the running total below
-        ' sums one line per order.
+        ' One row per order line, so SKU, Producto, Qty and Precio Total show every line of an
+        ' order, and the running total below sums them all.
         Search_query.CommandText +=
-                    " GROUP BY soh.sale_order_id" &
+                    " GROUP BY sod.sale_order_detail_id" &
                     " ORDER BY soh.sale_order_id"
 
         ' _GetDataTable can hand back Nothing. That case and an empty table both end with
