@@ -261,6 +261,7 @@ Partial Public Class ShippmentList
             Return base64Raw
 
         Catch ex As Exception
+            If TypeOf ex Is System.Net.WebException AndAlso DirectCast(ex, System.Net.WebException).Response IsNot Nothing Then DirectCast(ex, System.Net.WebException).Response.Close()
             message = ex.Message
             Return message
 
