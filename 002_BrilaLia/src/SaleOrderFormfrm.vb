@@ -169,7 +169,9 @@ Public Class SaleOrderFormfrm
        `merchantu`.`sale_order_header`.`shipping_status`        AS `shipping_status`,
        `merchantu`.`sale_order_header`.`shipping_substatus`     AS `shipping_substatus`,
        `merchantu`.`sale_order_header`.`tracking_number`        AS `tracking_number`,
-       `merchantu`.`sale_order_header`.`total_price_tax_inc`    AS `total_price_tax_inc`
+       `merchantu`.`sale_order_header`.`total_price_tax_inc`    AS `total_price_tax_inc`,
+       `merchantu`.`sale_order_header`.`shipping_state`         AS `shipping_state`,
+       `merchantu`.`sale_order_header`.`shipping_neighborhood`  AS `shipping_neighborhood`
 from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.`sale_order_header`.`customer_id` = `merchantu`.`customer`.`customer_id` join `merchantu`.`user` on `merchantu`.`sale_order_header`.`user_id` = `merchantu`.`user`.`user_id` join `merchantu`.`sale_order_type` on
       `merchantu`.`sale_order_header`.`sale_order_type_id` =
       `merchantu`.`sale_order_type`.`sale_order_type_id` join `merchantu`.`sale_order_payment_list` on
@@ -191,6 +193,27 @@ from `merchantu`.`sale_order_header` join `merchantu`.`customer` on `merchantu`.
             TxtDateCreated.Text = dtSOInfo.Rows(0).Item("date_add").ToString
             TextBox11.Text = dtSOInfo.Rows(0).Item("status_name").ToString
             TxtExtendedPrice.Text = dtSOInfo.Rows(0).Item("total_price_tax_inc")
+            ' The shipping fields are filled too, as Save writes each of them back. The names,
+            ' document and e-mail come from the order's billing info when it has one.
+            With dtSOInfo.Rows(0)
+                TxtShippingRecipient.Text = .Item("shipping_recipient").ToString
+                TxtShippingAdress1.Text = .Item("shipping_address1").ToString
+                TxtShippingCity.Text = .Item("shipping_city").ToString
+                TxtShippingDAN.Text = .Item("shipping_zipcode").ToString
+                TxtShippingPhone.Text = .Item("shipping_phone").ToString
+                ShippmentCostTXT.Text = .Item("shipping_cost").ToString
+                TxtShipping_state.Text = .Item("shipping_state").ToString
+                TxtShippingNeighborhood.Text = .Item("shipping_neighborhood").ToString
+            End With
+            Dim cmBilling As New MySqlCommand("SELECT doc_type, doc_number, first_name, last_name, email FROM sale_order_billing_info WHERE sale_order_id = @sale_order_id")
+            cmBilling.Parameters.AddWithValue("@sale_order_id", sale_order_id)
+            For Each billing As DataRow In _GetDataTable(cmBilling).Rows
+                ListIdTipo.SelectedValue = If(IsDBNull(billing("doc_type")), 0, billing("doc_type"))
+                TxtShippingCedula.Text = billing("doc_number").ToString
+                TxtShippingRecipient.Text = billing("first_name").ToString
+                TxtShipping_lastname.Text = billing("last_name").ToString
+                TxtShippingEmail.Text = billing("email").ToString
+            Next
 
             _LoadProductListbySO()
 
