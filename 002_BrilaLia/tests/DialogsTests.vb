@@ -390,10 +390,8 @@ Public Class DialogsTests
             Dim product_id = Db("INSERT INTO product (product_name, seller_sku, product_real_cost, default_price, active) VALUES ('Producto DLG venta', @p0, 40, @p1, 1); SELECT LAST_INSERT_ID()", tag & n, 100 - 50 * n)
             search.Text = tag & n & " *" & CStr(product_id) & " -> Producto DLG venta"
             GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(search, {New KeyEventArgs(Keys.Enter)})
-            grid.CurrentCell = grid.Rows(n).Cells("quantity")
-            grid.BeginEdit(True)
-            grid.EditingControl.Text = CStr(2 - n)
-            grid.EndEdit()
+            ' the second line keeps the quantity (1) and price it came with
+            If n = 0 Then EditCell(grid, 0, "quantity", "2")
         Next
         Find(f, "TxtShippingCedula").Text = "1020304050"
         Find(f, "TxtReferenceOrderNumber").Text = tag
@@ -424,7 +422,6 @@ Public Class DialogsTests
                                          Click(m, "btnOK")
                                      End Sub))
         Click(f, "Button1")
-        MdiLabel("UserID_lbl").Text = "0"
         Dim so_id As String = CStr(Db("SELECT GROUP_CONCAT(sale_order_id) FROM sale_order_header WHERE reference_order_number = @p0", tag))
         Assert.Equal("Orden de Venta creada: " & so_id, shown)
         Assert.Equal("2:150.00 3:100.00", CStr(Db("SELECT GROUP_CONCAT(payment_id, ':', ROUND(mount, 2) ORDER BY id SEPARATOR ' ') FROM sale_order_pays WHERE sale_order_id = @p0", so_id)))
@@ -439,6 +436,37 @@ Public Class DialogsTests
         f.Show()
         Assert.Equal(2, DirectCast(Find(f, "DataGridView1"), DataGridView).Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
         Assert.Equal(CDec(Db("SELECT total_price_tax_inc FROM sale_order_header WHERE sale_order_id = @p0", so_id)), CDec(Find(f, "TxtExtendedPrice").Text))
-        f.Close()
+        ' the second line deleted, a quantity mistyped (refused) then written, the rest paid, and saved again
+        grid = Find(f, "DataGridView1")
+        grid.Rows(1).Selected = True
+        PressKey(grid, Keys.Delete)
+        Answer(("", Sub(m) m.Close()))
+        EditCell(grid, 0, "quantity", "tres")
+        EditCell(grid, 0, "quantity", "3")
+        Answer(("SaleOrderPays", Sub(d)
+                                     Dim forma As ComboBox = Find(d, "cmbFormaPago")
+                                     forma.SelectedValue = 3
+                                     Click(d, "btnAgregar")
+                                     Click(d, "btnAceptar")
+                                 End Sub))
+        Click(f, "cmdAgregarPago")
+        Answer(("RadMessageBoxForm", Sub(m)
+                                         shown = Find(m, "lblMessage").Text
+                                         Click(m, "btnOK")
+                                     End Sub))
+        Click(f, "Button1")
+        MdiLabel("UserID_lbl").Text = "0"
+        Assert.Equal("Orden de Venta creada: " & so_id, shown)
+        ' its shipping and billing fields, loaded with it, are kept
+        Assert.Equal("1 3 300.00 05001 MEDELLIN 1020304050 Ana Ruiz DLG", CStr(Db("SELECT CONCAT_WS(' ', COUNT(*), SUM(quantity), (SELECT CONCAT_WS(' ', ROUND(total_price_tax_inc, 2), shipping_zipcode, shipping_city) FROM sale_order_header WHERE sale_order_id = @p0), " &
+                                                                         "(SELECT CONCAT_WS(' ', doc_number, first_name) FROM sale_order_billing_info WHERE sale_order_id = @p0)) FROM sale_order_detail WHERE sale_order_id = @p0", so_id)))
+    End Sub
+
+    ''' <summary>Types a value into a grid cell as the user does, which ends in the grid's CellEndEdit.</summary>
+    Private Shared Sub EditCell(grid As DataGridView, row As Integer, column As String, value As String)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = value
+        grid.EndEdit()
     End Sub
 End Class
