@@ -347,6 +347,18 @@ Public Class MenuScreensTests
                                                               SaveToNequi(f)
                                                           End Sub)
         Assert.Equal("T 200.0000", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', TipoDevolucion, Total) FROM sale_order_refunds WHERE sale_order_id = @p0", whole)))
+        ' a refund to Mercado Pago, by e-mail
+        Dim toWallet = RefundableOrder()
+        FromMenu("mnuNuevoReembolso_Click", "Reembolsos1", Sub(f)
+                                                              NewRefund(f, toWallet, "T-TOTAL")
+                                                              Pick(f, "CmbReembolso", "01-MERCADO PAGO")
+                                                              Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
+                                                              f.Controls.Find("TexCorreo", True)(0).Text = "ana@correo.test"
+                                                              Pick(f, "CmbBanco", "999-Sin Banco")
+                                                              DialogsTests.Answer(MsgOk)
+                                                              DialogsTests.Click(f, "BtnGuardar")
+                                                          End Sub)
+        Assert.Equal("1 OT ana@correo.test", CStr(DialogsTests.Db("SELECT CONCAT_WS(' ', payment_id, TipoCuenta, CLABE) FROM sale_order_refunds WHERE sale_order_id = @p0", toWallet)))
     End Sub
 
     <Fact>
@@ -359,13 +371,13 @@ Public Class MenuScreensTests
                                                               Ctl(Of CheckBox)(f, "ChbNombre").Checked = True
                                                               f.Controls.Find("TexCuentaBancaria", True)(0).Text = "123456789"
                                                               ' saved before the account type is picked: it fails, and the user is told
-                                                              Dim told = False
+                                                              Dim told As String = Nothing
                                                               DialogsTests.Answer(("", Sub(m)
-                                                                                           told = True
+                                                                                           told = CStr(m.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m))
                                                                                            m.Close()
                                                                                        End Sub))
                                                               DialogsTests.Click(f, "BtnGuardar")
-                                                              Assert.True(told)
+                                                              Assert.Contains("tipo de Cuenta", told)
                                                               Pick(f, "CmbTipoCuenta", "CH-Cuenta Ahorros")
                                                               DialogsTests.Answer(MsgOk)
                                                               DialogsTests.Click(f, "BtnGuardar")
