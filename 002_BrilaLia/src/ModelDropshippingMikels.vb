@@ -168,8 +168,9 @@ Module ModelDropshippingMikels
         xmlRaw += "<destinoColonia>Colonia Norte</destinoColonia>"
         xmlRaw += "<destinoDireccion>Calle Uno 100</destinoDireccion>"
         xmlRaw = xmlRaw & "<anexo2>" & System.Security.SecurityElement.Escape(Convert.ToString(tracking_number)) & "</anexo2>" '**** Tracking FEDEX para mikels
-        xmlRaw += "<doctoFecha>" & Date.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "</doctoFecha>"
-        xmlRaw += "<doctoFechaVigencia>" & Date.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "</doctoFechaVigencia>"
+        Dim fechaDocto As String = Date.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        xmlRaw += "<doctoFecha>" & fechaDocto & "</doctoFecha>"
+        xmlRaw += "<doctoFechaVigencia>" & fechaDocto & "</doctoFechaVigencia>"
         ' The reference gets the MKZ prefix here and again on the detail line. Both must match.
         xmlRaw = xmlRaw & "<doctoReferencia>MKZ" & System.Security.SecurityElement.Escape(Convert.ToString(doctoReferencia)) & "</doctoReferencia>" '*** No de PO
         xmlRaw += "<destinoNombre>Tiendamax</destinoNombre>"
