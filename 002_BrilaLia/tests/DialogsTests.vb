@@ -417,10 +417,11 @@ Public Class DialogsTests
         Click(f, "RadButton1")
         Assert.Equal("05001 MEDELLIN ANTIOQUIA MEDELLIN", String.Join(" ", {"TxtShippingDAN", "TxtShippingCity", "TxtShipping_state", "TxtShippingNeighborhood"}.Select(Function(n) Find(f, n).Text)))
         Dim shown As String = Nothing
-        Answer(("RadMessageBoxForm", Sub(m)
-                                         shown = Find(m, "lblMessage").Text
-                                         Click(m, "btnOK")
-                                     End Sub))
+        Dim saved As (String, Action(Of Form)) = ("RadMessageBoxForm", Sub(m)
+                                                                          shown = Find(m, "lblMessage").Text
+                                                                          Click(m, "btnOK")
+                                                                      End Sub)
+        Answer(saved)
         Click(f, "Button1")
         Dim so_id As String = CStr(Db("SELECT GROUP_CONCAT(sale_order_id) FROM sale_order_header WHERE reference_order_number = @p0", tag))
         Assert.Equal("Orden de Venta creada: " & so_id, shown)
@@ -450,10 +451,7 @@ Public Class DialogsTests
                                      Click(d, "btnAceptar")
                                  End Sub))
         Click(f, "cmdAgregarPago")
-        Answer(("RadMessageBoxForm", Sub(m)
-                                         shown = Find(m, "lblMessage").Text
-                                         Click(m, "btnOK")
-                                     End Sub))
+        Answer(saved)
         Click(f, "Button1")
         MdiLabel("UserID_lbl").Text = "0"
         Assert.Equal("Orden de Venta creada: " & so_id, shown)
